@@ -60,6 +60,8 @@ Public Class AlarmSetupFrm
         gAlarms(50).NormMsg = ""
         gAlarms(50).Msg = ""
         gAlarmMsg(50) = ""
+        ' Shows the alarm now in this slot, so the next save does not write the deleted one back.
+        Call DisplayAlarms()
     End Sub
 
     ''' <summary>

@@ -345,7 +345,7 @@ returnit:
     End Sub
 
     'get and return value of variable
-    Function GetVarValue(ByVal Var, ByVal ErrStatus As Integer)
+    Function GetVarValue(ByVal Var As Object, ByVal ErrStatus As Integer)
         ' Var carries a leading @, which is dropped before the lookup; an unknown tag yields 0.
         Dim ID As Integer, TagPart As String, Tnam As String
         ErrStatus = 0
@@ -400,7 +400,7 @@ returnit:
     End Sub
     '
     'used in control language to set a tagname to a value
-    Function SetVarValue(ByVal Var As String, Varval) As Integer
+    Function SetVarValue(ByVal Var As String, ByVal Varval As Object) As Integer
         ' Returns 1 on success, or -1 for an unknown tag or a digital value other than 0 or 1.
         Dim ID As Integer, SP As Integer, NAR, PAR As Integer, C As Integer
         Var = Mid(Var, 2) 'removes @

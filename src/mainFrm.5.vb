@@ -111,20 +111,20 @@ Partial Public Class mainFrm
         Next i
         FileGet(1, ALARMS.gAlarmEnable)
         For i = 1 To 150
-            FileGet(1, CONTROLS.gControlArray(i).Ifa)
-            FileGet(1, CONTROLS.gControlArray(i).Thena)
-            FileGet(1, CONTROLS.gControlArray(i).Elsea)
-            FileGet(1, CONTROLS.gControlArray(i).ParsedIf)
-            FileGet(1, CONTROLS.gControlArray(i).ParsedThen)
-            FileGet(1, CONTROLS.gControlArray(i).ParsedElse)
-            FileGet(1, CONTROLS.gControlArray(i).FT)
-            FileGet(1, CONTROLS.gControlArray(i).FTEnable)
+            FileGet(1, RenraTec.CONTROLS.gControlArray(i).Ifa)
+            FileGet(1, RenraTec.CONTROLS.gControlArray(i).Thena)
+            FileGet(1, RenraTec.CONTROLS.gControlArray(i).Elsea)
+            FileGet(1, RenraTec.CONTROLS.gControlArray(i).ParsedIf)
+            FileGet(1, RenraTec.CONTROLS.gControlArray(i).ParsedThen)
+            FileGet(1, RenraTec.CONTROLS.gControlArray(i).ParsedElse)
+            FileGet(1, RenraTec.CONTROLS.gControlArray(i).FT)
+            FileGet(1, RenraTec.CONTROLS.gControlArray(i).FTEnable)
             ' Trimmed so that blank rules compare equal to "" in the count below.
-            CONTROLS.gControlArray(i).Ifa = Trim(CONTROLS.gControlArray(i).Ifa)
-            CONTROLS.gControlArray(i).Thena = Trim(CONTROLS.gControlArray(i).Thena)
-            CONTROLS.gControlArray(i).Elsea = Trim(CONTROLS.gControlArray(i).Elsea)
+            RenraTec.CONTROLS.gControlArray(i).Ifa = Trim(RenraTec.CONTROLS.gControlArray(i).Ifa)
+            RenraTec.CONTROLS.gControlArray(i).Thena = Trim(RenraTec.CONTROLS.gControlArray(i).Thena)
+            RenraTec.CONTROLS.gControlArray(i).Elsea = Trim(RenraTec.CONTROLS.gControlArray(i).Elsea)
         Next i
-        FileGet(1, CONTROLS.gEnableControl)
+        FileGet(1, RenraTec.CONTROLS.gEnableControl)
         FileGet(1, DASFUNCS.DAQTYPE)
         FileGet(1, MODBUS.gSerialPortNo)
         FileGet(1, MODBUS.lngBaudRate)
@@ -147,11 +147,11 @@ Partial Public Class mainFrm
         ' The count becomes the index of the first rule whose Then and Else are both blank, or 150
         ' if none is. With rules 1 to 3 filled and rule 4 blank, it is 4.
         For i = 1 To 150
-            If Trim(CONTROLS.gControlArray(i).Thena) = "" And Trim(CONTROLS.gControlArray(i).Elsea) = "" Then
-                CONTROLS.gNum_Controls = i
+            If Trim(RenraTec.CONTROLS.gControlArray(i).Thena) = "" And Trim(RenraTec.CONTROLS.gControlArray(i).Elsea) = "" Then
+                RenraTec.CONTROLS.gNum_Controls = i
                 Exit For
             End If
-            CONTROLS.gNum_Controls = i
+            RenraTec.CONTROLS.gNum_Controls = i
         Next i
         ' The daily file name is built before the log file is opened.
         If LOGFUNCS.gLogDaily Then
@@ -159,7 +159,7 @@ Partial Public Class mainFrm
             LOGFUNCS.MakeLogFileName()
         End If
         LOGFUNCS.gLogOldDate = DateValue(Now)
-        CONTROLS.gSU = 0
+        RenraTec.CONTROLS.gSU = 0
         If LOGFUNCS.gLogOn Then LOGFUNCS.OpenLogFile()
         LoadAFile103 = True
         Exit Function

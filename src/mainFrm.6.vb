@@ -132,25 +132,25 @@ Partial Public Class mainFrm
         FileGet(1, ALARMS.gAlarmEnable)
 
         For i = 1 To 150
-            FileGet(1, CONTROLS.gControlArray(i).Ifa)
-            FileGet(1, CONTROLS.gControlArray(i).Thena)
-            FileGet(1, CONTROLS.gControlArray(i).Elsea)
-            FileGet(1, CONTROLS.gControlArray(i).ParsedIf)
-            FileGet(1, CONTROLS.gControlArray(i).ParsedThen)
-            FileGet(1, CONTROLS.gControlArray(i).ParsedElse)
+            FileGet(1, RenraTec.CONTROLS.gControlArray(i).Ifa)
+            FileGet(1, RenraTec.CONTROLS.gControlArray(i).Thena)
+            FileGet(1, RenraTec.CONTROLS.gControlArray(i).Elsea)
+            FileGet(1, RenraTec.CONTROLS.gControlArray(i).ParsedIf)
+            FileGet(1, RenraTec.CONTROLS.gControlArray(i).ParsedThen)
+            FileGet(1, RenraTec.CONTROLS.gControlArray(i).ParsedElse)
 
             'not used after tha bug was fixed
-            FileGet(1, CONTROLS.gControlArray(i).FT)
-            FileGet(1, CONTROLS.gControlArray(i).FTEnable)
+            FileGet(1, RenraTec.CONTROLS.gControlArray(i).FT)
+            FileGet(1, RenraTec.CONTROLS.gControlArray(i).FTEnable)
 
             ' Stored rule text can carry padding. Trimming lets the empty checks below treat blank
             ' rules as empty.
-            CONTROLS.gControlArray(i).Ifa = Trim(CONTROLS.gControlArray(i).Ifa)
-            CONTROLS.gControlArray(i).Thena = Trim(CONTROLS.gControlArray(i).Thena)
-            CONTROLS.gControlArray(i).Elsea = Trim(CONTROLS.gControlArray(i).Elsea)
+            RenraTec.CONTROLS.gControlArray(i).Ifa = Trim(RenraTec.CONTROLS.gControlArray(i).Ifa)
+            RenraTec.CONTROLS.gControlArray(i).Thena = Trim(RenraTec.CONTROLS.gControlArray(i).Thena)
+            RenraTec.CONTROLS.gControlArray(i).Elsea = Trim(RenraTec.CONTROLS.gControlArray(i).Elsea)
 
         Next
-        FileGet(1, CONTROLS.gEnableControl)
+        FileGet(1, RenraTec.CONTROLS.gEnableControl)
 
         FileGet(1, DASFUNCS.DAQTYPE)
 
@@ -185,12 +185,12 @@ Partial Public Class mainFrm
         For i = 1 To 150
             ' The count ends at the first rule with no Then and no Else text, and includes that
             ' slot. If no such rule exists, the count is 150.
-            If CONTROLS.gControlArray(i).ThenA = "" And CONTROLS.gControlArray(i).ElseA = "" Then
-                CONTROLS.gNum_Controls = i
+            If RenraTec.CONTROLS.gControlArray(i).ThenA = "" And RenraTec.CONTROLS.gControlArray(i).ElseA = "" Then
+                RenraTec.CONTROLS.gNum_Controls = i
 
                 Exit For
             End If
-            CONTROLS.gNum_Controls = i
+            RenraTec.CONTROLS.gNum_Controls = i
         Next
 
 
@@ -201,7 +201,7 @@ Partial Public Class mainFrm
         ' Today's date is stored so the daily log changeover can detect a new day.
         LOGFUNCS.gLogOldDate = DateValue(Now)
 
-        CONTROLS.gSU = 0
+        RenraTec.CONTROLS.gSU = 0
 
         If LOGFUNCS.gLogOn Then LOGFUNCS.OpenLogFile()
         Return vbTrue

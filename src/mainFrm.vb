@@ -41,6 +41,10 @@ Partial Public Class mainFrm
     Private Const NUM_SCREENS_10 As Integer = 10
     Private Const NUM_ALARMS_20 As Integer = 20
     Private Const NUM_CONTROLS_30 As Integer = 30
+    Private Const NUM_ALARMS_50 As Integer = 50
+    Private Const NUM_FIELDS_34 As Integer = 34
+    Private Const NUM_FIELDS_10 As Integer = 10
+    Private Const NUM_TRENDS_4 As Integer = 4
 #End Region
 
     Public Sub New()

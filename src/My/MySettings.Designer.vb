@@ -43,3 +43,16 @@ Namespace My
         End Property
     End Class
 End Namespace
+
+Namespace My
+
+    <Global.Microsoft.VisualBasic.HideModuleNameAttribute()> _
+    Friend Module MySettingsProperty
+
+        Friend ReadOnly Property Settings() As Global.RenraTec.My.MySettings
+            Get
+                Return Global.RenraTec.My.MySettings.Default
+            End Get
+        End Property
+    End Module
+End Namespace
