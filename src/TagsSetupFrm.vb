@@ -385,7 +385,18 @@ NotFound:
                 SaveTag = 1
                 Exit Function
             End If
-            If TmpLong < 1 Or TmpLong > 65535 Then
+            If cboIOType.Text = "Input Register(Bit)" Then
+                ' Entered as word * 100 + bit, as for Holding Register(Bit).
+                IOType = 17
+                AnOrDig = 1
+                WordAddr = TmpLong \ 100
+                BitNo = TmpLong - (WordAddr * 100)
+                If WordAddr < 1 Or WordAddr > 65535 Or BitNo < 0 Or BitNo > 15 Then
+                    MsgBox("I/O Address must be xxxxxyy where xxxxx is between 1 and 65535 and bit yy between 0 and 15", , "ERROR")
+                    SaveTag = 1
+                    Exit Function
+                End If
+            ElseIf TmpLong < 1 Or TmpLong > 65535 Then
                 MsgBox("I/O Address must be between 1 and 65535", , "ERROR")
                 SaveTag = 1
                 Exit Function
@@ -500,6 +511,9 @@ NotFound:
                 If IOVRecord(APtr).EngValue1 <> CDbl(txtEngVal1.Text) Then retcode = -1
                 If IOVRecord(APtr).RawValue2 <> CDbl(txtRawVal2.Text) Then retcode = -1
                 If IOVRecord(APtr).EngValue2 <> CDbl(txtEngVal2.Text) Then retcode = -1
+                If IOVRecorda(APtr).ExtractBits <> chkExtractBits.Checked Then retcode = -1
+                If IOVRecorda(APtr).StartBit <> CShort(txtStartBit.Text) Then retcode = -1
+                If IOVRecorda(APtr).EndBit <> CShort(txtLastBit.Text) Then retcode = -1
             Else
                 If IOVRecord(APtr).RawValue1 <> 0 Then retcode = -1
                 If IOVRecord(APtr).DigValue1 <> txtEngVal1.Text Then retcode = -1
@@ -955,6 +969,8 @@ NotFound:
                 If ExtStr = "INPUTREG_REV_LONG" Then AnOrDig = 0 : IOType2 = 8 : IOName = "Input Register(Reverse Long)"
                 If ExtStr = "INPUTREG_FP" Then AnOrDig = 0 : IOType2 = 9 : IOName = "Input Register(Float Pt)"
                 If ExtStr = "INPUTREG_REV_FP" Then AnOrDig = 0 : IOType2 = 10 : IOName = "Input Register(Reverse Float Pt)"
+                If ExtStr = "HOLDREG_BIT" Then AnOrDig = 1 : IOType2 = 16 : IOName = "Holding Register(Bit)"
+                If ExtStr = "INPUTREG_BIT" Then AnOrDig = 1 : IOType2 = 17 : IOName = "Input Register(Bit)"
                 MTemp = MTemp2 + 1
             End If
             ' READ IN ADDRESS
@@ -1153,11 +1169,13 @@ NotFound:
             If IOVRecord(index).AnOrDig = 1 And IOVRecord(index).IOType = 13 Then TmpStr = TmpStr & ",DIGVAR"
             If IOVRecord(index).AnOrDig = 1 And IOVRecord(index).IOType = 11 Then TmpStr = TmpStr & ",COIL"
             If IOVRecord(index).AnOrDig = 1 And IOVRecord(index).IOType = 12 Then TmpStr = TmpStr & ",INPSTATUS"
+            If IOVRecord(index).AnOrDig = 1 And IOVRecord(index).IOType = 16 Then TmpStr = TmpStr & ",HOLDREG_BIT"
+            If IOVRecord(index).AnOrDig = 1 And IOVRecord(index).IOType = 17 Then TmpStr = TmpStr & ",INPUTREG_BIT"
 
             TmpStr = TmpStr & "," & IOVRecord(index).IONo
 
-            ' Only LOGDATA = -1 (True) is written as Y.
-            If IOVRecord(index).LOGDATA = -1 Then
+            ' Any non-zero LOGDATA is logged, and written as Y.
+            If IOVRecord(index).LOGDATA <> 0 Then
                 TmpStr = TmpStr & ",Y"
             Else
                 TmpStr = TmpStr & ",N"

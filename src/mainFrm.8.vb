@@ -396,10 +396,16 @@ Partial Public Class mainFrm
             If IOVRecord(i).AnOrDig = 1 And IOVRecord(i).IOType = 12 Then
                 mLine = mLine + ",INPSTATUS"
             End If
+            If IOVRecord(i).AnOrDig = 1 And IOVRecord(i).IOType = 16 Then
+                mLine = mLine + ",HOLDREG_BIT"
+            End If
+            If IOVRecord(i).AnOrDig = 1 And IOVRecord(i).IOType = 17 Then
+                mLine = mLine + ",INPUTREG_BIT"
+            End If
 
             mLine = mLine + "," + CStr(IOVRecord(i).IONo)
 
-            If IOVRecord(i).LOGDATA = True Then
+            If IOVRecord(i).LOGDATA <> 0 Then
                 mLine = mLine + ",Y"
             Else
                 mLine = mLine + ",N"
@@ -612,6 +618,16 @@ Partial Public Class mainFrm
                     mIOsubtype = 0
                     mIOVType = 10
                     mIOtypeStr = "Input Register(Reverse Float Pt)"
+                End If
+                If mStr = "HOLDREG_BIT" Then
+                    mIOsubtype = 1
+                    mIOVType = 16
+                    mIOtypeStr = "Holding Register(Bit)"
+                End If
+                If mStr = "INPUTREG_BIT" Then
+                    mIOsubtype = 1
+                    mIOVType = 17
+                    mIOtypeStr = "Input Register(Bit)"
                 End If
                 mFirstChar = mdbindex + 1
             End If

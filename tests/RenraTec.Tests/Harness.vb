@@ -44,16 +44,23 @@ Friend Module Harness
     End Function
 
     ''' <summary>
-    ''' Runs Job while a timer answers every message box it shows, waits for at least Expected
+    ''' Runs Job while a timer answers every message box it shows (and its input boxes with
+    ''' Inputs, in turn), waits for at least Expected
     ''' boxes (those raised later by the socket's events too), and returns their texts.
     ''' </summary>
-    Friend Function Answering(ByVal Job As Action, Optional ByVal Expected As Integer = 0, Optional ByVal Answer As DialogResult = DialogResult.OK, Optional ByVal OnTick As Action = Nothing) As List(Of String)
+    Friend Function Answering(ByVal Job As Action, Optional ByVal Expected As Integer = 0, Optional ByVal Answer As DialogResult = DialogResult.OK, Optional ByVal OnTick As Action = Nothing, Optional ByVal Inputs As String() = Nothing) As List(Of String)
         Dim Texts As New List(Of String)
         Dim Answered As New HashSet(Of Form)
+        Dim Typed As New Queue(Of String)(If(Inputs, {}))
         Using Closer As New Timer With {.Interval = 20}
             AddHandler Closer.Tick, Sub()
                                         If OnTick IsNot Nothing Then OnTick()
                                         For Each Box As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                            ' An InputBox is a plain form with a text box and OK.
+                                            If Box.GetType() Is GetType(Form) AndAlso Typed.Count > 0 AndAlso Answered.Add(Box) Then
+                                                Box.Controls.OfType(Of TextBox)().First().Text = Typed.Dequeue()
+                                                Box.Controls.OfType(Of Button)().First(Function(Ok) Ok.Text = "OK").PerformClick()
+                                            End If
                                             If Box.GetType().Name = "MessageBoxForm" AndAlso Answered.Add(Box) Then
                                                 Texts.Add(CStr(Box.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(Box)))
                                                 Box.DialogResult = Answer
@@ -68,12 +75,12 @@ Friend Module Harness
     End Function
 
     ''' <summary>
-    ''' Runs Job, answering its file dialog with FileName (Nothing cancels it) and its message boxes
-    ''' with OK; returns the boxes' texts.
+    ''' Runs Job, answering its file dialog with FileName (Nothing cancels it), its input boxes with
+    ''' Inputs and its message boxes with OK; returns the message boxes' texts.
     ''' </summary>
-    Friend Function ChoosingFile(ByVal Dialog As FileDialog, ByVal FileName As String, ByVal Job As Action) As List(Of String)
+    Friend Function ChoosingFile(ByVal Dialog As FileDialog, ByVal FileName As String, ByVal Job As Action, ParamArray Inputs() As String) As List(Of String)
         Dim Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
-        Return Answering(Job, OnTick:=Sub()
+        Return Answering(Job, Inputs:=Inputs, OnTick:=Sub()
                                           Dim Shown As Form = GetType(CommonDialog).GetField("form", Flags).GetValue(Dialog)
                                           If Shown Is Nothing OrElse Not Shown.Visible Then Exit Sub
                                           If FileName Is Nothing Then
