@@ -62,9 +62,9 @@ Public gbPolling As Boolean
                 ' Start is checked only while stopped and stop only while running, so the two
                 ' thresholds act as a hysteresis band.
                 If gStartLog = 0 Then
-                    ' True starts logging when the channel rises above gAnStartLogVal; otherwise
-                    ' it starts when the channel falls below it.
-                    If gAnStartLogStatus = True Then
+                    ' A non-zero status ("greater") starts logging when the channel rises above
+                    ' gAnStartLogVal; otherwise it starts when the channel falls below it.
+                    If gAnStartLogStatus <> 0 Then
                         If IOVRecord(gAnStartLogIP).Value <= gAnStartLogVal Then
                             Comp = False
                         Else : Comp = True
@@ -80,7 +80,7 @@ Public gbPolling As Boolean
                     End If
                 Else 'must check stop if started
                     If gStartLog = 1 Then
-                        If gAnStopLogStatus = True Then
+                        If gAnStopLogStatus <> 0 Then
                             If IOVRecord(gAnStartLogIP).Value <= gAnStopLogVal Then
                                 Comp = False
                             Else : Comp = True

@@ -150,34 +150,9 @@ Public Class LogConditionsFrm
 
         If gLogMode = 2 And ErrCount = 0 Then Exit Sub
 
-        ' Any runtime error from opening or closing the file lands at OpenErr, which reports it
-        ' and closes the dialog.
-        On Error GoTo OpenErr
-        If gLogOn = 0 Then
-            'Check if File can be accessed
-            If gLogFile = "" Then  'Error No Log File Name Has Been Entered
-                MsgBox("Error No Log File Name Has Been Entered")
-                lblLogStatus.ForeColor = Color.Red
-                lblLogStatus.Text = "Disabled"
-                cmdEnableLogging.Text = "Enable Logging"
-                gLogOn = 0
-
-            Else
-                OpenLogFile()
-
-            End If
-        Else
-            If gLogOn <> 0 Then
-                FileClose(2)
-            End If
-        End If
+        ' The log file is left as it is: the main window's Start/Stop Logging opens and closes it.
         Me.Close()
         gStartLog = 0
-        Exit Sub
-
-OpenErr:
-        MsgBox("ERROR Cannot Open Logging File")
-        Me.Close()
 
     End Sub
 
@@ -235,7 +210,7 @@ OpenErr:
 
         If gAnStartLogStatus = 0 Then rbStartLess.Checked = True Else rbStartGreater.Checked = True
 
-        If gAnStartLogIP > 0 And gAnStartLogIP < 9 Then txtTagStopVal.Text = Str(gAnStopLogVal) Else txtTagStopVal.Text = ""
+        If gAnStartLogIP > 0 And gAnStartLogIP <= 1024 Then txtTagStopVal.Text = Str(gAnStopLogVal) Else txtTagStopVal.Text = ""
 
         If gAnStopLogStatus = 0 Then rbStopLess.Checked = True Else rbStopGreater.Checked = True
 
@@ -257,8 +232,8 @@ OpenErr:
     End Sub
 
     ''' <summary>
-    ''' Only flips gLogOn between 0 and 255 and updates the labels. The file itself is opened or
-    ''' closed on exit.
+    ''' Only flips gLogOn between 0 and 255 and updates the labels. The designer hides this button;
+    ''' the main window's Start/Stop Logging opens and closes the file.
     ''' </summary>
     Private Sub cmdEnableLogging_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdEnableLogging.Click
         If gLogOn = 0 Then

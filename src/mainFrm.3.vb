@@ -403,12 +403,14 @@ HandleError:
                 gLogOn = 0
                 Exit Sub
             End If
+            ' Any nonzero gLogOn means logging; the stop branch tests only for nonzero.
+            gLogOn = 255
             Call OpenLogFile() ''** Opens the LogFile
+            ' OpenLogFile clears gLogOn when the file did not open, and logging stays stopped.
+            If gLogOn = 0 Then Exit Sub
             cmdLog.Text = "Stop Logging"
             LblLog.Text = "Running"
             LblLog.BackColor = System.Drawing.Color.Green
-            ' Any nonzero gLogOn means logging; the stop branch tests only for nonzero.
-            gLogOn = 255
 
             If gLogDaily <> 0 Then
                 '* Show Time in Seconds

@@ -12,6 +12,21 @@ Friend Module Harness
     Friend ReadOnly ExeFolder As String = Path.GetDirectoryName(Application.ExecutablePath)
 
     ''' <summary>
+    ''' Closes, after a few seconds, a message box that no test answers, so that a failing job
+    ''' ends in its assertions instead of waiting for a click.
+    ''' </summary>
+    Private WithEvents Fallback As New Timer With {.Interval = 3000}
+
+    Private Sub Fallback_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Fallback.Tick
+        For Each Box As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            If Box.Modal Then
+                Console.WriteLine("Unanswered: " & Box.Text & " " & String.Join(" ", Box.Controls.Cast(Of Control)().Select(Function(Part) Part.Text)))
+                Box.DialogResult = DialogResult.Cancel
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
     ''' Starts as the program does on a new machine: a new working folder, no directory.suf, no
     ''' open forms or link, and everything switched off.
     ''' </summary>
@@ -28,7 +43,19 @@ Friend Module Harness
         gAlarmEnable = 0
         gEnableControl = 0
         TCP_On = 0
+        RegTimer = 0
+        ' Closes, through the program's own sample-count stop, a log file left open by a test that
+        ' failed while logging.
+        If gLogOn <> 0 Then
+            gLogMode = 0
+            gLogSampleNo = 1
+            gLogSamples = 1
+            CheckLogStatus()
+        End If
+        gLogSampleNo = 0
+        gLogSamples = 0
         Array.Clear(ModbusRecord, 0, ModbusRecord.Length)
+        Fallback.Start()
         Directory.CreateDirectory(Folder)
         Directory.SetCurrentDirectory(Folder)
         File.Delete(Path.Combine(ExeFolder, "directory.suf"))
@@ -119,6 +146,16 @@ Friend Module Harness
         Main.Timer2.Enabled = False
         Return Main
     End Function
+
+    ''' <summary>
+    ''' Runs Timer2's work (trends, logging, controls, alarms) Seconds times, a new second each.
+    ''' </summary>
+    Friend Sub Seconds(ByVal Main As mainFrm, ByVal Count As Integer)
+        For Second As Integer = 1 To Count
+            gOldTime = -1
+            Invoke(Main, "Timer2_Tick")
+        Next
+    End Sub
 
     ''' <summary>
     ''' Setup > Communications > Comm Port: Modbus TCP to 127.0.0.1 and Port, then Exit.
