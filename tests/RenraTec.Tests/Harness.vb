@@ -12,14 +12,17 @@ Friend Module Harness
     Friend ReadOnly ExeFolder As String = Path.GetDirectoryName(Application.ExecutablePath)
 
     ''' <summary>
-    ''' Closes, after a few seconds, a message box that no test answers, so that a failing job
-    ''' ends in its assertions instead of waiting for a click.
+    ''' Closes a modal box that stays open for ten seconds with no test answering it, so that a
+    ''' failing job ends in its assertions instead of waiting for a click.
     ''' </summary>
-    Private WithEvents Fallback As New Timer With {.Interval = 3000}
+    Private WithEvents Fallback As New Timer With {.Interval = 1000}
+    Private ReadOnly Seen As New Dictionary(Of Form, Date)
 
     Private Sub Fallback_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Fallback.Tick
-        For Each Box As Form In Application.OpenForms.Cast(Of Form)().ToList()
-            If Box.Modal Then
+        For Each Box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(Open) Open.Modal).ToList()
+            If Not Seen.ContainsKey(Box) Then
+                Seen(Box) = Now
+            ElseIf Now - Seen(Box) > TimeSpan.FromSeconds(10) Then
                 Console.WriteLine("Unanswered: " & Box.Text & " " & String.Join(" ", Box.Controls.Cast(Of Control)().Select(Function(Part) Part.Text)))
                 Box.DialogResult = DialogResult.Cancel
             End If
