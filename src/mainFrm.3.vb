@@ -469,7 +469,7 @@ HandleError:
         Return Tmp
 HandleError:
         FileClose(1)
-        Return False
+        Return ""
     End Function
     Private Function WriteConfigFile(ByVal directory As String)
         Dim Tmp As String = Path.GetDirectoryName(Application.ExecutablePath) & "\directory.suf"
