@@ -345,7 +345,7 @@ returnit:
     End Sub
 
     'get and return value of variable
-    Function GetVarValue(ByVal Var As Object, ByVal ErrStatus As Integer)
+    Function GetVarValue(ByVal Var As Object, ByRef ErrStatus As Integer)
         ' Var carries a leading @, which is dropped before the lookup; an unknown tag yields 0.
         Dim ID As Integer, TagPart As String, Tnam As String
         ErrStatus = 0

@@ -66,7 +66,8 @@ Public Class ControlsFrm
         '   Test ThenString
         ' ****************************************************************
         '
-        ThenString = Trim$(UCase(txtThen.Text))
+        ' Lines may end in CR LF or, from Mono's text box, LF alone; both are split as CR LF.
+        ThenString = Trim$(UCase(Replace(Replace(txtThen.Text, vbCrLf, vbLf), vbLf, vbCrLf)))
         If ThenString <> "" Then
             ParsedThen = ""
             MessageText = vbCrLf
@@ -112,7 +113,7 @@ DotheThen:
         '   Test the Else String
         ' ****************************************************************
         '
-        ElseString = Trim$(UCase(txtElse.Text))
+        ElseString = Trim$(UCase(Replace(Replace(txtElse.Text, vbCrLf, vbLf), vbLf, vbCrLf)))
         If ElseString <> "" Then
             ParsedElse = ""
             MessageText = vbCrLf
