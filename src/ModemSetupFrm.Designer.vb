@@ -234,6 +234,8 @@ Partial Class ModemSetupFrm
     '
     'TimerDial
     '
+    Me.TimerDial.Enabled = True
+    Me.TimerDial.Interval = 1000
     '
     'ModemSetupFrm
     '

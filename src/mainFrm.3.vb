@@ -13,7 +13,7 @@ Partial Public Class mainFrm
     Private Sub mnuViewComms_Click(sender As Object, e As EventArgs) Handles mnuViewComms.Click
         CommsFrm.Show()
     End Sub
-    Private Sub mnuSetModem_Click(sender As Object, e As EventArgs)
+    Private Sub mnuSetModem_Click(sender As Object, e As EventArgs) Handles mnuSetModem.Click
         ModemSetupFrm.Show()
     End Sub
     Private Sub mnuSetCommPort_Click(sender As Object, e As EventArgs) Handles mnuSetCommPort.Click

@@ -20,6 +20,7 @@ Partial Class mainFrm
         Me.mnuSetup = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuSetComm = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuSetCommPort = New System.Windows.Forms.ToolStripMenuItem
+        Me.mnuSetModem = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuSetTags = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuSetPeriod = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuSetScreens = New System.Windows.Forms.ToolStripMenuItem
@@ -133,7 +134,7 @@ Partial Class mainFrm
         '
         'mnuSetComm
         '
-        Me.mnuSetComm.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuSetCommPort})
+        Me.mnuSetComm.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuSetCommPort, Me.mnuSetModem})
         Me.mnuSetComm.Name = "mnuSetComm"
         Me.mnuSetComm.Size = New System.Drawing.Size(170, 22)
         Me.mnuSetComm.Text = "&Communications"
@@ -143,6 +144,12 @@ Partial Class mainFrm
         Me.mnuSetCommPort.Name = "mnuSetCommPort"
         Me.mnuSetCommPort.Size = New System.Drawing.Size(137, 22)
         Me.mnuSetCommPort.Text = "Comm Port"
+        '
+        'mnuSetModem
+        '
+        Me.mnuSetModem.Name = "mnuSetModem"
+        Me.mnuSetModem.Size = New System.Drawing.Size(137, 22)
+        Me.mnuSetModem.Text = "Modem"
         '
         'mnuSetTags
         '

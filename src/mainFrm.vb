@@ -73,6 +73,7 @@ Partial Public Class mainFrm
     Friend WithEvents mnuExit As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuSetComm As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuSetCommPort As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSetModem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuSetTags As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuSetPeriod As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuSetScreens As System.Windows.Forms.ToolStripMenuItem
