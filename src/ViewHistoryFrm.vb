@@ -38,7 +38,7 @@ Public Class ViewHistoryFrm
     Dim bLoadNewFile As Boolean
     Dim myPane As ZedGraph.GraphPane
     Dim lblTemp As Label
-    Dim tagTitles(NUM_CURVE) As String
+    Dim tagTitles(MAX_HIST) As String
     Dim tagPos(NUM_CURVE) As Integer
     Private Sub cmdExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdExit.Click
         FileClose(4)
@@ -223,10 +223,12 @@ Public Class ViewHistoryFrm
                     XD(Index - 1) = DateTime.Parse(HistDate(Index)).ToOADate
                     ' The period text is converted to Double here.
                     XP(Index - 1) = HistPeriod(Index)
+                ElseIf HistPeriod(Index) <> "" Then
+                    ' A log without a TIME column plots against LOG PERIOD only.
+                    XP(Index - 1) = HistPeriod(Index)
                 Else
-                    ' A record with no time reuses the previous x values, so the cleared slots
-                    ' after the last record repeat the last point rather than jumping to an x of
-                    ' zero.
+                    ' A cleared slot after the last record reuses the previous x values, so it
+                    ' repeats the last point rather than jumping to an x of zero.
                     XT(Index - 1) = XT(Index - 2)
                     XD(Index - 1) = XD(Index - 2)
                     XP(Index - 1) = XP(Index - 2)
@@ -381,7 +383,9 @@ Public Class ViewHistoryFrm
                     Hist(Col, Index) = 0
                 End If
             Next Col
-            HistTime(Index) = ExtractHistRecord(HistTimePtr, buffer)
+            If HistTimePtr > 0 Then
+                HistTime(Index) = ExtractHistRecord(HistTimePtr, buffer)
+            End If
             If HistDatePtr > -1 Then
                 HistDate(Index) = ExtractHistRecord(HistDatePtr, buffer)
             End If
@@ -397,9 +401,9 @@ Public Class ViewHistoryFrm
             Exit Sub
         End If
 
-        ' When the read stops below NUM_HIST, the remaining slots are zeroed and their time, date
+        ' When the read stops before NUM_HIST records, the remaining slots are zeroed and their time, date
         ' and period cleared, which marks them as padding for DisplayGraph.
-        If Index < NUM_HIST Then
+        If Index <= NUM_HIST Then
             For Index = Index To NUM_HIST
                 For Col = 1 To NUM_CURVE
                     Hist(Col, Index) = 0
@@ -538,7 +542,9 @@ FileEOF:
                     Hist(Col, Index) = 0
                 End If
             Next Col
-            HistTime(Index) = ExtractHistRecord(HistTimePtr, buffer)
+            If HistTimePtr > 0 Then
+                HistTime(Index) = ExtractHistRecord(HistTimePtr, buffer)
+            End If
             If HistDatePtr > -1 Then
                 HistDate(Index) = ExtractHistRecord(HistDatePtr, buffer)
             End If
@@ -551,7 +557,7 @@ FileEOF:
             MsgBox("No More Points To Plot")
         End If
 
-        If Index < NUM_HIST Then
+        If Index <= NUM_HIST Then
             For Index2 = Index To NUM_HIST
                 For Col = 1 To NUM_CURVE
                     Hist(Col, Index2) = 0

@@ -132,7 +132,7 @@ Public Class ViewTrendsFrm
         For ptr1 = 1 To TrendSheetNo
             If ptr2 < NumPoints Then ptr2 += 10000
             ptr2 -= NumPoints
-            If ptr2 = 0 Then ptr2 = NumPoints
+            If ptr2 = 0 Then ptr2 = 10000
         Next ptr1
         StartPtr = ptr2
 

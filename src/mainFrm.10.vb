@@ -336,6 +336,7 @@ Partial Public Class mainFrm
 
 
                     Next
+                    AIsTime(DASFUNCS.EndPos) = Now
 
                 End If
 

@@ -64,6 +64,8 @@ Public Class ControlTests
         Dim Main As mainFrm = StartMain()
         Dim View As MinMaxFrm = My.Forms.MinMaxFrm
         View.Show()
+        IOVRecord(1).Value = 0
+        View.cmdReset.PerformClick()
         For Each Value As Single In {5, 9, 2}
             IOVRecord(1).Value = Value
             Seconds(Main, 1)

@@ -1,0 +1,174 @@
+Public Class TrendHistoryTests
+
+    <Fact>
+    Public Sub TrendSetupKeepsLabelsAndPensAndRefusesUnknownTags()
+        StartMain()
+        Dim Setup As TrendsSetupFrm = My.Forms.TrendsSetupFrm
+        Setup.Show()
+        Setup.txtTrendLabel.Text = "TANKS"
+        Setup.cboTagPen1.Text = "unused1"
+        Setup.cboTagPen2.Text = "UNUSED5"
+        Setup.cmdNext.PerformClick()
+        Assert.Equal("2", Setup.txtTrendNum.Text)
+        Setup.cmdPrevious.PerformClick()
+        Assert.Equal({"TANKS", "UNUSED1", "UNUSED5"}, {Setup.txtTrendLabel.Text, Setup.cboTagPen1.Text, Setup.cboTagPen2.Text})
+        Assert.Equal({1S, 5S}, {gTrendInfo(1, 1), gTrendInfo(1, 2)})
+        Setup.cboGoTo.SelectedIndex = 2
+        Assert.Equal("3", Setup.txtTrendNum.Text)
+
+        Setup.cboTagPen1.Text = "NOPE"
+        Assert.Equal({"Tag Name NOPE not Found"}, Answering(Sub() Setup.cmdExit.PerformClick()))
+        Assert.False(Setup.IsDisposed)
+    End Sub
+
+    Private Shared Function Curve(ByVal View As ViewTrendsFrm, ByVal Pen As Integer) As ZedGraph.IPointList
+        Return View.ZGraph1.GraphPane.CurveList(Pen - 1).Points
+    End Function
+
+    <Fact>
+    Public Sub ViewTrendsFollowsTheValuesWithTheirTimesAndScales()
+        Dim Main As mainFrm = StartMain()
+        gTrendInfo(1, 1) = 1
+        gTrendInfo(1, 2) = 2
+        For Second As Integer = 1 To 3
+            IOVRecord(1).Value = Second
+            IOVRecord(2).Value = 10 * Second
+            Seconds(Main, 1)
+        Next
+        Dim View As ViewTrendsFrm = My.Forms.ViewTrendsFrm
+        View.Show()
+        View.TimerTrend.Enabled = False
+        Dim Last As Integer = Curve(View, 1).Count - 1
+        Assert.Equal({3.0, 30.0}, {Curve(View, 1)(Last).Y, Curve(View, 2)(Last).Y})
+        Assert.InRange(Date.FromOADate(Curve(View, 1)(Last).X), Now.AddSeconds(-5), Now)
+
+        IOVRecord(1).Value = 4
+        Seconds(Main, 1)
+        Invoke(View, "TimerTrend_Tick")
+        Assert.Equal(4.0, Curve(View, 1)(Curve(View, 1).Count - 1).Y)
+
+        ' Percentages of the engineering range 0-10; a fixed scale; a scale that is not a number.
+        View.rbPercentage.Checked = True
+        Assert.Equal(40.0, Curve(View, 1)(Curve(View, 1).Count - 1).Y, 3)
+        View.txtScaleMin.Text = "0"
+        View.txtScaleMax.Text = "20"
+        View.rbFixedScale.Checked = True
+        Invoke(View, "TimerTrend_Tick")
+        Assert.Equal(20.0, View.ZGraph1.GraphPane.YAxis.Scale.Max)
+        View.txtScaleMax.Text = "high"
+        Invoke(View, "TimerTrend_Tick")
+        Assert.Equal(20.0, View.ZGraph1.GraphPane.YAxis.Scale.Max)
+
+        View.cmdNext.PerformClick()
+        Assert.Equal("Trend Number: 2", View.ZGraph1.GraphPane.Title.Text)
+        View.cmdPrevious.PerformClick()
+        Assert.Equal("Trend Number: 1", View.ZGraph1.GraphPane.Title.Text)
+    End Sub
+
+    <Fact>
+    Public Sub TheTrendWindowWrapsAtTheRingsEnd()
+        StartMain()
+        gTrendInfo(1, 1) = 1
+        For Slot As Integer = 1 To NUM_TREND_PTS
+            AIs(1, Slot) = Slot
+        Next
+        EndPos = 199
+        Dim View As ViewTrendsFrm = My.Forms.ViewTrendsFrm
+        View.Show()
+        Assert.Equal({10000.0, 1.0, 199.0}, {Curve(View, 1)(0).Y, Curve(View, 1)(1).Y, Curve(View, 1)(199).Y})
+    End Sub
+
+    <Fact>
+    Public Sub TrendsFollowingTheLogPeriodGetTheirTimes()
+        Dim Main As mainFrm = StartMain()
+        Dim Periods As PeriodSetupFrm = My.Forms.PeriodSetupFrm
+        Periods.Show()
+        Periods.txtLogPeriod.Text = "2"
+        Periods.rbLogPeriod.Checked = True
+        Periods.cmdExit.PerformClick()
+        For Slot As Integer = 1 To NUM_TREND_PTS
+            AIsTime(Slot) = #1/1/2000#
+        Next
+        Seconds(Main, 4)
+        Assert.InRange(AIsTime(EndPos), Now.AddSeconds(-5), Now)
+    End Sub
+
+    ''' <summary>
+    ''' Logs Count rows, one a second, of tags 1 to Tags (tag 1 holding the row number) through the
+    ''' program's own logging; with or without the Time and Date stamps.
+    ''' </summary>
+    Private Shared Function WriteLog(ByVal Main As mainFrm, ByVal FileName As String, ByVal Stamps As Boolean, ByVal Tags As Integer, ByVal Count As Integer) As String
+        gLogFile = Path.GetFullPath(FileName)
+        gLogDaily = 0
+        gNewLogFile = -1
+        gLogTime = If(Stamps, 1, 0)
+        gLogDate = gLogTime
+        IOPeriod = 1
+        LogPeriod = 1
+        For Tag As Integer = 1 To Tags
+            IOVRecord(Tag).LOGDATA = 1
+            IOVRecord(Tag).Value = Tag
+        Next
+        Main.cmdLog.PerformClick()
+        For Row As Integer = 1 To Count
+            IOVRecord(1).Value = Row
+            Seconds(Main, 1)
+        Next
+        Main.cmdLog.PerformClick()
+        Return gLogFile
+    End Function
+
+    Private Shared Function OpenHistory(ByVal Log As String) As ViewHistoryFrm
+        Dim History As ViewHistoryFrm = My.Forms.ViewHistoryFrm
+        History.Show()
+        ChoosingFile(History.OpenFD, Log, Sub() History.cmdSelectFile.PerformClick())
+        Return History
+    End Function
+
+    Private Shared Function Plotted(ByVal History As ViewHistoryFrm, ByVal Curve As Integer) As ZedGraph.IPointList
+        Return History.ZGraph1.GraphPane.CurveList(Curve).Points
+    End Function
+
+    <Fact>
+    Public Sub HistoryPlotsALogAgainstPeriodOrTimeAndPagesThroughIt()
+        Dim Main As mainFrm = StartMain()
+        Dim Log As String = WriteLog(Main, "history.csv", True, 9, 399)
+        Dim History As ViewHistoryFrm = OpenHistory(Log)
+        Assert.Equal(10, History.lstbxVariables.Items.Count)
+        History.lstbxVariables.SetSelected(1, True)
+        History.lstbxVariables.SetSelected(9, True)
+        Assert.Equal({"ANALOG VARIABLE 1", "ANALOG VARIABLE 9"}, History.ZGraph1.GraphPane.CurveList.Select(Function(Line) Line.Label.Text).ToArray())
+        Assert.Equal({1.0, 1.0, 200.0}, {Plotted(History, 0)(0).X, Plotted(History, 0)(0).Y, Plotted(History, 0)(199).Y})
+        Assert.Equal(9.0, Plotted(History, 1)(0).Y)
+        History.rbTime.Checked = True
+        Assert.InRange(Date.FromOADate(Plotted(History, 0)(0).X), Now.AddMinutes(-5), Now)
+
+        ' The second page holds 199 rows; its last slot is padding, not a stale point.
+        History.cmdForward.PerformClick()
+        Assert.Equal({201.0, 399.0, 0.0}, {Plotted(History, 0)(0).Y, Plotted(History, 0)(198).Y, Plotted(History, 0)(199).Y})
+        Assert.Equal({"No More Points To Plot"}, Answering(Sub() History.cmdForward.PerformClick()))
+        History.cmdBackward.PerformClick()
+        Assert.Equal(200.0, Plotted(History, 0)(199).Y)
+    End Sub
+
+    <Fact>
+    Public Sub HistoryPlotsALogWithoutTimeStampsAgainstLogPeriod()
+        Dim Main As mainFrm = StartMain()
+        Dim History As ViewHistoryFrm = OpenHistory(WriteLog(Main, "plain.csv", False, 1, 5))
+        History.lstbxVariables.SetSelected(1, True)
+        Assert.Equal({1.0, 5.0}, {Plotted(History, 0)(0).X, Plotted(History, 0)(4).X})
+        Assert.Equal(5.0, Plotted(History, 0)(4).Y)
+    End Sub
+
+    <Fact>
+    Public Sub HistoryRefusesTheLogBeingWritten()
+        Dim Main As mainFrm = StartMain()
+        Dim Log As String = WriteLog(Main, "running.csv", True, 1, 1)
+        Main.cmdLog.PerformClick()
+        Dim History As ViewHistoryFrm = My.Forms.ViewHistoryFrm
+        History.Show()
+        Assert.Equal({"Cannot View Current Logging File " & Log}, ChoosingFile(History.OpenFD, Log, Sub() History.cmdSelectFile.PerformClick()))
+        Main.cmdLog.PerformClick()
+    End Sub
+
+End Class
