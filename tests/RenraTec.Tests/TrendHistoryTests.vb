@@ -97,7 +97,7 @@ Public Class TrendHistoryTests
     ''' Logs Count rows, one a second, of tags 1 to Tags (tag 1 holding the row number) through the
     ''' program's own logging; with or without the Time and Date stamps.
     ''' </summary>
-    Private Shared Function WriteLog(ByVal Main As mainFrm, ByVal FileName As String, ByVal Stamps As Boolean, ByVal Tags As Integer, ByVal Count As Integer) As String
+    Friend Shared Function WriteLog(ByVal Main As mainFrm, ByVal FileName As String, ByVal Stamps As Boolean, ByVal Tags As Integer, ByVal Count As Integer) As String
         gLogFile = Path.GetFullPath(FileName)
         gLogDaily = 0
         gNewLogFile = -1
@@ -118,7 +118,7 @@ Public Class TrendHistoryTests
         Return gLogFile
     End Function
 
-    Private Shared Function OpenHistory(ByVal Log As String) As ViewHistoryFrm
+    Friend Shared Function OpenHistory(ByVal Log As String) As ViewHistoryFrm
         Dim History As ViewHistoryFrm = My.Forms.ViewHistoryFrm
         History.Show()
         ChoosingFile(History.OpenFD, Log, Sub() History.cmdSelectFile.PerformClick())
