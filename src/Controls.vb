@@ -346,7 +346,8 @@ returnit:
 
     'get and return value of variable
     Function GetVarValue(ByVal Var As Object, ByRef ErrStatus As Integer)
-        ' Var carries a leading @, which is dropped before the lookup; an unknown tag yields 0.
+        ' Var carries a leading @, which is dropped before the lookup; an unknown tag yields 0 and
+        ' hands ErrStatus -1 back to the caller.
         Dim ID As Integer, TagPart As String, Tnam As String
         ErrStatus = 0
         TagPart = Mid(Var, 1)
