@@ -3,7 +3,6 @@ Public Class FrmRegister
     Private Sub FrmRegister_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The serial code is built the same way CheckReg builds it.
         txtSerialNo.Text = Mid(GetDriveSerialNumberStr("C:") & "5F2737AD", 1, 8)
-        txtRegNo.Text = ""
     End Sub
 
     Private Sub cmdRegister_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdRegister.Click
