@@ -49,10 +49,10 @@ Public Class socketClient
         Try
             Closing.Close()
         Catch ex As Exception
-            RaiseOnCaller(Sub() RaiseEvent DisconnectError(ex.Message))
+            RaiseEvent DisconnectError(ex.Message)
             Exit Sub
         End Try
-        RaiseOnCaller(Sub() RaiseEvent Disconnected())
+        RaiseEvent Disconnected()
     End Sub
 
     Public Sub Send(ByVal data As String)

@@ -147,7 +147,8 @@ Public Class ViewHistoryFrm
 
         AllTagsFound = True
         For k = 1 To NUM_CURVE
-            tag = tagTitles(k - 1)
+            ' tagPos(k - 1) holds the list position plus one of the k-th curve's tag, 0 for none.
+            tag = If(tagPos(k - 1) <> 0, tagTitles(tagPos(k - 1) - 1), "")
             If tag <> "" Then
                 Tagfound = False
                 For j = 1 To i
@@ -169,7 +170,7 @@ Public Class ViewHistoryFrm
 
         If AllTagsFound = True Then
             For k = 1 To NUM_CURVE
-                tag = tagTitles(k - 1)
+                tag = If(tagPos(k - 1) <> 0, tagTitles(tagPos(k - 1) - 1), "")
                 If tag <> "" Then
                     For j = 0 To lstbxVariables.Items.Count - 1
                         If CStr(lstbxVariables.Items(j)) = tag Then
@@ -183,10 +184,11 @@ Public Class ViewHistoryFrm
                 End If
             Next
         Else
-            ' With HistPtr cleared, GetNextHist stores 0 for every curve instead of reading
-            ' columns.
+            ' With HistPtr and tagPos cleared, GetNextHist stores 0 for every curve instead of
+            ' reading columns, and DisplayGraph draws no curve.
             For k = 1 To NUM_CURVE
                 HistPtr(k) = 0
+                tagPos(k - 1) = 0
             Next
         End If
 
@@ -219,8 +221,9 @@ Public Class ViewHistoryFrm
 
                 'test for missing or bad time records
                 If HistTime(Index) <> "" Then
-                    XT(Index - 1) = DateTime.Parse(HistDate(Index) & " " & HistTime(Index)).ToOADate
-                    XD(Index - 1) = DateTime.Parse(HistDate(Index)).ToOADate
+                    ' A log without a DATE column plots against the time alone, on today's date.
+                    XT(Index - 1) = DateTime.Parse(If(HistDatePtr > -1, HistDate(Index) & " ", "") & HistTime(Index)).ToOADate
+                    If HistDatePtr > -1 Then XD(Index - 1) = DateTime.Parse(HistDate(Index)).ToOADate
                     ' The period text is converted to Double here.
                     XP(Index - 1) = HistPeriod(Index)
                 ElseIf HistPeriod(Index) <> "" Then

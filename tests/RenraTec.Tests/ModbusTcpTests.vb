@@ -78,6 +78,21 @@ Public Class ModbusTcpTests
     End Sub
 
     <Fact>
+    Public Sub FileExitWithTheLinkOpenReportsDisconnectedWhileTheWindowCloses()
+        Dim Main As mainFrm = StartMain()
+        Using Stub As New Device()
+            OpenLink(Stub.Port)
+            Dim MainOpenAtTheMessage As Boolean
+            Dim Messages As List(Of String) = Answering(Sub() Main.mnuExit.PerformClick(), 1, OnTick:=Sub()
+                                                                                                 If Application.OpenForms.Cast(Of Form)().Any(Function(Box) Box.GetType().Name = "MessageBoxForm") Then MainOpenAtTheMessage = Not Main.IsDisposed
+                                                                                             End Sub)
+            Assert.Equal({"Disconnected!"}, Messages)
+            Assert.True(MainOpenAtTheMessage)
+            Assert.True(Main.IsDisposed)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub APortWithNothingListeningGivesTheConnectionErrorAndTheProgramGoesOn()
         Dim Main As mainFrm = StartMain()
         Dim Port As Integer

@@ -95,14 +95,14 @@ Public Class TrendHistoryTests
 
     ''' <summary>
     ''' Logs Count rows, one a second, of tags 1 to Tags (tag 1 holding the row number) through the
-    ''' program's own logging; with or without the Time and Date stamps.
+    ''' program's own logging; with or without the Time and Date stamps, or with the time alone.
     ''' </summary>
-    Friend Shared Function WriteLog(ByVal Main As mainFrm, ByVal FileName As String, ByVal Stamps As Boolean, ByVal Tags As Integer, ByVal Count As Integer) As String
+    Friend Shared Function WriteLog(ByVal Main As mainFrm, ByVal FileName As String, ByVal Stamps As Boolean, ByVal Tags As Integer, ByVal Count As Integer, Optional ByVal DateStamp As Boolean = True) As String
         gLogFile = Path.GetFullPath(FileName)
         gLogDaily = 0
         gNewLogFile = -1
         gLogTime = If(Stamps, 1, 0)
-        gLogDate = gLogTime
+        gLogDate = If(Stamps AndAlso DateStamp, 1, 0)
         IOPeriod = 1
         LogPeriod = 1
         For Tag As Integer = 1 To Tags
@@ -158,6 +158,38 @@ Public Class TrendHistoryTests
         History.lstbxVariables.SetSelected(1, True)
         Assert.Equal({1.0, 5.0}, {Plotted(History, 0)(0).X, Plotted(History, 0)(4).X})
         Assert.Equal(5.0, Plotted(History, 0)(4).Y)
+    End Sub
+
+    <Fact>
+    Public Sub HistoryPlotsALogWithTheTimeButNoDateAgainstTheTimeAlone()
+        Dim Main As mainFrm = StartMain()
+        Dim Log As String = WriteLog(Main, "timed.csv", True, 1, 5, DateStamp:=False)
+        Dim FirstTime As String = File.ReadAllLines(Log)(1).Split(","c)(1)
+        Dim History As ViewHistoryFrm = OpenHistory(Log)
+        History.lstbxVariables.SetSelected(1, True)
+        Assert.Equal(5.0, Plotted(History, 0)(4).Y)
+        History.rbTime.Checked = True
+        Assert.Equal(DateTime.Parse(FirstTime).ToOADate(), Plotted(History, 0)(0).X, 6)
+    End Sub
+
+    <Fact>
+    Public Sub ASecondLogKeepsTheSelectedTagsWhenItHasThemAndDropsThemWhenNot()
+        Dim Main As mainFrm = StartMain()
+        Dim First As String = WriteLog(Main, "first.csv", True, 3, 2)
+        Dim Second As String = WriteLog(Main, "second.csv", True, 3, 5)
+        IOVRecord(3).LOGDATA = 0
+        Dim Other As String = WriteLog(Main, "other.csv", True, 2, 1)
+        Dim History As ViewHistoryFrm = OpenHistory(First)
+        History.lstbxVariables.SetSelected(1, True)
+        History.lstbxVariables.SetSelected(3, True)
+
+        ChoosingFile(History.OpenFD, Second, Sub() History.cmdSelectFile.PerformClick())
+        Assert.Equal({1, 3}, History.lstbxVariables.SelectedIndices.Cast(Of Integer)().ToArray())
+        Assert.Equal({"ANALOG VARIABLE 1", "ANALOG VARIABLE 3"}, History.ZGraph1.GraphPane.CurveList.Select(Function(Line) Line.Label.Text).ToArray())
+        Assert.Equal({5.0, 3.0}, {Plotted(History, 0)(4).Y, Plotted(History, 1)(4).Y})
+
+        ChoosingFile(History.OpenFD, Other, Sub() History.cmdSelectFile.PerformClick())
+        Assert.Empty(History.ZGraph1.GraphPane.CurveList)
     End Sub
 
     <Fact>
