@@ -35,7 +35,7 @@ Module ALARMS
     Public Sub ClearAlarms()
         Dim i As Integer
 
-        ' Status is not reset here, so each alarm keeps its last status.
+        ' Status goes back to no alarm too, so a cleared slot does not show as raised.
         For i = 1 To NUM_ALARMS
             gAlarms(i).Tag = ""
             gAlarms(i).TagNumber = 0
@@ -45,6 +45,7 @@ Module ALARMS
             gAlarms(i).LoAlmMsg = ""
             gAlarms(i).NormMsg = ""
             gAlarms(i).Msg = ""
+            gAlarms(i).Status = NOALARM
         Next i
 
         For i = 1 To NUM_ALARM_MSG

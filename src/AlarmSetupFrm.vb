@@ -83,8 +83,8 @@ Public Class AlarmSetupFrm
                 TestError = 1
             End If
         End If
-        ' An empty tag clears the slot instead of saving it.
-        If cboTagName.Text = "" Then
+        ' An empty tag, or one of spaces only, clears the slot instead of saving it.
+        If TagName = "" Then
             gAlarms(AlarmNo).Tag = ""
             gAlarms(AlarmNo).TagNumber = 0
             gAlarms(AlarmNo).HiVal = 0

@@ -71,9 +71,8 @@ Public Class CommPortSetup
         End If
 
 
-        ' A blank or non-numeric entry makes CShort throw here, after the connection has been
-        ' opened, and the form stays open.
-        gSizeOfPacket = CShort(txtMaxPollRegs.Text)
+        ' As for the timeout, text that is not numeric keeps the previous packet size.
+        If IsNumeric(txtMaxPollRegs.Text) Then gSizeOfPacket = CShort(txtMaxPollRegs.Text)
 
         Me.Close()
     End Sub

@@ -268,6 +268,8 @@ Module CONTROLS
             Next I
         End If
         DecodeIfStatement = 1
+        ' An unmatched bracket is a syntax error.
+        If Bracketcount = -1 Then DecodeIfStatement = -1
 returnit:
     End Function
     '
@@ -693,7 +695,8 @@ returnit:
         'leave if no statement
         If sStr = "" Then DecodeThenStatement = 0 : Exit Function
         'process variable name
-        VBeg = InStr(1, sStr, "=", CompareMethod.Text)
+        ' The "=" is found in the trimmed statement, where the split below is made.
+        VBeg = InStr(1, Trim(sStr), "=", CompareMethod.Text)
         ' The target is everything before the first "=" and must be a known tag; the remainder is
         ' the expression.
         If VBeg > 1 Then
@@ -811,7 +814,8 @@ returnit:
                         X = -1
                     End If
                 Else
-                    If PSD(J - 1) = 3 And PSD(J + 1) = 1 Then
+                    ' After a closing bracket the minus is a subtraction, not a sign.
+                    If PSD(J - 1) = 3 And pStr(J - 1) <> ")" And PSD(J + 1) = 1 Then
                         pStr(J) = pStr(J) & pStr(J + 1)
                         PSD(J) = 1
                         X = -1

@@ -57,8 +57,9 @@ Module DAQTEST
                 If IODb(Mid).TagName = TagName Then
                     bFound = True
                 Else
+                    ' Empty names sort first, so every named entry lies above an empty one.
                     If (IODb(Mid).TagName) = "" Then
-                        Mid = Mid - (Hi \ 2)
+                        Mid = Mid + (Hi \ 2)
                     Else
                         ' StrComp with compare mode 1 is case-insensitive and returns -1, 0 or 1,
                         ' so Mid moves down when TagName sorts before the entry and up when it

@@ -96,9 +96,9 @@ Public Class LogFileSetupFrm
             LOGFUNCS.gLogDir = ""
         End If
 
-        ' Only single-file mode (0) keeps the chosen name as it is. Other modes rebuild the name
-        ' through MakeLogFileName with today's date.
-        If LOGFUNCS.gLogDaily = 0 Then
+        ' Only the single-file option selected on the form keeps the chosen name as it is. Other
+        ' modes rebuild the name through MakeLogFileName with today's date.
+        If rbSingleFile.Checked Then
             lblFileName.Text = LOGFUNCS.gLogFile
         Else
             LOGFUNCS.LogD = DateValue(Now)

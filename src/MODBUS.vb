@@ -499,7 +499,8 @@ Module MODBUS
         Dim Bufff() As Byte
         Dim RxData As Object
         Dim ch As String
-        Dim sTime As New Stopwatch
+        ' Kept between calls, so a later stage measures from the stage 0 call.
+        Static sTime As New Stopwatch
         Dim TimeTaken As TimeSpan
         Dim Loopcount As Integer
 
@@ -509,7 +510,7 @@ Module MODBUS
         ' and x (expected frame length). Stage 0 resets that state and discards whatever input is
         ' already waiting. In ASCII mode v = -1 means a ':' has not been seen yet.
         If Stage = 0 Then 'Initialisation
-            sTime.Start()
+            sTime.Restart()
             If gModbusType = 0 Then
                 v = 0
             Else
@@ -522,7 +523,6 @@ Module MODBUS
                 Loopcount = Len(ch)
             Loop While (Loopcount > 0)
         End If
-        sTime.Stop()
         TimeTaken = sTime.Elapsed 'Takes the time elapsed
         ' gTimeOut is compared in seconds. The result goes to ReadComPort_Modbus: -1 on timeout, 1
         ' when a frame passed its checksum, otherwise 0.
@@ -535,11 +535,10 @@ Module MODBUS
             Iter = 0
             Do
                 Loopcount = 0
-                If mainFrm.CommPort.ReadBufferSize <> 0 Then
-                    Loopcount = mainFrm.CommPort.ReadBufferSize
-                    RxData = mainFrm.CommPort.ReadExisting()
-                    Bufff = RxData
-                    j = Bufff(0)
+                If mainFrm.CommPort.BytesToRead <> 0 Then
+                    ' One byte a pass, while bytes are waiting.
+                    Loopcount = mainFrm.CommPort.BytesToRead
+                    j = mainFrm.CommPort.ReadByte()
                     Iter = -1
                     If v = 0 Then
                         y = 0
@@ -614,25 +613,21 @@ Module MODBUS
             Iter = 0
             Do
                 Loopcount = 0
-                If (v = -1) And mainFrm.CommPort.ReadBufferSize <> 0 Then
-                    Loopcount = mainFrm.CommPort.ReadBufferSize
-                    RxData = mainFrm.CommPort.ReadExisting()
-                    Bufff = RxData
-                    j = Bufff(0)
+                If (v = -1) And mainFrm.CommPort.BytesToRead <> 0 Then
+                    Loopcount = mainFrm.CommPort.BytesToRead
+                    j = mainFrm.CommPort.ReadByte()
                     If (j = &H3A) Then
                         v = 0  'check for ':'
                         iChNum = 0 'Initialize ASCII Characters Checked
                         ill = 0 'Initialize Counter of Check
                     End If
                 End If
-                If (v >= 0) And mainFrm.CommPort.ReadBufferSize <> 0 Then
+                If (v >= 0) And mainFrm.CommPort.BytesToRead <> 0 Then
                     If (ill >= 23) Then
-                        Loopcount = mainFrm.CommPort.ReadBufferSize
+                        Loopcount = mainFrm.CommPort.BytesToRead
                     End If
                     ill = ill + 1
-                    RxData = mainFrm.CommPort.ReadExisting()
-                    Bufff = RxData
-                    iCh(iChNum) = Bufff(0)
+                    iCh(iChNum) = mainFrm.CommPort.ReadByte()
                     iChNum = iChNum + 1
                     If (iChNum = 2) Then 'Dont come here for ':' or CrLf, only Characters after ':' are stored to iCh(0), iCh(1)
                         On Error Resume Next
@@ -702,8 +697,12 @@ Module MODBUS
                             v = 0
                             Iter = 0
                         End If
+                        ' A rejected pair or a finished frame waits for the next ':', so line ends
+                        ' and the next marker are not decoded as data.
                         If Iter = -1 Then
                             v = v + 1
+                        Else
+                            v = -1
                         End If
                         iChNum = 0
                     End If

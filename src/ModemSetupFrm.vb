@@ -20,6 +20,10 @@ Public Class ModemSetupFrm
             MsgBox("Polling must be switched off before DialUp")
             Exit Sub
         End If
+        ' Dials with the strings on screen, saved or not.
+        sInit = txtInitString.Text
+        sDialup = txtDialString.Text
+        sPhone(ModemPtr) = txtPhone.Text
         DialStep = 1
     End Sub
 
@@ -29,6 +33,7 @@ Public Class ModemSetupFrm
             Exit Sub
         End If
         'DialStep = 10 to start the Hangup Process
+        sHangup = txtHangupString.Text
         DialStep = 10
     End Sub
 
@@ -171,7 +176,7 @@ Errorreading:
             Counter = Counter + 1
 
             While mainFrm.CommPort.Bytestoread > 0
-                Received = mainFrm.CommPort.readbyte()
+                Received = Chr(mainFrm.CommPort.readbyte())
                 temp = temp & Received
                 lblStatus.Text = temp
             End While
@@ -192,10 +197,11 @@ Errorreading:
             Counter = Counter + 1
             Dim tempb As Boolean
             tempb = mainFrm.CommPort.CDHolding
+            ' Carrier ends the step; without it, the 90th tick reports the failure.
             If tempb Then
                 lblStatus.Text = "Connection Made"
-            End If
-            If Counter = 90 Then
+                DialStep = 0
+            ElseIf Counter = 90 Then
                 DialStep = 0
                 lblStatus.Text = "Connection Failed"
             End If
@@ -213,8 +219,8 @@ Errorreading:
             tempb = mainFrm.CommPort.CDHolding
             If Not tempb Then
                 lblStatus.Text = "Hangup Succeeded"
-            End If
-            If Counter = 20 Then
+                DialStep = 0
+            ElseIf Counter = 20 Then
                 lblStatus.Text = "Hangup Failed"
                 DialStep = 0
             End If

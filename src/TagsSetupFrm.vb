@@ -13,7 +13,7 @@ Public Class TagsSetupFrm
         ' Only the first two characters, upper-cased, pick the defaults below.
         AnOrDig = UCase$(Mid$(cboIOType.Text, 1, 2))
 
-        If AnOrDig = "AI" Then
+        If AnOrDig = "AN" Then
             txtRawVal1.Text = IOVRecord(APtr).RawValue1
             txtRawVal2.Text = IOVRecord(APtr).RawValue2
             txtEngVal1.Text = IOVRecord(APtr).EngValue1
@@ -27,7 +27,7 @@ Public Class TagsSetupFrm
             txtEngVal2.Text = IOVRecord(APtr).EngValue2
         End If
 
-        If AnOrDig = "CN" Then
+        If AnOrDig = "CO" Then
             txtRawVal1.Text = "0"
             txtRawVal2.Text = "1"
             txtEngVal1.Text = "0"
@@ -337,9 +337,9 @@ NotFound:
             AnOrDig = 0
             ' Both variable kinds share IOType 13; only AnOrDig tells analog from digital.
             IOType = 13 ' ANVAR
-            ' CLng needs numeric text. A blank or non-numeric I/O address raises an exception
-            ' here, and in each branch below, instead of returning an error code.
-            TmpLong = CLng(txtIOAddress.Text)
+            ' Val gives 0 for a blank or non-numeric I/O address, here and in each branch below,
+            ' which the address checks refuse for inputs and outputs.
+            TmpLong = Val(txtIOAddress.Text)
             If ModbusAddr <> 0 Then
                 MsgBox("Modbus Address Must be 0 for a variable", , "ERROR")
                 SaveTag = 1
@@ -354,7 +354,7 @@ NotFound:
         If TextVal = "Dig" Then
             AnOrDig = 1
             IOType = 13 ' DIGVAR
-            TmpLong = CLng(txtIOAddress.Text)
+            TmpLong = Val(txtIOAddress.Text)
             If ModbusAddr <> 0 Then
                 MsgBox("Modbus Address Must be 0 for a variable", , "ERROR")
                 SaveTag = 1
@@ -377,7 +377,7 @@ NotFound:
             If cboIOType.Text = "Input Register(Float Pt)" Then IOType = 9 ' ISW4
             If cboIOType.Text = "Input Register(Reverse Float Pt)" Then IOType = 10 ' RSW4
 
-            TmpLong = CLng(txtIOAddress.Text)
+            TmpLong = Val(txtIOAddress.Text)
             ' Inputs and outputs need a device address from 1 to 243, while variables need 0.
             ' Together these match the 0..243 list built in Load.
             If ModbusAddr <= 0 Or ModbusAddr > 243 Then
@@ -403,7 +403,7 @@ NotFound:
             End If
         End If
         If TextVal = "Hol" Then
-            TmpLong = CLng(txtIOAddress.Text)
+            TmpLong = Val(txtIOAddress.Text)
             If cboIOType.Text = "Holding Register(Bit)" Then
                 IOType = 16
                 AnOrDig = 1
@@ -448,7 +448,7 @@ NotFound:
         If TextVal = "Coi" Then
             AnOrDig = 1
             IOType = 11 ' COIL
-            TmpLong = CLng(txtIOAddress.Text)
+            TmpLong = Val(txtIOAddress.Text)
             If ModbusAddr <= 0 Or ModbusAddr > 243 Then
                 MsgBox("Modbus Address must be between 1 and 243 for an input and output", , "ERROR")
                 SaveTag = 1
@@ -463,7 +463,7 @@ NotFound:
         If TextVal = "Sta" Then
             AnOrDig = 1
             IOType = 12 ' INPSTATUS
-            TmpLong = CLng(txtIOAddress.Text)
+            TmpLong = Val(txtIOAddress.Text)
             If ModbusAddr <= 0 Or ModbusAddr > 243 Then
                 MsgBox("Modbus Address must be between 1 and 243 for an input and output", , "ERROR")
                 SaveTag = 1
@@ -543,7 +543,7 @@ NotFound:
                     ' ***EDIT SCREENS IF TAG CHANGED****
                     retcode = 0
                     For i = 1 To 50
-                        For CTemp = 1 To 20
+                        For CTemp = 1 To 34
                             If ScreenRecord(i, CTemp).TagName = IOVRecord(APtr).TagName Then
                                 ScreenRecord(i, CTemp).TagName = newTag
                                 retcode = -1
@@ -692,12 +692,15 @@ NotFound:
 
         rc = 0
 
-        ' Screens refer to tags by name, while trends and alarms refer to them by tag number.
+        ' Screens refer to tags by name and number, trends and alarms by tag number. The numbers
+        ' of later tags go down one, as the tags move up one slot below.
         For tmpScrNo = 1 To 50
-            For tmpFldNo = 1 To 20
+            For tmpFldNo = 1 To 34
                 If ScreenRecord(tmpScrNo, tmpFldNo).TagName = deleteTag Then
                     ScreenRecord(tmpScrNo, tmpFldNo).TagName = ""
                     ScreenRecord(tmpScrNo, tmpFldNo).TagNumber = 0
+                ElseIf ScreenRecord(tmpScrNo, tmpFldNo).TagNumber > APtr And ScreenRecord(tmpScrNo, tmpFldNo).TagNumber <= 1024 Then
+                    ScreenRecord(tmpScrNo, tmpFldNo).TagNumber -= 1
                 End If
             Next tmpFldNo
         Next tmpScrNo
@@ -707,6 +710,8 @@ NotFound:
             For tmpFldNo = 1 To 4
                 If gTrendInfo(tmpScrNo, tmpFldNo) = APtr Then
                     gTrendInfo(tmpScrNo, tmpFldNo) = 0
+                ElseIf gTrendInfo(tmpScrNo, tmpFldNo) > APtr And gTrendInfo(tmpScrNo, tmpFldNo) <= 1024 Then
+                    gTrendInfo(tmpScrNo, tmpFldNo) -= 1
                 End If
             Next tmpFldNo
         Next tmpScrNo
@@ -733,6 +738,9 @@ NotFound:
             gAlarms(50).Msg = ""
             gAlarmMsg(50) = ""
         End If
+        For tagno = 1 To 50
+            If gAlarms(tagno).TagNumber > APtr And gAlarms(tagno).TagNumber <= 1024 Then gAlarms(tagno).TagNumber -= 1
+        Next tagno
 
         ' ***REMOVE FROM TAG DB AND MOVE TAGS UP 1 PLACE****
 
@@ -880,9 +888,9 @@ NotFound:
 
     ''' <summary>
     ''' Reads a CSV file whose first line is a header and writes one tag per row into consecutive
-    ''' slots, starting at the tag number on screen and overwriting what is there. Each name gets
-    ''' the prefix and "_" in front. Every row gets the Modbus address typed at the prompt. Columns
-    ''' are read in the order the export header lists them.
+    ''' slots up to 1024, starting at the tag number on screen and overwriting what is there. Each
+    ''' name gets the prefix and "_" in front. Every row gets the Modbus address typed at the
+    ''' prompt. Columns are read in the order the export header lists them.
     ''' </summary>
     Private Sub CmdImport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdImport.Click
 
@@ -915,10 +923,11 @@ NotFound:
         FileName = mainFrm.OpenFD.FileName
         MyOpenFile = FreeFile()
         FileOpen(MyOpenFile, FileName, OpenMode.Input)
+        On Error GoTo ImportError
         ' Discards the header line.
         TmpStr = LineInput(MyOpenFile)
         Index = Val(txtTagNum.Text)
-        While Not EOF(MyOpenFile)
+        While Not EOF(MyOpenFile) And Index <= 1024
             MTemp = 1
             TmpStr = LineInput(MyOpenFile)
             ' PARSE THE RECORD
@@ -926,8 +935,8 @@ NotFound:
             MTemp2 = InStr(MTemp, TmpStr, ",", CompareMethod.Text)
             ' Each field runs up to the next comma after MTemp. When that comma is missing the
             ' field is left alone, and because nothing is reset inside the loop the previous row's
-            ' value is kept.
-            If MTemp2 > 1 Then
+            ' value is kept. An empty name (a comma first) is a field.
+            If MTemp2 > 0 Then
                 ExtStr = Mid$(TmpStr, MTemp, MTemp2 - MTemp)
                 TagName = ExtStr
                 TagName = PrefixName & "_" & TagName
@@ -1100,6 +1109,9 @@ NotFound:
 
         End While
 
+ImportError:
+        ' A field that does not convert ends the import here, keeping the rows read before it.
+        If Err.Number <> 0 Then MsgBox("Error Importing File - " & Err.Description)
         FileClose(MyOpenFile)
         ' The index is rebuilt after all rows are in, then the screen and search list are
         ' reloaded.
@@ -1119,6 +1131,7 @@ NotFound:
         Dim rc, index As Integer
         Dim FileName As String
         Dim MyOpenFile As Object
+        Dim TypePos As Integer
 
         TempStr = InputBox("Enter First Tag Number of Block", , "1")
         BlockStart = Val(TempStr)
@@ -1149,7 +1162,8 @@ NotFound:
             TmpStr = TmpStr & "," & IOVRecord(index).ModbusAddr
 
             ' Both AnOrDig and IOType are tested because IOType 13 stands for both ANVAR and
-            ' DIGVAR. The names mirror the import table.
+            ' DIGVAR. The names mirror the import table; a pair not listed gets an empty field.
+            TypePos = Len(TmpStr)
             If IOVRecord(index).AnOrDig = 0 And IOVRecord(index).IOType = 13 Then TmpStr = TmpStr & ",ANVAR"
 
             If IOVRecord(index).AnOrDig = 0 And IOVRecord(index).IOType = 1 Then TmpStr = TmpStr & ",HOLDREG"
@@ -1171,6 +1185,7 @@ NotFound:
             If IOVRecord(index).AnOrDig = 1 And IOVRecord(index).IOType = 12 Then TmpStr = TmpStr & ",INPSTATUS"
             If IOVRecord(index).AnOrDig = 1 And IOVRecord(index).IOType = 16 Then TmpStr = TmpStr & ",HOLDREG_BIT"
             If IOVRecord(index).AnOrDig = 1 And IOVRecord(index).IOType = 17 Then TmpStr = TmpStr & ",INPUTREG_BIT"
+            If Len(TmpStr) = TypePos Then TmpStr = TmpStr & ","
 
             TmpStr = TmpStr & "," & IOVRecord(index).IONo
 

@@ -24,9 +24,12 @@ Public Class TitleScreenFrm
 
         ' The first tick runs StartTelririx again, after Load has already run it once.
         If iTimerLoop = 1 Then StartTelririx()
-        ' iTimerLoop is only ever incremented, so every tick after the 30th calls mainFrm.Show
-        ' again.
-        If iTimerLoop > 30 Then mainFrm.Show()
+        ' After the 30th tick the timer stops and the main window takes the title's place.
+        If iTimerLoop > 30 Then
+            tmrIntro.Stop()
+            mainFrm.Show()
+            Me.Hide()
+        End If
 
     End Sub
     Private Sub TitleScreenFrm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load

@@ -26,7 +26,8 @@ Public Module ValratraStrings
     End Function
 
     Public Function getBytesFromRealString(ByRef Input As String) As Byte()
-        If Input.Length = 0 Then
+        ' Len gives 0 for Nothing too, which getRealStringFromBytes returns for no bytes.
+        If Len(Input) = 0 Then
             Return Nothing
         Else
             Dim Result(Input.Length - 1) As Byte

@@ -72,7 +72,8 @@ Public Class ViewHistoryFrm
             MessageBox.Show(ex.Message)
         End Try
 
-        ' Makes the dialog box visible, and allows the user to pick a printer.
+        ' Makes the dialog box visible, and allows the user to pick a printer for the graph.
+        PrintDialog1.Document = ZGraph1.PrintDocument
         If Me.PrintDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
             ZGraph1.PrintDocument.Print()
         End If
@@ -92,13 +93,13 @@ Public Class ViewHistoryFrm
 
         If OpenFD.ShowDialog() = DialogResult.Cancel Then Exit Sub
 
-        HistFile = OpenFD.FileName
-
-        ' The file currently being written is refused while logging is on.
-        If HistFile = gLogFile And gLogOn <> 0 Then
+        ' The file currently being written is refused while logging is on, and the file shown
+        ' stays the current one.
+        If OpenFD.FileName = gLogFile And gLogOn <> 0 Then
             MsgBox("Cannot View Current Logging File " & gLogFile)
             Exit Sub
         End If
+        HistFile = OpenFD.FileName
 
         ' File number 4 is shared by every handler in this form, so it is closed before being
         ' reopened on another file.
@@ -113,6 +114,7 @@ Public Class ViewHistoryFrm
         ' file and load into the Variables List Box
         i = 1
         HistTimePtr = 0
+        HistPeriodPtr = 0
         ' -1 marks a file without a DATE column; HistDate is then not read.
         HistDatePtr = -1
         Do
@@ -229,7 +231,7 @@ Public Class ViewHistoryFrm
                 ElseIf HistPeriod(Index) <> "" Then
                     ' A log without a TIME column plots against LOG PERIOD only.
                     XP(Index - 1) = HistPeriod(Index)
-                Else
+                ElseIf Index > 1 Then
                     ' A cleared slot after the last record reuses the previous x values, so it
                     ' repeats the last point rather than jumping to an x of zero.
                     XT(Index - 1) = XT(Index - 2)
@@ -471,7 +473,8 @@ FileEOF:
             j = 0 'iterator for distinct variable selection
             For k = 0 To lstbxVariables.Items.Count - 1
 
-                If lstbxVariables.GetSelected(k) = True Then
+                ' Up to NUM_CURVE selected items are plotted, the first ones in the list.
+                If lstbxVariables.GetSelected(k) = True And j < NUM_CURVE Then
 
                     strSelectedData = lstbxVariables.Items(k)
                     ' tagTitles is indexed by list position, and tagPos(j) holds that position

@@ -125,7 +125,8 @@ Public Class ViewReadingsFrm
             tempTxtTag = DirectCast(GetControlByName("txtValDig" & (index - 20)), TextBox)
             tempChkbox = DirectCast(GetControlByName("chkDig" & (index - 20)), CheckBox)
             Dim tag As Integer = ScreenRecord(ScreenNo, index).TagNumber
-            If tag < 0 Or tag > 1024 Then tag = 0
+            ' Readings and constants, as DisplayScreen takes them.
+            If tag < 0 Or tag > 1034 Then tag = 0
             If tag > 0 Then
                 Dim DevNumber As Integer = IOVRecord(tag).ModbusAddr
                 If DevNumber > 0 Then
@@ -313,8 +314,8 @@ Public Class ViewReadingsFrm
         Dim index As Integer = Val(sender.Name.ToString.Substring(8).Trim)
         Dim tag As Integer = ScreenRecord(ScreenNo, index).TagNumber
         ' When focus later leaves after an Enter commit, TxtEdit is already 0, so the write is not
-        ' repeated.
-        If ScreenRecord(ScreenNo, index).TxtEdit = 0 Then Exit Sub
+        ' repeated, and an Enter that finds nothing to commit is dropped.
+        If ScreenRecord(ScreenNo, index).TxtEdit = 0 Then BEntered = False : Exit Sub
         If BEntered Then
             If tag > 0 And ScreenRecord(ScreenNo, index).ReadWrite Then
                 If IsNumeric(sender.Text) Then

@@ -238,13 +238,13 @@ Public Class ViewTrendsFrm
             myPane.YAxis.Scale.MinAuto = True
             myPane.YAxis.Scale.MaxAuto = True
             myPane.XAxis.Scale.Min = XT(0)
-            myPane.XAxis.Scale.Max = XT(NumPoints - 2)
+            myPane.XAxis.Scale.Max = XT(NumPoints - 1)
         End If
         If rbPercentage.Checked = True Then
             myPane.YAxis.Scale.Min = 0
             myPane.YAxis.Scale.Max = 100
             myPane.XAxis.Scale.Min = XT(0)
-            myPane.XAxis.Scale.Max = XT(NumPoints - 2)
+            myPane.XAxis.Scale.Max = XT(NumPoints - 1)
         End If
 
         If rbFixedScale.Checked = True Then
@@ -253,7 +253,7 @@ Public Class ViewTrendsFrm
                 myPane.YAxis.Scale.Min = Val(txtScaleMin.Text)
                 myPane.YAxis.Scale.Max = Val(txtScaleMax.Text)
                 myPane.XAxis.Scale.Min = XT(0)
-                myPane.XAxis.Scale.Max = XT(NumPoints - 2)
+                myPane.XAxis.Scale.Max = XT(NumPoints - 1)
             End If
         End If
 
@@ -285,10 +285,11 @@ Public Class ViewTrendsFrm
             curve4.Line.Width = 2
 
         Else
-            ' Only the last DiffPos samples are appended. With DiffPos 0, ptr1 is 200 and the loop
-            ' does not run.
+            ' Only the last DiffPos samples are appended, oldest first, and at most the 200 shown.
+            ' With DiffPos 0, ptr1 is 200 and the loop does not run.
             ptr1 = NumPoints - DiffPos
-            For i = NumPoints - 1 To ptr1 Step -1
+            If ptr1 < 0 Then ptr1 = 0
+            For i = ptr1 To NumPoints - 1
                 myPane.CurveList(0).AddPoint(XT(i), Y1(i))
                 myPane.CurveList(1).AddPoint(XT(i), Y2(i))
                 myPane.CurveList(2).AddPoint(XT(i), Y3(i))

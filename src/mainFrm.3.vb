@@ -21,7 +21,8 @@ Partial Public Class mainFrm
     End Sub
     Private Sub mnuExit_Click(sender As Object, e As EventArgs) Handles mnuExit.Click
         '** Closes all log files
-        If (gLogOn = -1) Then
+        ' Any nonzero gLogOn is logging; Start Logging sets 255.
+        If (gLogOn <> 0) Then
             ' Channel 2 is the log file channel that cmdLog_Click closes when logging stops.
             FileClose(2)
         End If
@@ -59,7 +60,6 @@ Partial Public Class mainFrm
     End Sub
     Private Sub SaveAFile()
         Dim x, y, NoOfChars As Integer
-        MessageBox.Show("File Saved")
         On Error GoTo HandleError
         ' Every record written below must fit the 200-byte record length. Channel 1 is shared with
         ' WriteConfigFile and LoadAAFile, so each closes it before the next opens it.
@@ -157,10 +157,12 @@ Partial Public Class mainFrm
         FilePut(1, TCP_On, -1)
 
         FileClose(1)
+        ' Reported only once everything is written.
+        MessageBox.Show("File Saved")
         Exit Sub
 HandleError:
         FileClose(1)
-        MsgBox(Err().HelpFile)
+        MsgBox(Err().Description)
         MsgBox("Error Saving Setup to File")
     End Sub
 
@@ -462,8 +464,9 @@ HandleError:
             Exit Function
         End If
         On Error GoTo HandleError
-        ' Only the first record, the setup file path, is read.
-        FileOpen(1, Path.GetDirectoryName(Application.ExecutablePath) & "\directory.suf", OpenMode.Random, , , -1)
+        ' Only the first record, the setup file path, is read, with the 200-byte record length
+        ' WriteConfigFile writes it with.
+        FileOpen(1, Path.GetDirectoryName(Application.ExecutablePath) & "\directory.suf", OpenMode.Random, , , 200)
         FileGet(1, Tmp, -1)
         FileClose(1)
         Return Tmp

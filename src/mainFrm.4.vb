@@ -43,16 +43,16 @@ Partial Public Class mainFrm
                 FileGet(1, IOVRecord(X))
                 ' Live values of types 1 and 13 are reset to 0 rather than taken from the file.
                 If IOVRecord(X).IOType = 1 Or IOVRecord(X).IOType = 13 Then IOVRecord(X).Value = 0
-                ' The last Mod 10000 runs after the Mod 1000000 steps. Net effect: types 1 to 6,
-                ' and 12 and above, end with IONo Mod 10000, so 1234567 becomes 4567. Other types
-                ' keep IONo as read.
+                ' Net effect: types 1 to 10 and 12 to 15 end with IONo Mod 10000, so 1234567
+                ' becomes 4567; the bit types 16 and 17 keep six digits (IONo Mod 1000000). Type
+                ' 11 keeps IONo as read.
                 If IOVRecord(X).IOType >= 1 And IOVRecord(X).IOType <= 5 Then IOVRecord(X).IONo = IOVRecord(X).IONo Mod 10000
-                If IOVRecord(X).IOType >= 14 Then IOVRecord(X).IONo = IOVRecord(X).IONo Mod 10000
+                If IOVRecord(X).IOType >= 14 And IOVRecord(X).IOType < 16 Then IOVRecord(X).IONo = IOVRecord(X).IONo Mod 10000
                 If IOVRecord(X).IOType >= 16 Then IOVRecord(X).IONo = IOVRecord(X).IONo Mod 1000000
-                If IOVRecord(X).IOType = 6 And IOVRecord(X).IOType <= 10 Then IOVRecord(X).IONo = IOVRecord(X).IONo Mod 10000
+                If IOVRecord(X).IOType >= 6 And IOVRecord(X).IOType <= 10 Then IOVRecord(X).IONo = IOVRecord(X).IONo Mod 10000
                 If IOVRecord(X).IOType = 15 Then IOVRecord(X).IONo = IOVRecord(X).IONo Mod 10000
                 If IOVRecord(X).IOType = 17 Then IOVRecord(X).IONo = IOVRecord(X).IONo Mod 1000000
-                If IOVRecord(X).IOType >= 12 Then IOVRecord(X).IONo = IOVRecord(X).IONo Mod 10000
+                If IOVRecord(X).IOType >= 12 And IOVRecord(X).IOType < 16 Then IOVRecord(X).IONo = IOVRecord(X).IONo Mod 10000
             Next
 
             ' All 256 slots are added before the index is sorted once. The AddToDb result is not
@@ -194,12 +194,12 @@ LoadError:
                 FileGet(1, IOVRecord(X))
                 If IOVRecord(X).IOType = 1 Or IOVRecord(X).IOType = 13 Then IOVRecord(X).Value = 0
                 If IOVRecord(X).IOType >= 1 And IOVRecord(X).IOType <= 5 Then IOVRecord(X).IONo = IOVRecord(X).IONo Mod 10000
-                If IOVRecord(X).IOType >= 14 Then IOVRecord(X).IONo = IOVRecord(X).IONo Mod 10000
+                If IOVRecord(X).IOType >= 14 And IOVRecord(X).IOType < 16 Then IOVRecord(X).IONo = IOVRecord(X).IONo Mod 10000
                 If IOVRecord(X).IOType >= 16 Then IOVRecord(X).IONo = IOVRecord(X).IONo Mod 1000000
-                If IOVRecord(X).IOType = 6 And IOVRecord(X).IOType <= 10 Then IOVRecord(X).IONo = IOVRecord(X).IONo Mod 10000
+                If IOVRecord(X).IOType >= 6 And IOVRecord(X).IOType <= 10 Then IOVRecord(X).IONo = IOVRecord(X).IONo Mod 10000
                 If IOVRecord(X).IOType = 15 Then IOVRecord(X).IONo = IOVRecord(X).IONo Mod 10000
                 If IOVRecord(X).IOType = 17 Then IOVRecord(X).IONo = IOVRecord(X).IONo Mod 1000000
-                If IOVRecord(X).IOType >= 12 Then IOVRecord(X).IONo = IOVRecord(X).IONo Mod 10000
+                If IOVRecord(X).IOType >= 12 And IOVRecord(X).IOType < 16 Then IOVRecord(X).IONo = IOVRecord(X).IONo Mod 10000
             Next
 
             For X = 1 To NUM_IOV_256

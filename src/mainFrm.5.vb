@@ -32,18 +32,18 @@ Partial Public Class mainFrm
             If DASFUNCS.IOVRecord(i).IOType = 1 Or DASFUNCS.IOVRecord(i).IOType = 13 Then
                 DASFUNCS.IOVRecord(i).Value = 0
             End If
-            ' Mod 10000 keeps the last four digits, so 123456 becomes 3456. Mod 1000000 keeps six.
-            ' Checks later in this loop act on the result of earlier ones.
+            ' Mod 10000 keeps the last four digits, so 123456 becomes 3456. Mod 1000000 keeps six,
+            ' for the bit types 16 and 17, which the four-digit checks leave alone.
             If DASFUNCS.IOVRecord(i).IOType >= 1 And DASFUNCS.IOVRecord(i).IOType <= 5 Then
                 DASFUNCS.IOVRecord(i).IONo = DASFUNCS.IOVRecord(i).IONo Mod 10000
             End If
-            If DASFUNCS.IOVRecord(i).IOType >= 14 Then
+            If DASFUNCS.IOVRecord(i).IOType >= 14 And DASFUNCS.IOVRecord(i).IOType < 16 Then
                 DASFUNCS.IOVRecord(i).IONo = DASFUNCS.IOVRecord(i).IONo Mod 10000
             End If
             If DASFUNCS.IOVRecord(i).IOType >= 16 Then
                 DASFUNCS.IOVRecord(i).IONo = DASFUNCS.IOVRecord(i).IONo Mod 1000000
             End If
-            If DASFUNCS.IOVRecord(i).IOType = 6 And DASFUNCS.IOVRecord(i).IOType <= 10 Then
+            If DASFUNCS.IOVRecord(i).IOType >= 6 And DASFUNCS.IOVRecord(i).IOType <= 10 Then
                 DASFUNCS.IOVRecord(i).IONo = DASFUNCS.IOVRecord(i).IONo Mod 10000
             End If
             If DASFUNCS.IOVRecord(i).IOType = 15 Then
@@ -52,7 +52,7 @@ Partial Public Class mainFrm
             If DASFUNCS.IOVRecord(i).IOType = 17 Then
                 DASFUNCS.IOVRecord(i).IONo = DASFUNCS.IOVRecord(i).IONo Mod 1000000
             End If
-            If DASFUNCS.IOVRecord(i).IOType >= 12 Then
+            If DASFUNCS.IOVRecord(i).IOType >= 12 And DASFUNCS.IOVRecord(i).IOType < 16 Then
                 DASFUNCS.IOVRecord(i).IONo = DASFUNCS.IOVRecord(i).IONo Mod 10000
             End If
         Next

@@ -48,7 +48,7 @@ Partial Public Class mainFrm
                 ' Keeps only the low digits of the channel number, e.g. 123456 Mod 10000 = 3456.
                 DASFUNCS.IOVRecord(i).IONo = DASFUNCS.IOVRecord(i).IONo Mod 10000
             End If
-            If (DASFUNCS.IOVRecord(i).IOType >= 14) Then DASFUNCS.IOVRecord(i).IONo = DASFUNCS.IOVRecord(i).IONo Mod 10000
+            If (DASFUNCS.IOVRecord(i).IOType >= 14 And DASFUNCS.IOVRecord(i).IOType < DASFUNCS.K_COUNTER_16) Then DASFUNCS.IOVRecord(i).IONo = DASFUNCS.IOVRecord(i).IONo Mod 10000
             If (DASFUNCS.IOVRecord(i).IOType >= DASFUNCS.K_COUNTER_16) Then DASFUNCS.IOVRecord(i).IONo = DASFUNCS.IOVRecord(i).IONo Mod 1000000
             If (DASFUNCS.IOVRecord(i).IOType >= DASFUNCS.MODE_6 And DASFUNCS.IOVRecord(i).IOType <= 10) Then
                 DASFUNCS.IOVRecord(i).IONo = DASFUNCS.IOVRecord(i).IONo Mod 10000
@@ -56,7 +56,7 @@ Partial Public Class mainFrm
             If (DASFUNCS.IOVRecord(i).IOType = DASFUNCS.K_CALC_VALUE_15) Then DASFUNCS.IOVRecord(i).IONo = DASFUNCS.IOVRecord(i).IONo Mod 10000
             If (DASFUNCS.IOVRecord(i).IOType = DASFUNCS.K_ANALOG_VALUE_17) Then DASFUNCS.IOVRecord(i).IONo = DASFUNCS.IOVRecord(i).IONo Mod 1000000
 
-            If (DASFUNCS.IOVRecord(i).IOType >= DASFUNCS.KTOGGLE_SWITCH_12) Then DASFUNCS.IOVRecord(i).IONo = DASFUNCS.IOVRecord(i).IONo Mod 10000
+            If (DASFUNCS.IOVRecord(i).IOType >= DASFUNCS.KTOGGLE_SWITCH_12 And DASFUNCS.IOVRecord(i).IOType < DASFUNCS.K_COUNTER_16) Then DASFUNCS.IOVRecord(i).IONo = DASFUNCS.IOVRecord(i).IONo Mod 10000
         Next
         For i = 1 To 1024    'so must load the ain ranges cos ranging is only done in the dialogbox
             FileGet(1, DASFUNCS.IOVRecorda(i))

@@ -14,7 +14,8 @@ Partial Public Class mainFrm
         Dim mRXChar As Integer
 
         Dim lrcok As Integer
-        Dim Ready As Boolean
+        ' Kept between events, so a frame that arrives in several events is read on.
+        Static Ready As Boolean
 
         Dim mModBusComplete As Integer
         Dim mBytes As Integer
@@ -136,8 +137,7 @@ Partial Public Class mainFrm
             'ModBus ASCII
 
             Do
-                ' Bytes are discarded until the ":" start marker; Ready is local, so each event
-                ' starts out searching for a marker.
+                ' Bytes are discarded until the ":" start marker.
                 If (CommPort.BytesToRead > 0) And (Ready = False) Then
                     mSPChar = CommPort.ReadByte
                     If mSPChar = Asc(":") Then
@@ -152,10 +152,11 @@ Partial Public Class mainFrm
                 If (CommPort.BytesToRead > 1) And (Ready = True) Then
                     mSPChar = CommPort.ReadByte
 
+                    ' '0'-'9' give 0-9 and 'A'-'F' give 10-15.
                     If mSPChar <= Asc("9") Then
                         iCh(0) = mSPChar - Asc("0") 'converts to local
                     Else
-                        iCh(0) = mSPChar - Asc("1")
+                        iCh(0) = mSPChar - Asc("7")
                     End If
 
                     mSPChar = CommPort.ReadByte
@@ -163,11 +164,11 @@ Partial Public Class mainFrm
                     If mSPChar <= Asc("9") Then
                         iCh(1) = mSPChar - Asc("0")
                     Else
-                        iCh(1) = mSPChar - Asc("1")
+                        iCh(1) = mSPChar - Asc("7")
                     End If
 
 
-                    mRXChar = CInt(16 * Hex(iCh(0)) + Hex(iCh(1)))
+                    mRXChar = 16 * iCh(0) + iCh(1)
 
                     mCommandFlag = -1
 
@@ -313,6 +314,7 @@ Partial Public Class mainFrm
         Dim mFile As String
         Dim mFileNo As Object
         Dim mLine As String
+        Dim mTypePos As Integer
 
         SaveFD.Title = "Export Tag CSV File"
         SaveFD.Filter = "All Files (*.CSV)| *.CSV"
@@ -344,8 +346,9 @@ Partial Public Class mainFrm
 
             mLine = mLine + "," + CStr(IOVRecord(i).ModbusAddr)
 
-            ' A pair of AnOrDig and IOType not listed here writes no IO TYPE field, which shifts
-            ' every later column by one.
+            ' A pair of AnOrDig and IOType not listed here writes an empty IO TYPE field, so the
+            ' later columns stay in place.
+            mTypePos = Len(mLine)
             If IOVRecord(i).AnOrDig = 0 And IOVRecord(i).IOType = 13 Then
                 mLine = mLine + ",ANVAR"
             End If
@@ -402,6 +405,7 @@ Partial Public Class mainFrm
             If IOVRecord(i).AnOrDig = 1 And IOVRecord(i).IOType = 17 Then
                 mLine = mLine + ",INPUTREG_BIT"
             End If
+            If Len(mLine) = mTypePos Then mLine = mLine + ","
 
             mLine = mLine + "," + CStr(IOVRecord(i).IONo)
 
@@ -494,6 +498,7 @@ Partial Public Class mainFrm
         ' read file and display  
         mFileNo = FreeFile()
         FileOpen(mFileNo, mFile, OpenMode.Input, OpenAccess.Default, OpenShare.Default)
+        On Error GoTo ImportError
 
 
         ' input title line 
@@ -502,17 +507,17 @@ Partial Public Class mainFrm
         'input all channel lines up to max chan or EOF
 
         i = 1
-        ' No check against the size of IOVRecord; slots after the last line read keep their old
+        ' Lines after the 1024th are not read; slots after the last line read keep their old
         ' contents.
-        Do While Not EOF(CInt(mFileNo))
+        Do While Not EOF(CInt(mFileNo)) And i <= 1024
             mFirstChar = 1
             mLine = LineInput(CInt(mFileNo))
             ' Fields are split on plain commas with no quoting, so a comma inside a description
             ' shifts every later field.
             mdbindex = InStr(mFirstChar, mLine, ",", CompareMethod.Text)
             ' InStr returns 0 when no comma is left; the field is then skipped and the variable
-            ' keeps the value from the previous line.
-            If mdbindex > 1 Then
+            ' keeps the value from the previous line. An empty name (a comma first) is a field.
+            If mdbindex > 0 Then
                 mStr = Mid(mLine, mFirstChar, mdbindex - mFirstChar)
                 mTagName = mStr      'tag name
                 mFirstChar = mdbindex + 1
@@ -779,6 +784,9 @@ Partial Public Class mainFrm
 
         Loop
 
+ImportError:
+        ' A field that does not convert ends the import here, keeping the lines read before it.
+        If Err.Number <> 0 Then MsgBox("Error Importing File - " & Err.Description)
         FileClose(CInt(mFileNo))
 
         ' Runs after every line is loaded so it sees the full imported set.

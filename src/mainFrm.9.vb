@@ -149,15 +149,15 @@ Partial Public Class mainFrm
                             IOVRecord(IOVNo).NewValue = IOVRecord(IOVNo).Value
                         End If
                         If Poll.IOType = 2 Then
-                            ' Type 2 sends lwd32 (from NewValue / &H10000) first and the low 16
-                            ' bits second. Type 3 sends them in the reverse order.
-                            lwd32 = IOVRecord(IOVNo).NewValue / &H10000
+                            ' Type 2 sends lwd32 (the high word, NewValue \ &H10000) first and the
+                            ' low 16 bits second. Type 3 sends them in the reverse order.
+                            lwd32 = IOVRecord(IOVNo).NewValue \ &H10000
                             lwd10 = IOVRecord(IOVNo).NewValue And &HFFFF&
                             Call Write2AOPs_Modbus(Poll.Address, Poll.Start, lwd32, lwd10)
                             IOVRecord(IOVNo).NewValue = IOVRecord(IOVNo).Value
                         End If
                         If Poll.IOType = 3 Then
-                            lwd32 = IOVRecord(IOVNo).NewValue / &H10000
+                            lwd32 = IOVRecord(IOVNo).NewValue \ &H10000
                             lwd10 = IOVRecord(IOVNo).NewValue And &HFFFF&
                             Call Write2AOPs_Modbus(Poll.Address, Poll.Start, lwd10, lwd32)
                             IOVRecord(IOVNo).NewValue = IOVRecord(IOVNo).Value
@@ -179,7 +179,9 @@ Partial Public Class mainFrm
                             IOVRecord(IOVNo).NewValue = IOVRecord(IOVNo).Value
                         End If
                         ' Mode 0 sends the request and mode 1 checks for the reply. A result of -1
-                        ' counts as a failed exchange.
+                        ' counts as a failed exchange. The flag is cleared first, as for reads, so
+                        ' a reply left from the last exchange is not taken as this one's.
+                        ReadComPort_Modbus = 0
                         CommResult = ComPort_Modbus(Poll.Address, 0)
                         ' Ends this tick's loop after a send. On later ticks the loop keeps
                         ' checking for the reply within the tick until it arrives or fails.
@@ -311,6 +313,8 @@ Partial Public Class mainFrm
                                 idx = 1
                                 Do While idx < SegNo And Not bFound
                                     j = IOVRecord(IOVs(idx)).IONo
+                                    ' Bit types hold register * 100 + bit; the walk is by register.
+                                    If Poll.IOType = 16 Or Poll.IOType = 17 Then j = j \ 100
                                     If j = IOVIdx2 Then
                                         bFound = True
                                         CurrentRegOffset = IOVIdx2
@@ -438,9 +442,9 @@ Partial Public Class mainFrm
                                 value = (IOVRecord(IOPoint).m * ReadRegs(i)) + IOVRecord(IOPoint).c
                                 'Fix for 16 bit long polling - the upper 16 bits will sometimes be reported as not zero
                                 RegValue = ReadRegs(i)
-                                ' Raw values above 32768 are read as negative: 65535 gives m * -1
-                                ' + c.
-                                If RegValue > 32768 Then value = IOVRecord(IOPoint).m * (ReadRegs(i) - 65536) + IOVRecord(IOPoint).c
+                                ' Raw values from 32768 up are read as negative: 65535 gives m * -1
+                                ' + c, and 32768 gives m * -32768 + c.
+                                If RegValue >= 32768 Then value = IOVRecord(IOPoint).m * (ReadRegs(i) - 65536) + IOVRecord(IOPoint).c
                                 IOVRecord(IOPoint).Value = value
                             End If
                         End If

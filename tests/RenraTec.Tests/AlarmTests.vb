@@ -43,6 +43,14 @@ Public Class AlarmTests
         Assert.Equal({"Tag Name Not Found"}, Answering(Sub() Setup.cmdNext.PerformClick()))
         Assert.Equal("1", Setup.txtAlarmNum.Text)
         Assert.Equal("", gAlarms(1).Tag)
+
+        ' A tag of spaces clears the slot.
+        EnterAlarm(Setup, "UNUSED1", "80", "20")
+        Setup.cmdNext.PerformClick()
+        Setup.cmdPrevious.PerformClick()
+        Setup.cboTagName.Text = "   "
+        Setup.cmdNext.PerformClick()
+        Assert.Equal({"", "0", "0"}, {gAlarms(1).Tag, gAlarms(1).HiVal.ToString(), gAlarms(1).LoVal.ToString()})
     End Sub
 
     <Fact>
@@ -73,6 +81,12 @@ Public Class AlarmTests
         Invoke(View, "AlarmTimer_Tick")
         Assert.Equal(4, View.lstAlarmMsgs.Items.Count)
         Assert.EndsWith("UNUSED1 HIGH", View.lstAlarmMsgs.Items(3))
+
+        ' File > New clears the alarms, raised ones too: with alarms enabled again none shows.
+        Answering(Sub() Main.mnuNew.PerformClick())
+        Invoke(Main, "cmdAlarms_Click")
+        Crossing(95)
+        Assert.Equal("", Main.LblAlarmDesc.Text)
     End Sub
 
 End Class

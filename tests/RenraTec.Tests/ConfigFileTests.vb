@@ -24,6 +24,12 @@ Public Class ConfigFileTests
         ' Cancel leaves the current file alone.
         Assert.Empty(ChoosingFile(Main.SaveFD, Nothing, Sub() Main.mnuSaveAs.PerformClick()))
         Assert.Equal(Second, gSourceFile)
+
+        ' A save that cannot write gives the reason, and does not say the file was saved.
+        gSourceFile = Path.GetFullPath("gone/setup.suf")
+        Dim Failed As List(Of String) = Answering(Sub() Main.mnuSave.PerformClick())
+        Assert.Equal({"Error Saving Setup to File"}, Failed.Skip(1))
+        Assert.NotEqual("", Failed(0))
     End Sub
 
     ''' <summary>
@@ -75,7 +81,8 @@ Public Class ConfigFileTests
     Public Sub TheNextStartLoadsTheLastSavedFile()
         Dim Main As mainFrm = StartMain()
         ChangeSettings()
-        Dim Saved As String = Path.GetFullPath("last.suf")
+        ' A long path too, longer than one default-length record holds.
+        Dim Saved As String = Path.GetFullPath(New String("L"c, 120) & ".suf")
         ChoosingFile(Main.SaveFD, Saved, Sub() Main.mnuSaveAs.PerformClick())
         Main.Dispose()
         ' The next start, as a new process has it.
@@ -85,6 +92,42 @@ Public Class ConfigFileTests
         Answering(Sub() My.Forms.mainFrm.Show())
         Assert.Equal(Saved, gSourceFile)
         AssertChangedSettings()
+    End Sub
+
+    ''' <summary>
+    ''' A setup file of an older version: its version record (101 has none), then LEVEL, an input
+    ''' register (Long) at 30005, and ALARMBIT, a holding register bit at register 100, bit 7
+    ''' (4010007), both with the register-kind digit in front; every later record blank.
+    ''' </summary>
+    Private Shared Function OlderFile(ByVal Version As String) As String
+        Dim Name As String = Path.GetFullPath(Version & ".suf")
+        Dim RecordLength As Integer = If(Version = "FVxMD_0101", 128, 200)
+        FileOpen(9, Name, OpenMode.Random, , , RecordLength)
+        If Version <> "FVxMD_0101" Then FilePut(9, Version, -1)
+        Dim Tag As IOV
+        Tag.TagName = "LEVEL" : Tag.IOType = INPUTREG_LONG : Tag.IONo = 30005
+        FilePut(9, Tag, -1)
+        Tag.TagName = "ALARMBIT" : Tag.IOType = HOLDREG_BIT : Tag.IONo = 4010007
+        FilePut(9, Tag, -1)
+        FileClose(9)
+        Using Blank As New FileStream(Name, FileMode.Open)
+            Blank.SetLength(RecordLength * 5000)
+        End Using
+        Return Name
+    End Function
+
+    <Fact>
+    Public Sub OlderSetupFilesLoadWithTheirTagsAndAddresses()
+        Dim Main As mainFrm = StartMain()
+        For Each Version As String In {"FVxMD_0101", "FVxMD_0102", "FVxMD_0103", "FVxMD_0104"}
+            Dim Messages As List(Of String) = ChoosingFile(Main.OpenFD, OlderFile(Version), Sub() Main.mnuLoad.PerformClick())
+            Assert.DoesNotContain("Error Loading File", Messages)
+            Assert.Equal({5, 10007}, {IOVRecord(1).IONo, IOVRecord(2).IONo})
+            ' Found by name among the blank tags too.
+            Dim Found As Integer
+            FindDbTagName("ALARMBIT", Found)
+            Assert.Equal(2, Found)
+        Next
     End Sub
 
     <Fact>

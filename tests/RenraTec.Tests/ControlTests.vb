@@ -9,7 +9,8 @@ Public Class ControlTests
 
     ''' <summary>
     ''' Setup > Control Language: a counter, a rule with ELSE, a one-shot rule whose THEN has two
-    ''' lines (LF-separated, as Mono's text box gives them) and a rule writing an output tag.
+    ''' lines (LF-separated, as Mono's text box gives them, the second indented) and a rule writing
+    ''' an output tag.
     ''' </summary>
     Private Shared Function EnterRules() As ControlsFrm
         DefineTag(10, "SETPOINT", HOLDREG, 100)
@@ -20,7 +21,7 @@ Public Class ControlTests
                                    Rules.cmdNext.PerformClick()
                                    EnterRule(Rules, "@UNUSED1>5", "@UNUSED2=@UNUSED1*2", "@UNUSED2=-1")
                                    Rules.cmdNext.PerformClick()
-                                   EnterRule(Rules, "@UNUSED1>2", "@UNUSED3=@UNUSED3+10" & vbLf & "@UNUSED4=@UNUSED4+1", OneShot:=True)
+                                   EnterRule(Rules, "@UNUSED1>2", "@UNUSED3=@UNUSED3+10" & vbLf & "  @UNUSED4=@UNUSED4+1", OneShot:=True)
                                    Rules.cmdNext.PerformClick()
                                    EnterRule(Rules, "", "@SETPOINT=@UNUSED1")
                                    Rules.cmdPrevious.PerformClick()
@@ -122,12 +123,16 @@ Public Class ControlTests
         IOVRecord(2).Value = 4
         Assert.Equal(14.0F, Evaluate("@UNUSED1=2+@UNUSED2*3"))
         Assert.Equal(18.0F, Evaluate("@UNUSED1=(2+@UNUSED2)*3"))
+        Assert.Equal(3.0F, Evaluate("@UNUSED1=(2+@UNUSED2)-3"))
+        Assert.Equal(-3.0F, Evaluate("@UNUSED1=2*(-3)/2"))
         Assert.Equal(1.0F, Evaluate("@UNUSED1=10%3"))
         Assert.Equal(0.0F, Evaluate("@UNUSED1=5/0"))
         Assert.Equal(2.0F, Evaluate("@UNUSED1=SQR(@UNUSED2)"))
         Assert.Equal(1, Condition("@UNUSED2>3&@UNUSED2<5"))
         Assert.Equal(0, Condition("@UNUSED2>4&@UNUSED2<5"))
         Assert.Equal(1, Condition("@UNUSED2>4|@UNUSED2<5"))
+        Dim Parsed As String = "", Unknown As String = ""
+        Assert.Equal(-1, DecodeIfStatement("(@UNUSED2>4", Parsed, Unknown))
         ' An unknown tag is an error at run time, not a zero.
         Assert.Equal(-2, SolveIfStatement("@NOPE,0,=,,"))
     End Sub

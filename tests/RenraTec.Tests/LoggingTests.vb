@@ -67,6 +67,31 @@ Public Class LoggingTests
     End Sub
 
     <Fact>
+    Public Sub FileExitWhileLoggingClosesTheLogWithItsRows()
+        Dim Main As mainFrm = StartMain()
+        Dim Log As String = SetUpLogging("exit.csv")
+        Main.cmdLog.PerformClick()
+        Seconds(Main, 4)
+        Main.mnuExit.PerformClick()
+        Assert.Equal(3, Rows(Log).Length)
+    End Sub
+
+    <Fact>
+    Public Sub AFileChosenToAppendToKeepsItsNameWhenSingleFileIsSelected()
+        StartMain()
+        gLogDaily = 1
+        Dim Setup As LogFileSetupFrm = My.Forms.LogFileSetupFrm
+        Setup.Show()
+        Setup.rbSingleFile.Checked = True
+        Setup.rbAppendToFile.Checked = True
+        Dim Chosen As String = Path.GetFullPath("kept.csv")
+        File.WriteAllText(Chosen, "")
+        ChoosingFile(Setup.OpenFDLogging, Chosen, Sub() Setup.btnOpenLogFile.PerformClick())
+        Setup.cmdExit.PerformClick()
+        Assert.Equal({Chosen, "0"}, {gLogFile, gLogDaily.ToString()})
+    End Sub
+
+    <Fact>
     Public Sub DailyFilesAreNamedDAAndTheDate()
         Dim Main As mainFrm = StartMain()
         Dim Log As String = SetUpLogging("DA" & Format(Today, "ddMMyy") & ".CSV", Daily:=True)

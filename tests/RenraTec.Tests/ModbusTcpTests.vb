@@ -5,7 +5,7 @@ Public Class ModbusTcpTests
         Dim Main As mainFrm = StartMain()
         Using Stub As New Device("hr:1=1234", "hr:2=65535", "hr:10=1", "hr:11=2", "hr:20=2", "hr:21=1", "hr:30=16672", "hr:41=16672", "hr:50=8",
                                  "ir:1=4095", "ir:2=65436", "ir:10=1", "ir:11=2", "ir:20=2", "ir:21=1", "ir:30=49440", "ir:41=16672", "ir:60=2",
-                                 "co:1=1", "co:12=1", "di:3=1")
+                                 "co:1=1", "co:12=1", "di:3=1", "hr:3=32768")
             Assert.Equal({"Connected!"}, OpenLink(Stub.Port))
             DefineTag(1, "HR", HOLDREG, 1, 10, 1)
             DefineTag(2, "HRSIGN", HOLDREG_SIGN, 2)
@@ -24,10 +24,11 @@ Public Class ModbusTcpTests
             DefineTag(15, "CL", COIL, 1)
             DefineTag(16, "IS", INPSTATUS, 3)
             DefineTag(17, "CL12", COIL, 12)
-            Dim Expected As Single() = {123.4, -1, 65538, 65538, 10, 10, 1, 250, -100, 65538, 65538, -10, 10, 1, 1, 1, 1}
+            DefineTag(18, "HRSIGNMIN", HOLDREG_SIGN, 3)
+            Dim Expected As Single() = {123.4, -1, 65538, 65538, 10, 10, 1, 250, -100, 65538, 65538, -10, 10, 1, 1, 1, 1, -32768}
 
             Invoke(Main, "cmdPoll_Click")
-            WaitFor(Function() Enumerable.Range(1, 17).All(Function(N) Math.Abs(IOVRecord(N).Value - Expected(N - 1)) < 0.001),
+            WaitFor(Function() Enumerable.Range(1, 18).All(Function(N) Math.Abs(IOVRecord(N).Value - Expected(N - 1)) < 0.001),
                     Sub() Invoke(Main, "Timer1_Tick"))
             Assert.StartsWith("[0]", Main.TxtTx.Text)
             Assert.NotEqual("", Main.TxtRx.Text)
@@ -44,20 +45,60 @@ Public Class ModbusTcpTests
     End Sub
 
     <Fact>
+    Public Sub ConsecutivePollingReadsBitTagsAndABlankPacketSizeKeepsTheLastOne()
+        Dim Main As mainFrm = StartMain()
+        Using Stub As New Device("hr:50=8", "hr:51=7")
+            Dim Setup As CommPortSetup = My.Forms.CommPortSetup
+            Setup.Show()
+            Setup.chkConsecutive.Checked = True
+            Setup.txtMaxPollRegs.Text = ""
+            Assert.Equal({"Connected!"}, OpenLink(Stub.Port))
+            Assert.True(Setup.IsDisposed)
+            Assert.Equal(50S, gSizeOfPacket)
+            DefineTag(1, "BIT3", HOLDREG_BIT, 5003)
+            DefineTag(2, "NEXT", HOLDREG, 51)
+            Invoke(Main, "cmdPoll_Click")
+            WaitFor(Function() IOVRecord(1).Value = 1 AndAlso IOVRecord(2).Value = 7, Sub() Invoke(Main, "Timer1_Tick"))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub WritesFromControlRulesReachTheDeviceRegisterAndCoil()
         Dim Main As mainFrm = StartMain()
         Using Stub As New Device()
             OpenLink(Stub.Port)
             DefineTag(1, "SETPOINT", HOLDREG, 100, 10, 1)
             DefineTag(2, "PUMP", COIL, 7)
+            DefineTag(3, "TOTAL", HOLDREG_LONG, 200)
             Invoke(Main, "cmdPoll_Click")
             Assert.Equal(1, SetVarValue("@SETPOINT", 32.1))
             Assert.Equal(1, SetVarValue("@PUMP", 1))
+            IOVRecord(3).NewValue = 98304
+            IOVRecord(3).WriteValue = True
             Assert.True(gbOutput)
             ' The next reads of the device give back what was written.
-            WaitFor(Function() Math.Abs(IOVRecord(1).Value - 32.1) < 0.001 AndAlso IOVRecord(2).Value = 1,
+            WaitFor(Function() Math.Abs(IOVRecord(1).Value - 32.1) < 0.001 AndAlso IOVRecord(2).Value = 1 AndAlso IOVRecord(3).Value = 98304,
                     Sub() Invoke(Main, "Timer1_Tick"))
             Assert.False(gbOutput)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AWriteTheDeviceNeverAnswersCountsAsAFailedExchange()
+        Dim Main As mainFrm = StartMain()
+        Using Stub As New Device()
+            OpenLink(Stub.Port)
+            DefineTag(1, "SETPOINT", HOLDREG, 100)
+            Invoke(Main, "cmdPoll_Click")
+            ' Reads until a reply has been taken; the next tick ends the pass.
+            WaitFor(Function() ModbusRecord(1).CommsOK >= 2, Sub() Invoke(Main, "Timer1_Tick"))
+            Invoke(Main, "Timer1_Tick")
+            Answering(Sub() Stub.Stop(), 1)
+            Dim Before As Integer = ModbusRecord(1).CommsOK
+            SetVarValue("@SETPOINT", 5)
+            Invoke(Main, "Timer1_Tick")
+            Invoke(Main, "Timer1_Tick")
+            Assert.Equal(Before - 1, ModbusRecord(1).CommsOK)
         End Using
     End Sub
 

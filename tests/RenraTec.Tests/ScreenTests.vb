@@ -6,8 +6,8 @@ Public Class ScreenTests
     End Sub
 
     ''' <summary>
-    ''' Screen 1 TANKS: LEVEL (a holding register, read/write), SC, and PUMP (a coil) in the first
-    ''' digital row; screen 2 PUMPS: COUNT (a variable, read/write), jumping to screen 1.
+    ''' Screen 1 TANKS: LEVEL (a holding register, read/write), SC, and PUMP (a coil) and SU in the
+    ''' first digital rows; screen 2 PUMPS: COUNT (a variable, read/write), jumping to screen 1.
     ''' </summary>
     Private Shared Function SetUpScreens() As ScreenSetupFrm
         DefineTag(1, "LEVEL", HOLDREG, 1, 10, 1)
@@ -26,6 +26,7 @@ Public Class ScreenTests
         EnterSlot(Setup, 1, "level", True)
         EnterSlot(Setup, 2, "SC")
         EnterSlot(Setup, 21, "PUMP", True)
+        EnterSlot(Setup, 22, "SU", True)
         Setup.cmdNext.PerformClick()
         Setup.txtScreenTitle.Text = "PUMPS"
         EnterSlot(Setup, 1, "COUNT", True)
@@ -83,6 +84,10 @@ Public Class ScreenTests
         Assert.Equal({"Pump", "ON"}, {View.txtTagDig1.Text, View.txtValDig1.Text})
         Assert.True(View.chkDig1.Checked)
         Assert.Equal({Color.Yellow, Color.White}, {View.txtValAn1.BackColor, View.txtValAn2.BackColor})
+        ' The refresh shows a constant in a digital row as the screen does.
+        IOVRecord(1030).Value = 1
+        Invoke(View, "ReadTimer_Tick")
+        Assert.True(View.chkDig2.Checked)
 
         View.cmdNext.PerformClick()
         Assert.Equal("PUMPS", View.txtScreenTitle.Text)
@@ -116,7 +121,13 @@ Public Class ScreenTests
             Invoke(Main, "cmdPoll_Click")
             WaitFor(Function() Math.Abs(IOVRecord(1).Value - 4.2) < 0.001, Sub() Invoke(Main, "Timer1_Tick"))
 
+            ' A second Enter commits nothing, and a value left by Tab is not written.
+            Invoke(View, "tempTxtVal_KeyDown", View.txtValAn1, New KeyEventArgs(Keys.Enter))
             View.cmdNext.PerformClick()
+            Invoke(View, "tempTxtVal_GotFocus", View.txtValAn1, EventArgs.Empty)
+            View.txtValAn1.Text = "9"
+            Invoke(View, "tempTxtVal_LostFocus", View.txtValAn1, EventArgs.Empty)
+            Assert.Equal(0.0F, IOVRecord(3).Value)
             TypeAndEnter(View, View.txtValAn1, "7")
             Assert.Equal(7.0F, IOVRecord(3).Value)
         End Using

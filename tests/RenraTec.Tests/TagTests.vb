@@ -62,6 +62,13 @@ Public Class TagTests
         Tags.cmdPrevious.PerformClick()
         Assert.Equal({"True", "4", "7"}, {Tags.chkExtractBits.Checked.ToString(), Tags.txtStartBit.Text, Tags.txtLastBit.Text})
         Assert.True(IOVRecorda(1).ExtractBits)
+
+        ' Choosing a type fills in its defaults: 0 to 1 for a coil, the tag's own range for an
+        ' analog variable.
+        Tags.cboIOType.Text = "Coil"
+        Assert.Equal({"0", "1"}, {Tags.txtEngVal1.Text, Tags.txtEngVal2.Text})
+        Tags.cboIOType.Text = "Analog Variable"
+        Assert.Equal({"4095", "250"}, {Tags.txtRawVal2.Text, Tags.txtEngVal2.Text})
     End Sub
 
     <Fact>
@@ -77,6 +84,10 @@ Public Class TagTests
         Assert.Equal({"Variable UNUSED2 already in use in Record Number 2"}, Refused("UNUSED2", "1", "10"))
         Assert.Equal({"Error RawValue1 cannot equal RawValue2"}, Refused("LEVEL", "1", "0"))
         Assert.Equal({"Modbus Address must be between 1 and 243 for an input and output"}, Refused("LEVEL", "0", "10"))
+        Assert.Equal({"I/O Address must be between 1 and 65535"}, Answering(Sub()
+                                                                               EnterTag(Tags, "LEVEL", "Holding Register(Integer)", "1", "")
+                                                                               Tags.cmdNext.PerformClick()
+                                                                           End Sub))
         Assert.Equal("1", Tags.txtTagNum.Text)
         Assert.Equal("UNUSED1", IOVRecord(1).TagName)
     End Sub
@@ -85,11 +96,20 @@ Public Class TagTests
     Public Sub DeletingATagMovesTheLaterTagsUp()
         StartMain()
         Dim Tags As TagsSetupFrm = DefineFiveTags()
+        ' A trend pen, an alarm and a digital screen row on later tags; the deleted tag on a
+        ' digital row.
+        gTrendInfo(1, 1) = 3
+        gAlarms(1).TagNumber = 4
+        ScreenRecord(1, 22).TagName = "PUMP"
+        ScreenRecord(1, 22).TagNumber = 3
+        ScreenRecord(1, 21).TagName = "SETPOINT"
         Tags.cboSearch.SelectedIndex = 1
         Answering(Sub() Tags.cmdDelete.PerformClick(), Answer:=DialogResult.Yes)
         Assert.Equal({"LEVEL", "PUMP", "ALARMBIT", "READYBIT"}, Enumerable.Range(1, 4).Select(Function(N) IOVRecord(N).TagName).ToArray())
         Assert.Equal("PUMP", Tags.txtTagName.Text)
         Assert.StartsWith("UNUSED", IOVRecord(1024).TagName)
+        Assert.Equal({2, 3, 2}, {CInt(gTrendInfo(1, 1)), CInt(gAlarms(1).TagNumber), CInt(ScreenRecord(1, 22).TagNumber)})
+        Assert.Equal("", ScreenRecord(1, 21).TagName)
     End Sub
 
     <Fact>
@@ -97,12 +117,16 @@ Public Class TagTests
         Dim Main As mainFrm = StartMain()
         DefineFiveTags().cmdExit.PerformClick()
         Dim Before As IOV() = IOVRecord.Take(6).ToArray()
+        ' An empty slot, with no name and no type, goes out and comes back in its own columns.
+        IOVRecord(6) = Nothing
+        IOVRecord(6).Units = "mV"
         Dim Exported As String = Path.GetFullPath("tags.csv")
         ChoosingFile(Main.SaveFD, Exported, Sub() Invoke(Main, "mnuExportTags_Click"))
         Assert.Equal({"Configuration Set to Default"}, Answering(Sub() Invoke(Main, "mnuNew_Click")))
         Assert.Equal("UNUSED1", IOVRecord(1).TagName)
 
-        ChoosingFile(Main.OpenFD, Exported, Sub() Invoke(Main, "mnuImportTags_Click"))
+        Assert.Empty(ChoosingFile(Main.OpenFD, Exported, Sub() Invoke(Main, "mnuImportTags_Click")))
+        Assert.Equal({"", "mV"}, {IOVRecord(6).TagName, IOVRecord(6).Units})
         For N As Integer = 1 To 5
             Assert.Equal({Before(N).TagName, Before(N).IOType.ToString(), Before(N).IONo.ToString(), Before(N).ModbusAddr.ToString()},
                          {IOVRecord(N).TagName, IOVRecord(N).IOType.ToString(), IOVRecord(N).IONo.ToString(), IOVRecord(N).ModbusAddr.ToString()})
@@ -129,6 +153,30 @@ Public Class TagTests
         Assert.Equal({4003, 3000105}, {IOVRecord(11).IONo, IOVRecord(12).IONo})
         Assert.Equal(7S, IOVRecord(12).ModbusAddr)
         Assert.Equal("ON", IOVRecord(10).DigValue2)
+
+        ' Near the end the rows fill the slots up to 1024 and stop there.
+        Tags.cboSearch.SelectedIndex = 1022
+        ChoosingFile(My.Forms.mainFrm.OpenFD, Exported, Sub() Tags.CmdImport.PerformClick(), "END", "7")
+        Assert.Equal({"END_PUMP", "END_ALARMBIT", "TS"}, {IOVRecord(1023).TagName, IOVRecord(1024).TagName, IOVRecord(1025).TagName})
+    End Sub
+
+    <Fact>
+    Public Sub AnImportStopsAtARowWithoutBitsAndLeavesTheFileFreeToMend()
+        Dim Main As mainFrm = StartMain()
+        Dim Tags As TagsSetupFrm = My.Forms.TagsSetupFrm
+        Tags.Show()
+        Dim Csv As String = Path.GetFullPath("bits.csv")
+        Dim Rows As String() = {"TAG,DESCRIPTION,MODBUS ADDRESS,IO TYPE,IO ADDRESS,LOG TO DISK,RAW VAL1,RAW VAL2,ENG VAL1,ENG VAL2,DIG VAL1,DIG VAL2,UNITS,EXTRACT,START BIT,END BIT",
+                                "FLOW,Flow,1,HOLDREG,5,N, 0, 10, 0, 1,,,l/s,N,0,0", "LEVEL,Level,1,HOLDREG,6,N, 0, 10, 0, 1,,,m,N,,"}
+        For Each Import As Action In {Sub() Invoke(Main, "mnuImportTags_Click"), Sub() Tags.CmdImport.PerformClick()}
+            File.WriteAllLines(Csv, Rows)
+            Assert.StartsWith("Error Importing File", ChoosingFile(Main.OpenFD, Csv, Import, "P", "1").Single())
+            Assert.EndsWith("FLOW", IOVRecord(1).TagName)
+            ' The file is closed, so it can be mended and imported again.
+            File.WriteAllLines(Csv, Rows.Take(2))
+            Assert.Empty(ChoosingFile(Main.OpenFD, Csv, Import, "P", "1"))
+        Next
+        Assert.Equal("P_FLOW", IOVRecord(1).TagName)
     End Sub
 
 End Class

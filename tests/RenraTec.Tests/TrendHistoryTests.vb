@@ -42,8 +42,14 @@ Public Class TrendHistoryTests
         Assert.Equal({3.0, 30.0}, {Curve(View, 1)(Last).Y, Curve(View, 2)(Last).Y})
         Assert.InRange(Date.FromOADate(Curve(View, 1)(Last).X), Now.AddSeconds(-5), Now)
 
+        ' Samples logged between two refreshes are added oldest first, and at most 200 of them.
+        IOVRecord(1).Value = 5
+        Seconds(Main, 1)
         IOVRecord(1).Value = 4
         Seconds(Main, 1)
+        Invoke(View, "TimerTrend_Tick")
+        Assert.Equal({5.0, 4.0}, {Curve(View, 1)(Last - 1).Y, Curve(View, 1)(Last).Y})
+        Seconds(Main, 250)
         Invoke(View, "TimerTrend_Tick")
         Assert.Equal(4.0, Curve(View, 1)(Curve(View, 1).Count - 1).Y)
 
@@ -71,11 +77,14 @@ Public Class TrendHistoryTests
         gTrendInfo(1, 1) = 1
         For Slot As Integer = 1 To NUM_TREND_PTS
             AIs(1, Slot) = Slot
+            AIsTime(Slot) = #1/1/2000#.AddSeconds(Slot)
         Next
         EndPos = 199
         Dim View As ViewTrendsFrm = My.Forms.ViewTrendsFrm
         View.Show()
         Assert.Equal({10000.0, 1.0, 199.0}, {Curve(View, 1)(0).Y, Curve(View, 1)(1).Y, Curve(View, 1)(199).Y})
+        ' The time axis ends at the newest point.
+        Assert.Equal(Curve(View, 1)(199).X, View.ZGraph1.GraphPane.XAxis.Scale.Max)
     End Sub
 
     <Fact>
@@ -149,6 +158,13 @@ Public Class TrendHistoryTests
         Assert.Equal({"No More Points To Plot"}, Answering(Sub() History.cmdForward.PerformClick()))
         History.cmdBackward.PerformClick()
         Assert.Equal(200.0, Plotted(History, 0)(199).Y)
+
+        ' The first eight of more selected items are plotted.
+        For Item As Integer = 0 To 9
+            History.lstbxVariables.SetSelected(Item, True)
+        Next
+        Assert.Equal(8, History.ZGraph1.GraphPane.CurveList.Count)
+        Assert.Equal("ANALOG VARIABLE 7", History.ZGraph1.GraphPane.CurveList(7).Label.Text)
     End Sub
 
     <Fact>
@@ -193,13 +209,20 @@ Public Class TrendHistoryTests
     End Sub
 
     <Fact>
-    Public Sub HistoryRefusesTheLogBeingWritten()
+    Public Sub HistoryOpensALogWithoutRowsAndRefusesTheLogBeingWritten()
         Dim Main As mainFrm = StartMain()
+        Dim Empty As String = WriteLog(Main, "empty.csv", True, 1, 0)
+        Dim Shown As String = WriteLog(Main, "shown.csv", True, 1, 3)
         Dim Log As String = WriteLog(Main, "running.csv", True, 1, 1)
         Main.cmdLog.PerformClick()
         Dim History As ViewHistoryFrm = My.Forms.ViewHistoryFrm
         History.Show()
+        Assert.Equal({"No More Points To Plot"}, ChoosingFile(History.OpenFD, Empty, Sub() History.cmdSelectFile.PerformClick()))
+        ChoosingFile(History.OpenFD, Shown, Sub() History.cmdSelectFile.PerformClick())
         Assert.Equal({"Cannot View Current Logging File " & Log}, ChoosingFile(History.OpenFD, Log, Sub() History.cmdSelectFile.PerformClick()))
+        ' The file shown stays the one plotted.
+        History.lstbxVariables.SetSelected(1, True)
+        Assert.Equal(3.0, Plotted(History, 0)(2).Y)
         Main.cmdLog.PerformClick()
     End Sub
 
