@@ -10,15 +10,19 @@ Public Class HelpPrintTests
     End Sub
 
     ''' <summary>
-    ''' Runs Job, answering its page setup and print dialogs with OK, and returns the PDF that the
-    ''' stand-in printer writes (CUPS with cups-pdf as the default printer, set up by .ci/run).
+    ''' Runs Job, answering its page setup and print dialogs with OK (choosing Printer in the print
+    ''' dialog where given), and returns the PDF that the stand-in printer writes (CUPS with
+    ''' cups-pdf printers PDF, the default, and PDF2, set up by .ci/run).
     ''' </summary>
-    Private Shared Function Printed(ByVal Job As Action) As String
+    Private Shared Function Printed(ByVal Job As Action, Optional ByVal Printer As String = Nothing) As String
         Dim Folder As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
         Directory.CreateDirectory(Folder)
         Dim Before As String() = Directory.GetFiles(Folder)
         Answering(Job, OnTick:=Sub()
                                    For Each Dialog As Form In Application.OpenForms.Cast(Of Form)().Where(Function(Open) Open.Modal AndAlso Open.GetType().Name <> "MessageBoxForm").ToList()
+                                       For Each Printers As ComboBox In Dialog.Controls.OfType(Of Control)().SelectMany(Function(Part) Part.Controls.OfType(Of ComboBox)()).Where(Function(Box) Printer IsNot Nothing AndAlso Box.Items.Contains(Printer))
+                                           Printers.SelectedItem = Printer
+                                       Next
                                        Dim Ok As Button = Dialog.Controls.OfType(Of Control)().SelectMany(Function(Part) Part.Controls.OfType(Of Button)().Concat(If(TypeOf Part Is Button, {CType(Part, Button)}, {}))).FirstOrDefault(Function(B) B.Text.Replace("&", "") = "OK" OrElse B.Text.Replace("&", "") = "Print")
                                        If Ok IsNot Nothing Then Ok.PerformClick()
                                    Next
@@ -44,7 +48,9 @@ Public Class HelpPrintTests
         Dim Main As mainFrm = StartMain()
         Dim History As ViewHistoryFrm = TrendHistoryTests.OpenHistory(TrendHistoryTests.WriteLog(Main, "printed.csv", True, 1, 20))
         History.lstbxVariables.SetSelected(1, True)
-        Assert.StartsWith("%PDF", File.ReadAllText(Printed(Sub() History.cmdPrint.PerformClick())))
+        ' The printer chosen in the print dialog prints the graph.
+        Assert.StartsWith("%PDF", File.ReadAllText(Printed(Sub() History.cmdPrint.PerformClick(), "PDF2")))
+        Assert.Equal("PDF2", History.ZGraph1.PrintDocument.PrinterSettings.PrinterName)
     End Sub
 
 End Class
