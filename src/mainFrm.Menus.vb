@@ -6,10 +6,6 @@ Partial Public Class mainFrm
     Private f As Integer
     Private r As Long
 
-    '*******************************************************************************
-    '       mainFrm  Code Module 4
-    '*******************************************************************************
-
     Private Sub mnuViewComms_Click(sender As Object, e As EventArgs) Handles mnuViewComms.Click
         CommsFrm.Show()
     End Sub
