@@ -245,14 +245,6 @@ Module DASFUNCS
     Public Const INPUTREG_SIGN As Integer = 15
     Public Const HOLDREG_BIT As Integer = 16
     Public Const INPUTREG_BIT As Integer = 17
-    Public Const DIG_INPUT_1 As Integer = 1
-    Public Const DIG_OUTPUT_5 As Integer = 5
-    Public Const MODE_6 As Integer = 6
-    Public Const KTOGGLE_SWITCH_12 As Integer = 12
-    Public Const K_DIG_VALUE_13 As Integer = 13
-    Public Const K_CALC_VALUE_15 As Integer = 15
-    Public Const K_COUNTER_16 As Integer = 16
-    Public Const K_ANALOG_VALUE_17 As Integer = 17
 
     Public Const DAQ_TEST As Integer = 0
     Public Const DAQ_MODBUS As Integer = 1

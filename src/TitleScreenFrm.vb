@@ -56,7 +56,7 @@ Public Class TitleScreenFrm
 
     End Sub
 
-    Private Sub Label1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtRegd.Click
+    Private Sub TxtRegd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtRegd.Click
 
     End Sub
 

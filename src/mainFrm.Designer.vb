@@ -47,8 +47,8 @@ Partial Class mainFrm
         Me.OpenFD = New System.Windows.Forms.OpenFileDialog
         Me.SaveFD = New System.Windows.Forms.SaveFileDialog
         Me.CommPort = New System.IO.Ports.SerialPort(Me.components)
-        Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
-        Me.Timer2 = New System.Windows.Forms.Timer(Me.components)
+        Me.PollTimer = New System.Windows.Forms.Timer(Me.components)
+        Me.IOPeriodTimer = New System.Windows.Forms.Timer(Me.components)
         Me.LblLog = New System.Windows.Forms.Label
         Me.LblAlarm = New System.Windows.Forms.Label
         Me.LblPoll = New System.Windows.Forms.Label
@@ -80,7 +80,7 @@ Partial Class mainFrm
         '
         Me.mnuFile.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuNew, Me.mnuLoad, Me.mnuSave, Me.mnuSaveAs, Me.mnuImportTags, Me.mnuExportTags, Me.mnuExit})
         Me.mnuFile.Name = "mnuFile"
-        Me.mnuFile.Size = New System.Drawing.Size(35, NUM_ALARMS_20)
+        Me.mnuFile.Size = New System.Drawing.Size(35, 20)
         Me.mnuFile.Text = "&File"
         '
         'mnuNew
@@ -129,7 +129,7 @@ Partial Class mainFrm
         '
         Me.mnuSetup.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuSetComm, Me.mnuSetTags, Me.mnuSetPeriod, Me.mnuSetScreens, Me.mnuSetTrends, Me.mnuSetLogging, Me.mnuSetAlarms, Me.mnuSetControlLanguage})
         Me.mnuSetup.Name = "mnuSetup"
-        Me.mnuSetup.Size = New System.Drawing.Size(47, NUM_ALARMS_20)
+        Me.mnuSetup.Size = New System.Drawing.Size(47, 20)
         Me.mnuSetup.Text = "&Setup"
         '
         'mnuSetComm
@@ -210,7 +210,7 @@ Partial Class mainFrm
         '
         Me.mnuView.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuViewReadings, Me.mnuViewMinMax, Me.mnuViewTrends, Me.mnuViewAlarms, Me.mnuViewHistory, Me.mnuViewComms})
         Me.mnuView.Name = "mnuView"
-        Me.mnuView.Size = New System.Drawing.Size(41, NUM_ALARMS_20)
+        Me.mnuView.Size = New System.Drawing.Size(41, 20)
         Me.mnuView.Text = "&View"
         '
         'mnuViewReadings
@@ -252,19 +252,19 @@ Partial Class mainFrm
         'mnuRegistration
         '
         Me.mnuRegistration.Name = "mnuRegistration"
-        Me.mnuRegistration.Size = New System.Drawing.Size(77, NUM_ALARMS_20)
+        Me.mnuRegistration.Size = New System.Drawing.Size(77, 20)
         Me.mnuRegistration.Text = "&Registration"
         '
         'mnuHelp
         '
         Me.mnuHelp.Name = "mnuHelp"
-        Me.mnuHelp.Size = New System.Drawing.Size(40, NUM_ALARMS_20)
+        Me.mnuHelp.Size = New System.Drawing.Size(40, 20)
         Me.mnuHelp.Text = "&Help"
         '
         'mnuAbout
         '
         Me.mnuAbout.Name = "mnuAbout"
-        Me.mnuAbout.Size = New System.Drawing.Size(48, NUM_ALARMS_20)
+        Me.mnuAbout.Size = New System.Drawing.Size(48, 20)
         Me.mnuAbout.Text = "&About"
         '
         'cmdAlarms
@@ -307,15 +307,15 @@ Partial Class mainFrm
         '
         Me.OpenFD.FileName = "OpenFileDialog1"
         '
-        'Timer1
+        'PollTimer
         '
-        Me.Timer1.Enabled = True
-        Me.Timer1.Interval = 25
+        Me.PollTimer.Enabled = True
+        Me.PollTimer.Interval = 25
         '
-        'Timer2
+        'IOPeriodTimer
         '
-        Me.Timer2.Enabled = True
-        Me.Timer2.Interval = 1000
+        Me.IOPeriodTimer.Enabled = True
+        Me.IOPeriodTimer.Interval = 1000
         '
         'LblLog
         '
@@ -379,7 +379,7 @@ Partial Class mainFrm
         '
         Me.TxtReopens.Location = New System.Drawing.Point(383, 32)
         Me.TxtReopens.Name = "TxtReopens"
-        Me.TxtReopens.Size = New System.Drawing.Size(37, NUM_ALARMS_20)
+        Me.TxtReopens.Size = New System.Drawing.Size(37, 20)
         Me.TxtReopens.TabIndex = 5
         '
         'Label3
@@ -404,7 +404,7 @@ Partial Class mainFrm
         '
         Me.TxtRx.Location = New System.Drawing.Point(65, 73)
         Me.TxtRx.Name = "TxtRx"
-        Me.TxtRx.Size = New System.Drawing.Size(355, NUM_ALARMS_20)
+        Me.TxtRx.Size = New System.Drawing.Size(355, 20)
         Me.TxtRx.TabIndex = 2
         '
         'Label1
@@ -420,7 +420,7 @@ Partial Class mainFrm
         '
         Me.TxtTx.Location = New System.Drawing.Point(63, 32)
         Me.TxtTx.Name = "TxtTx"
-        Me.TxtTx.Size = New System.Drawing.Size(232, NUM_ALARMS_20)
+        Me.TxtTx.Size = New System.Drawing.Size(232, 20)
         Me.TxtTx.TabIndex = 0
         '
         'LblAlarmDesc

@@ -11,13 +11,13 @@ Imports Microsoft.Win32
 Partial Public Class mainFrm
     Inherits System.Windows.Forms.Form
 
-    Private a As Integer
-    Private b As Integer
-    Private d As Integer
-    Private l As Integer
-    Private p As Long
+    Private OldIOPeriodUnit As Integer
+    Private OldIOPeriod As Integer
+    Private SampleDue As Integer
+    Private SilentTicks As Integer
+    Private PortReopens As Long
 
-    Private Sub Timer2_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer2.Tick
+    Private Sub IOPeriodTimer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles IOPeriodTimer.Tick
         Dim Loop1 As Integer
         Dim Trend As Integer   'What trend Data to Turn to
         Dim iVar As Integer    'General purpose index
@@ -43,34 +43,34 @@ Partial Public Class mainFrm
             End If
         End If
 
-        ' l counts ticks in which none of devices 1 to 243 answered; any answer, or polling being
+        ' SilentTicks counts ticks in which none of devices 1 to 243 answered; any answer, or polling being
         ' off, puts it back to zero.
-        l = l + 1
+        SilentTicks = SilentTicks + 1
 
 
         If gbPolling Then
-            For loop1 = 1 To 243
+            For loop1 = 1 To MAX_RTUS
                 If ModbusRecord(loop1).CommsOK > 0 Then
-                    l = 0
+                    SilentTicks = 0
                 End If
 
 
             Next loop1
 
         Else
-            l = 0
+            SilentTicks = 0
         End If
 
 
         ' More than 30 silent ticks reopen the serial port and count the reopen. A TCP link is not
         ' reopened here.
-        If l > NUM_CONTROLS_30 Then
+        If SilentTicks > 30 Then
             If TCP_On = 0 Then
                 OpenComPort(gSerialPortNo, lngBaudRate, gDataBits, sParity, gStopBits)
 
-                l = 0
-                p = p + 1
-                TxtReopens.Text = Str(p)
+                SilentTicks = 0
+                PortReopens = PortReopens + 1
+                TxtReopens.Text = Str(PortReopens)
             Else
 
 
@@ -133,60 +133,58 @@ Partial Public Class mainFrm
         'Do Logs and Alarms
         Dim lngAlarmTime As Long = Now.TimeOfDay.TotalSeconds
 
-        ' a and b hold the unit and period from the last tick, so the timer is only reset when
+        ' OldIOPeriodUnit and OldIOPeriod hold the unit and period from the last tick, so the timer is only reset when
         ' they change. Unit 1000 is seconds with a 1 second tick; unit 1 ticks every IOPeriod
         ' milliseconds, and Timer.Interval throws if IOPeriod is below 1.
-        If Not a = DASFUNCS.gIOPeriodUnit Then
+        If Not OldIOPeriodUnit = DASFUNCS.gIOPeriodUnit Then
 
 
             'Check period unit
             If DASFUNCS.gIOPeriodUnit = 1000 Then
                 ' the period is seconds
-                Timer2.Interval = 1000
+                IOPeriodTimer.Interval = 1000
             End If
 
             If DASFUNCS.gIOPeriodUnit = 1 Then
                 'the period is milliseconds
-                Timer2.Interval = DASFUNCS.IOPeriod
+                IOPeriodTimer.Interval = DASFUNCS.IOPeriod
             End If
 
             'Set the Old Values for comparison next time
-            a = DASFUNCS.gIOPeriodUnit
-            b = DASFUNCS.IOPeriod
+            OldIOPeriodUnit = DASFUNCS.gIOPeriodUnit
+            OldIOPeriod = DASFUNCS.IOPeriod
 
 
             'Reset Averaging code until next Tick
             DASFUNCS.gADCCount = 0
-            r = lngAlarmTime
 
         End If
 
         ' Covers a period change made while the unit stays in milliseconds.
-        If DASFUNCS.gIOPeriodUnit = 1 And Not b = DASFUNCS.IOPeriod Then
+        If DASFUNCS.gIOPeriodUnit = 1 And Not OldIOPeriod = DASFUNCS.IOPeriod Then
             'Set it
-            Timer2.Interval = DASFUNCS.IOPeriod
+            IOPeriodTimer.Interval = DASFUNCS.IOPeriod
 
             'Set the Old Values for comparison next time
-            b = DASFUNCS.IOPeriod
+            OldIOPeriod = DASFUNCS.IOPeriod
 
 
             'Reset Averaging code until next Tick
             DASFUNCS.gADCCount = 0
-            r = lngAlarmTime
         End If
 
         'See if we are avergaing data
-        d = 0
+        SampleDue = 0
 
-        ' In seconds mode a sample is taken on each IOPeriod-th new second. With IOPeriod 5, d is
-        ' set on every fifth second that differs from gOldTime.
+        ' In seconds mode a sample is taken on each IOPeriod-th new second. With IOPeriod 5,
+        ' SampleDue is set on every fifth second that differs from gOldTime.
         If DASFUNCS.gIOPeriodUnit = 1000 Then
             'Seconds
             If Not gOldTime = lngAlarmTime Then
                 DASFUNCS.gTimer = DASFUNCS.gTimer + 1
                 If DASFUNCS.gTimer >= DASFUNCS.IOPeriod Then
                     DASFUNCS.gTimer = 0
-                    d = -1
+                    SampleDue = -1
                 End If
             End If
 
@@ -197,16 +195,16 @@ Partial Public Class mainFrm
         If DASFUNCS.gIOPeriodUnit = 1 Then
             'Milliseconds
             'Millisecons update
-            d = -1
+            SampleDue = -1
         End If
 
         'Do we average or not depends on AverageData flag
 
-        If Not d = 0 Then
+        If Not SampleDue = 0 Then
 
 
             'accumulate averaging data
-            For loop1 = 1 To 1024
+            For loop1 = 1 To NUM_IOV
                 'Check for maximum value
                 sngA = IOVRecord(loop1).Value
                 ' Min and max are only updated on sample ticks and only for records 1 to 1024, so
@@ -231,19 +229,19 @@ Partial Public Class mainFrm
                 LOGFUNCS.IncrementTrendData()
                 loop2 = 1
                 Trend = 1
-                For loop1 = 1 To 200 'No. of Trend Data Samples
+                For loop1 = 1 To NUM_TREND_LINES 'No. of Trend Data Samples
 
                     ' There are 4 pens per trend, so 200 samples span 50 trends. loop1 6 reads
                     ' trend 2, pen 2. A pen index outside 1 to 1024 plots as zero.
                     iVar = DASFUNCS.gTrendInfo(Trend, loop2)
-                    If iVar > 0 And iVar <= 1024 Then
+                    If iVar > 0 And iVar <= NUM_IOV Then
                         'This AI has been specified
                         AIs(loop1, DASFUNCS.EndPos) = IOVRecord(iVar).Value
                     Else
                         'There are not this many AIs selected or its disconnected
                         'Set the value to zero
 
-                        AIs(loop1, DASFUNCS.EndPos) = CSng(0.0)
+                        AIs(loop1, DASFUNCS.EndPos) = 0
                     End If
 
                     loop2 = loop2 + 1
@@ -314,17 +312,17 @@ Partial Public Class mainFrm
                     LOGFUNCS.IncrementTrendData()
                     loop2 = 1
                     Trend = 1
-                    For loop1 = 1 To 200 'No. of Trend Data Samples
+                    For loop1 = 1 To NUM_TREND_LINES 'No. of Trend Data Samples
 
                         iVar = DASFUNCS.gTrendInfo(Trend, loop2)
-                        If iVar > 0 And iVar <= 1024 Then
+                        If iVar > 0 And iVar <= NUM_IOV Then
                             'This AI has been specified
                             AIs(loop1, DASFUNCS.EndPos) = IOVRecord(iVar).Value
                         Else
                             'There are not this many AIs selected or its disconnected
                             'Set the value to zero
 
-                            AIs(loop1, DASFUNCS.EndPos) = CSng(0.0)
+                            AIs(loop1, DASFUNCS.EndPos) = 0
                         End If
 
                         loop2 = loop2 + 1
@@ -356,10 +354,6 @@ Partial Public Class mainFrm
             gOldTime = lngAlarmTime
         End If
 
-
-    End Sub
-
-    Private Sub ToolStripStatusLabel1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
     End Sub
 

@@ -34,47 +34,46 @@ Partial Public Class mainFrm
             ' Open in Random mode with the runtime's default record length. The file must have
             ' been written with the same length, or every later read is misaligned.
             FileOpen(1, gSourceFile, OpenMode.Random)     'open file
-            RetVal = 1
 
 
             ' Fields are positional, so every read below must follow the order the file was
             ' written in. Any failure jumps to LoadError, and values read before it stay loaded.
-            For X = 1 To 256
+            For X = 1 To NUM_IOV_256
                 FileGet(1, IOVRecord(X))
                 ' Live values of types 1 and 13 are reset to 0 rather than taken from the file.
-                If IOVRecord(X).IOType = 1 Or IOVRecord(X).IOType = 13 Then IOVRecord(X).Value = 0
+                If IOVRecord(X).IOType = HOLDREG Or IOVRecord(X).IOType = DAQVARIABLE Then IOVRecord(X).Value = 0
                 ' Net effect: types 1 to 10 and 12 to 15 end with IONo Mod 10000, so 1234567
                 ' becomes 4567; the bit types 16 and 17 keep six digits (IONo Mod 1000000). Type
                 ' 11 keeps IONo as read.
-                If IOVRecord(X).IOType >= 1 And IOVRecord(X).IOType <= 5 Then IOVRecord(X).IONo = IOVRecord(X).IONo Mod 10000
-                If IOVRecord(X).IOType >= 14 And IOVRecord(X).IOType < 16 Then IOVRecord(X).IONo = IOVRecord(X).IONo Mod 10000
-                If IOVRecord(X).IOType >= 16 Then IOVRecord(X).IONo = IOVRecord(X).IONo Mod 1000000
-                If IOVRecord(X).IOType >= 6 And IOVRecord(X).IOType <= 10 Then IOVRecord(X).IONo = IOVRecord(X).IONo Mod 10000
-                If IOVRecord(X).IOType = 15 Then IOVRecord(X).IONo = IOVRecord(X).IONo Mod 10000
-                If IOVRecord(X).IOType = 17 Then IOVRecord(X).IONo = IOVRecord(X).IONo Mod 1000000
-                If IOVRecord(X).IOType >= 12 And IOVRecord(X).IOType < 16 Then IOVRecord(X).IONo = IOVRecord(X).IONo Mod 10000
+                If IOVRecord(X).IOType >= HOLDREG And IOVRecord(X).IOType <= HOLDREG_REV_FP Then IOVRecord(X).IONo = IOVRecord(X).IONo Mod 10000
+                If IOVRecord(X).IOType >= HOLDREG_SIGN And IOVRecord(X).IOType < HOLDREG_BIT Then IOVRecord(X).IONo = IOVRecord(X).IONo Mod 10000
+                If IOVRecord(X).IOType >= HOLDREG_BIT Then IOVRecord(X).IONo = IOVRecord(X).IONo Mod 1000000
+                If IOVRecord(X).IOType >= INPUTREG And IOVRecord(X).IOType <= INPUTREG_REV_FP Then IOVRecord(X).IONo = IOVRecord(X).IONo Mod 10000
+                If IOVRecord(X).IOType = INPUTREG_SIGN Then IOVRecord(X).IONo = IOVRecord(X).IONo Mod 10000
+                If IOVRecord(X).IOType = INPUTREG_BIT Then IOVRecord(X).IONo = IOVRecord(X).IONo Mod 1000000
+                If IOVRecord(X).IOType >= INPSTATUS And IOVRecord(X).IOType < HOLDREG_BIT Then IOVRecord(X).IONo = IOVRecord(X).IONo Mod 10000
             Next
 
             ' All 256 slots are added before the index is sorted once. The AddToDb result is not
             ' used.
-            For X = 1 To 256
-                i = AddToDb(IOVRecord(X).TagName, X)
+            For X = 1 To NUM_IOV_256
+                AddToDb(IOVRecord(X).TagName, X)
             Next
 
             LoadAndSortDbIndex()
-            For X = 1 To 10
+            For X = 1 To NUM_SCREENS_10
                 FileGet(1, ScreenTitle(X))
-                For i = 1 To 10
+                For i = 1 To NUM_FIELDS_10
                     FileGet(1, ScreenRecord(X, i))
                 Next
                 ' Slots 21 to 30 are filled from these reads; slots 11 to 20 are never read here.
-                For i = 11 To NUM_ALARMS_20
+                For i = 11 To 20
                     FileGet(1, ScreenRecord(X, i + 10))
                 Next
             Next X
 
-            For X = 1 To 10
-                For i = 1 To 4
+            For X = 1 To NUM_TRENDS_10
+                For i = 1 To NUM_TRENDS_4
                     FileGet(1, gTrendInfo(X, i))
                 Next
             Next
@@ -192,34 +191,34 @@ LoadError:
 
             For X = 1 To NUM_IOV_256
                 FileGet(1, IOVRecord(X))
-                If IOVRecord(X).IOType = 1 Or IOVRecord(X).IOType = 13 Then IOVRecord(X).Value = 0
-                If IOVRecord(X).IOType >= 1 And IOVRecord(X).IOType <= 5 Then IOVRecord(X).IONo = IOVRecord(X).IONo Mod 10000
-                If IOVRecord(X).IOType >= 14 And IOVRecord(X).IOType < 16 Then IOVRecord(X).IONo = IOVRecord(X).IONo Mod 10000
-                If IOVRecord(X).IOType >= 16 Then IOVRecord(X).IONo = IOVRecord(X).IONo Mod 1000000
-                If IOVRecord(X).IOType >= 6 And IOVRecord(X).IOType <= 10 Then IOVRecord(X).IONo = IOVRecord(X).IONo Mod 10000
-                If IOVRecord(X).IOType = 15 Then IOVRecord(X).IONo = IOVRecord(X).IONo Mod 10000
-                If IOVRecord(X).IOType = 17 Then IOVRecord(X).IONo = IOVRecord(X).IONo Mod 1000000
-                If IOVRecord(X).IOType >= 12 And IOVRecord(X).IOType < 16 Then IOVRecord(X).IONo = IOVRecord(X).IONo Mod 10000
+                If IOVRecord(X).IOType = HOLDREG Or IOVRecord(X).IOType = DAQVARIABLE Then IOVRecord(X).Value = 0
+                If IOVRecord(X).IOType >= HOLDREG And IOVRecord(X).IOType <= HOLDREG_REV_FP Then IOVRecord(X).IONo = IOVRecord(X).IONo Mod 10000
+                If IOVRecord(X).IOType >= HOLDREG_SIGN And IOVRecord(X).IOType < HOLDREG_BIT Then IOVRecord(X).IONo = IOVRecord(X).IONo Mod 10000
+                If IOVRecord(X).IOType >= HOLDREG_BIT Then IOVRecord(X).IONo = IOVRecord(X).IONo Mod 1000000
+                If IOVRecord(X).IOType >= INPUTREG And IOVRecord(X).IOType <= INPUTREG_REV_FP Then IOVRecord(X).IONo = IOVRecord(X).IONo Mod 10000
+                If IOVRecord(X).IOType = INPUTREG_SIGN Then IOVRecord(X).IONo = IOVRecord(X).IONo Mod 10000
+                If IOVRecord(X).IOType = INPUTREG_BIT Then IOVRecord(X).IONo = IOVRecord(X).IONo Mod 1000000
+                If IOVRecord(X).IOType >= INPSTATUS And IOVRecord(X).IOType < HOLDREG_BIT Then IOVRecord(X).IONo = IOVRecord(X).IONo Mod 10000
             Next
 
             For X = 1 To NUM_IOV_256
 
-                i = AddToDb(IOVRecord(X).TagName, X)
+                AddToDb(IOVRecord(X).TagName, X)
 
             Next
 
             LoadAndSortDbIndex()
-            For X = 1 To 10
+            For X = 1 To NUM_SCREENS_10
                 FileGet(1, ScreenTitle(X))
-                For i = 1 To 10
+                For i = 1 To NUM_FIELDS_10
                     FileGet(1, ScreenRecord(X, i))
                 Next
-                For i = 11 To NUM_ALARMS_20
+                For i = 11 To 20
                     FileGet(1, ScreenRecord(X, i + 10))
                 Next i
             Next
-            For X = 1 To 10
-                For i = 1 To 4
+            For X = 1 To NUM_TRENDS_10
+                For i = 1 To NUM_TRENDS_4
                     FileGet(1, gTrendInfo(X, i))
                 Next
             Next

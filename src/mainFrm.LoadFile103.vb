@@ -11,7 +11,6 @@ Partial Public Class mainFrm
         Dim start As Integer
         Dim i As Integer
         Dim j As Integer
-        Dim BinSearch As Integer
         ' Dir gives only the file name, or "" when the file does not exist. No file leaves
         ' everything unloaded with a packet size of 50.
         Str = Dir(DASFUNCS.gSourceFile)
@@ -27,53 +26,53 @@ Partial Public Class mainFrm
         ' one shifts every later field.
         FileOpen(1, DASFUNCS.gSourceFile, OpenMode.Random, , , 200)
         FileGet(1, FileVersion)
-        For i = 1 To 1024
+        For i = 1 To DASFUNCS.NUM_IOV
             FileGet(1, DASFUNCS.IOVRecord(i))
-            If DASFUNCS.IOVRecord(i).IOType = 1 Or DASFUNCS.IOVRecord(i).IOType = 13 Then
+            If DASFUNCS.IOVRecord(i).IOType = DASFUNCS.HOLDREG Or DASFUNCS.IOVRecord(i).IOType = DASFUNCS.DAQVARIABLE Then
                 DASFUNCS.IOVRecord(i).Value = 0
             End If
             ' Mod 10000 keeps the last four digits, so 123456 becomes 3456. Mod 1000000 keeps six,
             ' for the bit types 16 and 17, which the four-digit checks leave alone.
-            If DASFUNCS.IOVRecord(i).IOType >= 1 And DASFUNCS.IOVRecord(i).IOType <= 5 Then
+            If DASFUNCS.IOVRecord(i).IOType >= DASFUNCS.HOLDREG And DASFUNCS.IOVRecord(i).IOType <= DASFUNCS.HOLDREG_REV_FP Then
                 DASFUNCS.IOVRecord(i).IONo = DASFUNCS.IOVRecord(i).IONo Mod 10000
             End If
-            If DASFUNCS.IOVRecord(i).IOType >= 14 And DASFUNCS.IOVRecord(i).IOType < 16 Then
+            If DASFUNCS.IOVRecord(i).IOType >= DASFUNCS.HOLDREG_SIGN And DASFUNCS.IOVRecord(i).IOType < DASFUNCS.HOLDREG_BIT Then
                 DASFUNCS.IOVRecord(i).IONo = DASFUNCS.IOVRecord(i).IONo Mod 10000
             End If
-            If DASFUNCS.IOVRecord(i).IOType >= 16 Then
+            If DASFUNCS.IOVRecord(i).IOType >= DASFUNCS.HOLDREG_BIT Then
                 DASFUNCS.IOVRecord(i).IONo = DASFUNCS.IOVRecord(i).IONo Mod 1000000
             End If
-            If DASFUNCS.IOVRecord(i).IOType >= 6 And DASFUNCS.IOVRecord(i).IOType <= 10 Then
+            If DASFUNCS.IOVRecord(i).IOType >= DASFUNCS.INPUTREG And DASFUNCS.IOVRecord(i).IOType <= DASFUNCS.INPUTREG_REV_FP Then
                 DASFUNCS.IOVRecord(i).IONo = DASFUNCS.IOVRecord(i).IONo Mod 10000
             End If
-            If DASFUNCS.IOVRecord(i).IOType = 15 Then
+            If DASFUNCS.IOVRecord(i).IOType = DASFUNCS.INPUTREG_SIGN Then
                 DASFUNCS.IOVRecord(i).IONo = DASFUNCS.IOVRecord(i).IONo Mod 10000
             End If
-            If DASFUNCS.IOVRecord(i).IOType = 17 Then
+            If DASFUNCS.IOVRecord(i).IOType = DASFUNCS.INPUTREG_BIT Then
                 DASFUNCS.IOVRecord(i).IONo = DASFUNCS.IOVRecord(i).IONo Mod 1000000
             End If
-            If DASFUNCS.IOVRecord(i).IOType >= 12 And DASFUNCS.IOVRecord(i).IOType < 16 Then
+            If DASFUNCS.IOVRecord(i).IOType >= DASFUNCS.INPSTATUS And DASFUNCS.IOVRecord(i).IOType < DASFUNCS.HOLDREG_BIT Then
                 DASFUNCS.IOVRecord(i).IONo = DASFUNCS.IOVRecord(i).IONo Mod 10000
             End If
         Next
         ' The index is sorted only after all 1024 tags have been added.
-        For i = 1 To 1024
-            BinSearch = DAQTEST.AddToDb(DASFUNCS.IOVRecord(i).TagName, i)
+        For i = 1 To DASFUNCS.NUM_IOV
+            DAQTEST.AddToDb(DASFUNCS.IOVRecord(i).TagName, i)
         Next
         DAQTEST.LoadAndSortDbIndex()
-        For i = 1 To 50
+        For i = 1 To DASFUNCS.NUM_SCREENS
             FileGet(1, DASFUNCS.ScreenTitle(i))
-            For j = 1 To 10
+            For j = 1 To NUM_FIELDS_10
                 FileGet(1, DASFUNCS.ScreenRecord(i, j))
             Next
-            For j = 11 To NUM_ALARMS_20
+            For j = 11 To 20
                 FileGet(1, DASFUNCS.ScreenRecord(i, j + 10))
             Next
         Next
 
-        For i = 1 To 50
+        For i = 1 To DASFUNCS.NUM_TRENDS
             FileGet(1, DASFUNCS.gTrendTitle(i))
-            For j = 1 To 4
+            For j = 1 To NUM_TRENDS_4
                 FileGet(1, DASFUNCS.gTrendInfo(i, j))
             Next
         Next
@@ -104,13 +103,13 @@ Partial Public Class mainFrm
         FileGet(1, LOGFUNCS.gLogDir)
         FileGet(1, LOGFUNCS.gLogDateFormat)
         ' Saved alarms come back with no status or message, so none shows as raised on load.
-        For i = 1 To 50
+        For i = 1 To ALARMS.NUM_ALARMS
             FileGet(1, ALARMS.gAlarms(i))
             ALARMS.gAlarms(i).Status = 0
             ALARMS.gAlarms(i).Msg = ""
         Next i
         FileGet(1, ALARMS.gAlarmEnable)
-        For i = 1 To 150
+        For i = 1 To RenraTec.CONTROLS.NUM_CONTROLS
             FileGet(1, RenraTec.CONTROLS.gControlArray(i).Ifa)
             FileGet(1, RenraTec.CONTROLS.gControlArray(i).Thena)
             FileGet(1, RenraTec.CONTROLS.gControlArray(i).Elsea)
@@ -146,7 +145,7 @@ Partial Public Class mainFrm
         Call DASFUNCS.InitDAQ()
         ' The count becomes the index of the first rule whose Then and Else are both blank, or 150
         ' if none is. With rules 1 to 3 filled and rule 4 blank, it is 4.
-        For i = 1 To 150
+        For i = 1 To RenraTec.CONTROLS.NUM_CONTROLS
             If Trim(RenraTec.CONTROLS.gControlArray(i).Thena) = "" And Trim(RenraTec.CONTROLS.gControlArray(i).Elsea) = "" Then
                 RenraTec.CONTROLS.gNum_Controls = i
                 Exit For

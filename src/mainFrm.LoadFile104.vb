@@ -14,12 +14,6 @@ Partial Public Class mainFrm
     ''' not found or a read fails.
     ''' </summary>
     Private Function LoadAFile104() As Integer
-        Dim TempIOV As DASFUNCS.IOV
-        Dim TempIOVa As DASFUNCS.IOVa
-        Dim TempScreenDetails As DASFUNCS.ScreenDetails
-        Dim TempScreen As DASFUNCS.Screen
-        Dim TempRecords As Array = DASFUNCS.IOVRecord
-        Dim TempAlarm As ALARMS.Alarm
         Dim TempFileName As String = Dir$(DASFUNCS.gSourceFile)        'dir retuns file name inc extension
         Dim TempStart As Integer
         Dim TempPos As Integer
@@ -39,53 +33,53 @@ Partial Public Class mainFrm
         FileOpen(1, DASFUNCS.gSourceFile, OpenMode.Random, OpenAccess.Default, , 200)
         FileGet(1, FileVersion)
         'load only iovs screens and trends, alarms, controls and ain info(?)
-        For i = 1 To 1024
+        For i = 1 To DASFUNCS.NUM_IOV
             FileGet(1, DASFUNCS.IOVRecord(i))
             ' Live digital values are reset to 0 so stale input states are not restored from the
             ' file.
-            If (DASFUNCS.IOVRecord(i).IOType = DASFUNCS.DIG_INPUT_1 Or DASFUNCS.IOVRecord(i).IOType = DASFUNCS.K_DIG_VALUE_13) Then DASFUNCS.IOVRecord(i).Value = 0
-            If (DASFUNCS.IOVRecord(i).IOType >= DASFUNCS.DIG_INPUT_1 And DASFUNCS.IOVRecord(i).IOType <= DASFUNCS.DIG_OUTPUT_5) Then
+            If (DASFUNCS.IOVRecord(i).IOType = DASFUNCS.HOLDREG Or DASFUNCS.IOVRecord(i).IOType = DASFUNCS.DAQVARIABLE) Then DASFUNCS.IOVRecord(i).Value = 0
+            If (DASFUNCS.IOVRecord(i).IOType >= DASFUNCS.HOLDREG And DASFUNCS.IOVRecord(i).IOType <= DASFUNCS.HOLDREG_REV_FP) Then
                 ' Keeps only the low digits of the channel number, e.g. 123456 Mod 10000 = 3456.
                 DASFUNCS.IOVRecord(i).IONo = DASFUNCS.IOVRecord(i).IONo Mod 10000
             End If
-            If (DASFUNCS.IOVRecord(i).IOType >= 14 And DASFUNCS.IOVRecord(i).IOType < DASFUNCS.K_COUNTER_16) Then DASFUNCS.IOVRecord(i).IONo = DASFUNCS.IOVRecord(i).IONo Mod 10000
-            If (DASFUNCS.IOVRecord(i).IOType >= DASFUNCS.K_COUNTER_16) Then DASFUNCS.IOVRecord(i).IONo = DASFUNCS.IOVRecord(i).IONo Mod 1000000
-            If (DASFUNCS.IOVRecord(i).IOType >= DASFUNCS.MODE_6 And DASFUNCS.IOVRecord(i).IOType <= 10) Then
+            If (DASFUNCS.IOVRecord(i).IOType >= DASFUNCS.HOLDREG_SIGN And DASFUNCS.IOVRecord(i).IOType < DASFUNCS.HOLDREG_BIT) Then DASFUNCS.IOVRecord(i).IONo = DASFUNCS.IOVRecord(i).IONo Mod 10000
+            If (DASFUNCS.IOVRecord(i).IOType >= DASFUNCS.HOLDREG_BIT) Then DASFUNCS.IOVRecord(i).IONo = DASFUNCS.IOVRecord(i).IONo Mod 1000000
+            If (DASFUNCS.IOVRecord(i).IOType >= DASFUNCS.INPUTREG And DASFUNCS.IOVRecord(i).IOType <= DASFUNCS.INPUTREG_REV_FP) Then
                 DASFUNCS.IOVRecord(i).IONo = DASFUNCS.IOVRecord(i).IONo Mod 10000
             End If
-            If (DASFUNCS.IOVRecord(i).IOType = DASFUNCS.K_CALC_VALUE_15) Then DASFUNCS.IOVRecord(i).IONo = DASFUNCS.IOVRecord(i).IONo Mod 10000
-            If (DASFUNCS.IOVRecord(i).IOType = DASFUNCS.K_ANALOG_VALUE_17) Then DASFUNCS.IOVRecord(i).IONo = DASFUNCS.IOVRecord(i).IONo Mod 1000000
+            If (DASFUNCS.IOVRecord(i).IOType = DASFUNCS.INPUTREG_SIGN) Then DASFUNCS.IOVRecord(i).IONo = DASFUNCS.IOVRecord(i).IONo Mod 10000
+            If (DASFUNCS.IOVRecord(i).IOType = DASFUNCS.INPUTREG_BIT) Then DASFUNCS.IOVRecord(i).IONo = DASFUNCS.IOVRecord(i).IONo Mod 1000000
 
-            If (DASFUNCS.IOVRecord(i).IOType >= DASFUNCS.KTOGGLE_SWITCH_12 And DASFUNCS.IOVRecord(i).IOType < DASFUNCS.K_COUNTER_16) Then DASFUNCS.IOVRecord(i).IONo = DASFUNCS.IOVRecord(i).IONo Mod 10000
+            If (DASFUNCS.IOVRecord(i).IOType >= DASFUNCS.INPSTATUS And DASFUNCS.IOVRecord(i).IOType < DASFUNCS.HOLDREG_BIT) Then DASFUNCS.IOVRecord(i).IONo = DASFUNCS.IOVRecord(i).IONo Mod 10000
         Next
-        For i = 1 To 1024    'so must load the ain ranges cos ranging is only done in the dialogbox
+        For i = 1 To DASFUNCS.NUM_IOV    'so must load the ain ranges cos ranging is only done in the dialogbox
             FileGet(1, DASFUNCS.IOVRecorda(i))
         Next
         'must load the values only
 
         'if iorecord is zero must add it to the dbase
-        For i = 1 To 1024
+        For i = 1 To DASFUNCS.NUM_IOV
             ' Every tag is added before LoadAndSortDbIndex runs, so the index is sorted once over
             ' all 1024 entries.
-            TempPos = DAQTEST.AddToDb(DASFUNCS.IOVRecord(i).TagName, i)
+            DAQTEST.AddToDb(DASFUNCS.IOVRecord(i).TagName, i)
         Next
 
         DAQTEST.LoadAndSortDbIndex()
 
 
-        For i = 1 To 50
+        For i = 1 To DASFUNCS.NUM_SCREENS
             FileGet(1, DASFUNCS.ScreenTitle(i))
-            For TempPos = 1 To 10
+            For TempPos = 1 To NUM_FIELDS_10
                 FileGet(1, DASFUNCS.ScreenRecord(i, TempPos))
             Next
-            For TempPos = 11 To NUM_ALARMS_20
+            For TempPos = 11 To 20
                 FileGet(1, DASFUNCS.ScreenRecord(i, TempPos + 10))
             Next
         Next
 
-        For i = 1 To 50
+        For i = 1 To DASFUNCS.NUM_TRENDS
             FileGet(1, DASFUNCS.gTrendTitle(i))
-            For TempPos = 1 To 4
+            For TempPos = 1 To NUM_TRENDS_4
                 FileGet(1, DASFUNCS.gTrendInfo(i, TempPos))
             Next
         Next
@@ -122,7 +116,7 @@ Partial Public Class mainFrm
         FileGet(1, LOGFUNCS.gLogDir)
         FileGet(1, LOGFUNCS.gLogDateFormat)
 
-        For i = 1 To 50
+        For i = 1 To ALARMS.NUM_ALARMS
             FileGet(1, ALARMS.gAlarms(i))
             ' Alarm state and message are cleared so a reloaded project starts with no active
             ' alarms.
@@ -131,7 +125,7 @@ Partial Public Class mainFrm
         Next
         FileGet(1, ALARMS.gAlarmEnable)
 
-        For i = 1 To 150
+        For i = 1 To RenraTec.CONTROLS.NUM_CONTROLS
             FileGet(1, RenraTec.CONTROLS.gControlArray(i).Ifa)
             FileGet(1, RenraTec.CONTROLS.gControlArray(i).Thena)
             FileGet(1, RenraTec.CONTROLS.gControlArray(i).Elsea)
@@ -182,7 +176,7 @@ Partial Public Class mainFrm
 
         'UPDATE OLD BATCHES (bug fix)
         'check for enabled controls
-        For i = 1 To 150
+        For i = 1 To RenraTec.CONTROLS.NUM_CONTROLS
             ' The count ends at the first rule with no Then and no Else text, and includes that
             ' slot. If no such rule exists, the count is 150.
             If RenraTec.CONTROLS.gControlArray(i).ThenA = "" And RenraTec.CONTROLS.gControlArray(i).ElseA = "" Then

@@ -16,18 +16,10 @@ Partial Public Class mainFrm
 
     'Function to Load all Variables to Screen and IO
     Private Function LoadAFile105() As Integer
-        Dim IOV As DASFUNCS.IOV
-        Dim IOVa As DASFUNCS.IOVa
-        Dim ScreenDetails As DASFUNCS.ScreenDetails
-        Dim Screen As DASFUNCS.Screen
         Dim x As Integer
         Dim Y As Integer
-        Dim TagDbIndex As Integer
         Dim File As String
         Dim idx As Integer
-        Dim DummyAlarm As ALARMS.Alarm
-
-        Dim RecLen As Array = IOVRecord
 
 
         ' When the file is missing, Dir returns "" and the load ends with no message. The result
@@ -48,23 +40,23 @@ Partial Public Class mainFrm
 
         'Load  IOV
         'Loads 1024 IOV Records
-        For x = 1 To 1024
+        For x = 1 To NUM_IOV
             FileGet(1, IOVRecord(x))
 
             ' Values of IOType 1 and 13 tags are not restored from the file; they start at 0.
-            If IOVRecord(x).IOType = 1 Or IOVRecord(x).IOType = 13 Then
+            If IOVRecord(x).IOType = HOLDREG Or IOVRecord(x).IOType = DAQVARIABLE Then
                 IOVRecord(x).Value = 0
             End If
         Next
 
         'Load IOV Array
-        For x = 1 To 1024
+        For x = 1 To NUM_IOV
             FileGet(1, IOVRecorda(x))
         Next
 
         'Add To Tag DataBase
-        For x = 1 To 1024
-            TagDbIndex = AddToDb(IOVRecord(x).TagName, x)
+        For x = 1 To NUM_IOV
+            AddToDb(IOVRecord(x).TagName, x)
         Next
 
         ' Runs once, after all 1024 tags have been added.
@@ -72,7 +64,7 @@ Partial Public Class mainFrm
 
         '  Load Screen Details and Screens
         'Load Screen Title Records 1-50
-        For x = 1 To 50
+        For x = 1 To NUM_SCREENS
             FileGet(1, ScreenTitle(x))
 
             'Def: Load 0-10 and 11-20 for Set (GD) Points
@@ -82,7 +74,7 @@ Partial Public Class mainFrm
             Next Y
 
             'Load Screen Records 1-50, Channels 21-30
-            For Y = 11 To NUM_ALARMS_20
+            For Y = 11 To 20
                 ' File fields 11-20 are stored in ScreenRecord slots 21-30. This load never writes
                 ' slots 11-20.
                 FileGet(1, ScreenRecord(x, Y + 10))
@@ -91,7 +83,7 @@ Partial Public Class mainFrm
         Next x
 
         'Load Trends Titles
-        For x = 1 To 50
+        For x = 1 To NUM_TRENDS
             FileGet(1, gTrendTitle(x))
 
             'Load Trend Info - Ptr to IOV - 4 Trends per Screen
@@ -138,7 +130,7 @@ Partial Public Class mainFrm
         FileGet(1, gLogDateFormat)
 
 
-        For idx = 1 To NUM_ALARMS_50
+        For idx = 1 To NUM_ALARMS
             FileGet(1, gAlarms(idx))
             ' Status and message are cleared so no alarm starts out active with a message from the
             ' saved file.
@@ -150,7 +142,7 @@ Partial Public Class mainFrm
 
 
         'Control
-        For idx = 1 To 150
+        For idx = 1 To NUM_CONTROLS
             FileGet(1, gControlArray(idx).Ifa)
             FileGet(1, gControlArray(idx).Thena)
             FileGet(1, gControlArray(idx).Elsea)
@@ -196,7 +188,7 @@ Partial Public Class mainFrm
 
         ' gNum_Controls becomes the first row whose Then and Else are both empty, or 150 if no row
         ' is. Example: rows 1-3 filled and row 4 blank gives 4.
-        For idx = 1 To 150 Step 1
+        For idx = 1 To NUM_CONTROLS
             If (gControlArray(idx).Thena = "") And (gControlArray(idx).Elsea = "") Then
                 gNum_Controls = idx
                 Exit For
@@ -240,18 +232,10 @@ InfileError1:
     ''' a row. Returns True (-1 as Integer) on success and 0 on any failure.
     ''' </summary>
     Private Function LoadAFile106() As Integer
-        Dim IOV As DASFUNCS.IOV
-        Dim IOVa As DASFUNCS.IOVa
-        Dim ScreenDetails As DASFUNCS.ScreenDetails
-        Dim Screen As DASFUNCS.Screen
         Dim x As Integer
         Dim Y As Integer
-        Dim TagDbIndex As Integer
         Dim File As String
         Dim idx As Integer
-        Dim DummyAlarm As ALARMS.Alarm
-
-        Dim RecLen As Array = IOVRecord
 
 
         File = Dir(gSourceFile)
@@ -268,30 +252,30 @@ InfileError1:
 
         'Load  IOV
         'Loads 1024 IOV Records
-        For x = 1 To 1024
+        For x = 1 To NUM_IOV
             FileGet(1, IOVRecord(x))
 
             ' Values of IOType 1 and 13 tags are not restored from the file; they start at 0.
-            If IOVRecord(x).IOType = 1 Or IOVRecord(x).IOType = 13 Then
+            If IOVRecord(x).IOType = HOLDREG Or IOVRecord(x).IOType = DAQVARIABLE Then
                 IOVRecord(x).Value = 0
             End If
         Next
 
         'Load IOV Array
-        For x = 1 To 1024
+        For x = 1 To NUM_IOV
             FileGet(1, IOVRecorda(x))
         Next
 
         'Add To Tag DataBase
-        For x = 1 To 1024
-            TagDbIndex = AddToDb(IOVRecord(x).TagName, x)
+        For x = 1 To NUM_IOV
+            AddToDb(IOVRecord(x).TagName, x)
         Next
 
         LoadAndSortDbIndex()
 
         'Load Screen Details and Screens
         'Load Screen Title Records 1-50
-        For x = 1 To 50
+        For x = 1 To NUM_SCREENS
             FileGet(1, ScreenTitle(x))
 
             'Load Screen Records 1-50, Channels 1 - 34
@@ -303,7 +287,7 @@ InfileError1:
         Next x
 
         'Load Trends Titles
-        For x = 1 To 50
+        For x = 1 To NUM_TRENDS
             FileGet(1, gTrendTitle(x))
 
             'Load Trend Info - Ptr to IOV - 4 Trends per Screen
@@ -350,7 +334,7 @@ InfileError1:
         FileGet(1, gLogDateFormat)
 
 
-        For idx = 1 To NUM_ALARMS_50
+        For idx = 1 To NUM_ALARMS
             FileGet(1, gAlarms(idx))
             ' Status and message are cleared so no alarm starts out active with a message from the
             ' saved file.
@@ -362,7 +346,7 @@ InfileError1:
 
 
         'Control
-        For idx = 1 To 150
+        For idx = 1 To NUM_CONTROLS
             FileGet(1, gControlArray(idx).Ifa)
             FileGet(1, gControlArray(idx).Thena)
             FileGet(1, gControlArray(idx).Elsea)
@@ -405,7 +389,7 @@ InfileError1:
         InitDAQ()
 
         ' Same count as in LoadAFile105: the first row with empty Then and Else, or 150.
-        For idx = 1 To 150 Step 1
+        For idx = 1 To NUM_CONTROLS
             If (gControlArray(idx).Thena = "") And (gControlArray(idx).Elsea = "") Then
                 gNum_Controls = idx
                 Exit For

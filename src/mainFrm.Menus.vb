@@ -3,9 +3,6 @@ Imports System.IO
 Partial Public Class mainFrm
     Inherits System.Windows.Forms.Form
 
-    Private f As Integer
-    Private r As Long
-
     Private Sub mnuViewComms_Click(sender As Object, e As EventArgs) Handles mnuViewComms.Click
         CommsFrm.Show()
     End Sub
@@ -30,13 +27,13 @@ Partial Public Class mainFrm
     Private Sub mnuViewMinMax_Click(sender As Object, e As EventArgs) Handles mnuViewMinMax.Click
         MinMaxFrm.Show()
     End Sub
-    Private Sub AboutToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles mnuAbout.Click
+    Private Sub mnuAbout_Click(sender As Object, e As EventArgs) Handles mnuAbout.Click
         TitleScreenFrm.Show()
     End Sub
     Private Sub mnuSetPeriod_Click(sender As Object, e As EventArgs) Handles mnuSetPeriod.Click
         PeriodSetupFrm.Show()
     End Sub
-    Private Sub mnuLogParams_Click(sender As Object, e As EventArgs) Handles mnuLogFileParams.Click
+    Private Sub mnuLogFileParams_Click(sender As Object, e As EventArgs) Handles mnuLogFileParams.Click
         LogFileSetupFrm.Show()
     End Sub
     Private Sub mnuSetScreens_Click(sender As Object, e As EventArgs) Handles mnuSetScreens.Click
@@ -55,7 +52,7 @@ Partial Public Class mainFrm
         ViewReadingsFrm.Show()
     End Sub
     Private Sub SaveAFile()
-        Dim x, y, NoOfChars As Integer
+        Dim x, y As Integer
         On Error GoTo HandleError
         ' Every record written below must fit the 200-byte record length. Channel 1 is shared with
         ' WriteConfigFile and LoadAAFile, so each closes it before the next opens it.
@@ -67,28 +64,27 @@ Partial Public Class mainFrm
         ' record in turn.
         FilePut(1, FileVersion, -1)
         '*** Writes Information About Inputs/ Outputs
-        For x = 1 To 1024
-            NoOfChars = Len(IOVRecord(x).label)
+        For x = 1 To NUM_IOV
             FilePut(1, IOVRecord(x), -1)
         Next
 
         '*** Writes Information About Inputs/ Outputs
-        For x = 1 To 1024
+        For x = 1 To NUM_IOV
             FilePut(1, IOVRecorda(x), -1)
         Next
 
         '*** Writes Information About Screens/ Outputs
-        For x = 1 To 50
+        For x = 1 To NUM_SCREENS
             FilePut(1, ScreenTitle(x), -1)
-            For y = 1 To 34
+            For y = 1 To NUM_FIELDS_34
                 FilePut(1, ScreenRecord(x, y), -1)
             Next
         Next
 
         '*** Writes Information About Trends
-        For x = 1 To 50
+        For x = 1 To NUM_TRENDS
             FilePut(1, gTrendTitle(x), -1)
-            For y = 1 To 4
+            For y = 1 To NUM_TRENDS_4
                 FilePut(1, gTrendInfo(x, y), -1)
             Next
         Next
@@ -121,11 +117,11 @@ Partial Public Class mainFrm
 
         FilePut(1, gLogDateFormat, -1)
 
-        For x = 1 To 50
+        For x = 1 To NUM_ALARMS
             FilePut(1, gAlarms(x), -1)
         Next
         FilePut(1, gAlarmEnable, -1)
-        For x = 1 To 150
+        For x = 1 To NUM_CONTROLS
             FilePut(1, gControlArray(x).Ifa, -1)
             FilePut(1, gControlArray(x).Thena, -1)
             FilePut(1, gControlArray(x).Elsea, -1)
@@ -169,8 +165,8 @@ HandleError:
         SaveFD.FileName = ""
         SaveFD.OverwritePrompt = True
         Result = SaveFD.ShowDialog()
-        ' 2 is DialogResult.Cancel. The setup file and the stored path are then left unchanged.
-        If (Result = 2) Then Exit Sub
+        ' Cancel leaves the setup file and the stored path unchanged.
+        If (Result = DialogResult.Cancel) Then Exit Sub
         gSourceFile = SaveFD.FileName
         ' The chosen path is stored in directory.suf beside the executable before the setup is
         ' written, so FindConfigFile can return it later.
@@ -222,23 +218,23 @@ HandleError:
         '* See Page 34 of PCMF
         '*** Default Modbus Addresses ***
 
-        For x = 1 To 243
+        For x = 1 To MAX_RTUS
             ModbusRecord(x).Address = x
         Next
 
         '*** Set Defaults for Analog Variables and Set ModbusAddress ***
-        For x = 1 To 1024
+        For x = 1 To NUM_IOV
             IOVRecord(x).label = "ANALOG VARIABLE " & x
             IOVRecord(x).TagName = "UNUSED" & x
 
             ' Each default tag is added to the tag database here, and the index is sorted once,
             ' after all 1024 are in.
-            y = AddToDb(IOVRecord(x).TagName, x)
+            AddToDb(IOVRecord(x).TagName, x)
             IOVRecord(x).ModbusAddr = 0
             IOVRecord(x).IOName = "Analog Variable"
             IOVRecord(x).IONo = 0
-            IOVRecord(x).AnOrDig = 0
-            IOVRecord(x).IOType = 13 ' Map to Variable
+            IOVRecord(x).AnOrDig = ANALOG
+            IOVRecord(x).IOType = DAQVARIABLE ' Map to Variable
             IOVRecord(x).RawValue1 = 0
             IOVRecord(x).EngValue1 = 0
             IOVRecord(x).RawValue2 = 10
@@ -265,8 +261,8 @@ HandleError:
         LoadAndSortDbIndex()
 
         '*** Set Up Defaults for Screens
-        For x = 1 To 50
-            For y = 1 To 34
+        For x = 1 To NUM_SCREENS
+            For y = 1 To NUM_FIELDS_34
                 ScreenRecord(x, y).TagName = ""
                 ScreenRecord(x, y).TagNumber = 0
             Next
@@ -275,7 +271,7 @@ HandleError:
         Next
 
 
-        For x = 1 To 50
+        For x = 1 To NUM_TRENDS
             gTrendTitle(x) = x & "-TREND"
         Next x
     End Sub
@@ -293,7 +289,7 @@ HandleError:
         '*** Loop Through the system checking if any digital statuses have changed
         '*** This is achieved to compare observed status AND Desired status and see if any change needs
         '*** logging
-        For i = 1 To 50
+        For i = 1 To NUM_ALARMS
             Msg = "" '*** Clear Alarm Message
             ' Status 1 is a high alarm, 2 a low alarm and 4 back to normal. 3 is accepted and can
             ' only lead to normal. Values outside 0 to 4 are reset to 0.
@@ -306,7 +302,7 @@ HandleError:
             If (TagRec > 0) Then
 
                 AnOrDig = IOVRecord(TagRec).AnOrDig ' Do We have an AnalogInput? True or false
-                If (AnOrDig = 0) Then
+                If (AnOrDig = ANALOG) Then
                     Val = IOVRecord(TagRec).Value
                     HiVal = gAlarms(i).HiVal
                     LoVal = gAlarms(i).LoVal
@@ -331,7 +327,7 @@ HandleError:
                         Beep()
                     End If
                 End If
-                If (AnOrDig = 1) Then
+                If (AnOrDig = DIGITAL) Then
                     Val = IOVRecord(TagRec).Value
                     HiVal = gAlarms(i).HiVal
                     LoVal = gAlarms(i).LoVal
@@ -356,16 +352,16 @@ HandleError:
                 If (Msg <> "") Then
                     LblAlarmDesc.Text = Msg
                     gAlarms(i).Msg = Msg
-                    ' Once the index passes 150, entries 1 to 150 shift down one place and entry 0
-                    ' is dropped. Writing then resumes at 150, so slots 0 to 150 hold the 151
-                    ' newest messages.
-                    If (gAlmMsgNo > 150) Then
+                    ' Once the index passes NUM_ALARM_MSG (150), entries 1 to 150 shift down one
+                    ' place and entry 0 is dropped. Writing then resumes at 150, so slots 0 to 150
+                    ' hold the 151 newest messages.
+                    If (gAlmMsgNo > NUM_ALARM_MSG) Then
                         y = 1
-                        For x = 0 To 149
+                        For x = 0 To NUM_ALARM_MSG - 1
                             gAlarmMsg(x) = gAlarmMsg(y)
                             y = y + 1
                         Next
-                        gAlmMsgNo = 150
+                        gAlmMsgNo = NUM_ALARM_MSG
                     End If
                     gAlarmMsg(gAlmMsgNo) = Msg
                     gAlmMsgNo = gAlmMsgNo + 1
@@ -374,7 +370,7 @@ HandleError:
             End If
         Next i
 
-        For i = 1 To 50
+        For i = 1 To NUM_ALARMS
             CurrentStatus = gAlarms(i).Status
             ' Status 4 counts as active too, so the label keeps the last normal message. It is
             ' cleared only when every alarm is at 0.
@@ -393,7 +389,6 @@ HandleError:
         Dim min, hrs As Long
         Dim sec As Long
         Dim TimeGONE, totalsecs As Long
-        Dim rcf As Drawing.Color
         If gLogOn = 0 Then '*** Starts Logging
             '*** Checks that a log file name does exist
             If gLogFile = "" Then

@@ -1,9 +1,8 @@
 Partial Public Class mainFrm
     Inherits System.Windows.Forms.Form
 
-    Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
+    Private Sub PollTimer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PollTimer.Tick
         ' Static locals keep their values between ticks.
-        Static XMitErrorCount, RecvErrorCount As Integer
         Static PollingEnabled, OutputsEnabled As Boolean
         Static dSeconds As Long
         Static IOVNo As Integer
@@ -70,7 +69,7 @@ Partial Public Class mainFrm
                     bFound = False
                     ' Records run from 1 to 1024. A sent record has WriteValue cleared, so the
                     ' next scan moves past it.
-                    Do While IOVNo <= 1024 And Not bFound
+                    Do While IOVNo <= NUM_IOV And Not bFound
                         If IOVRecord(IOVNo).WriteValue And IOVRecord(IOVNo).ModbusAddr > 0 Then
                             bFound = True
                         Else
@@ -83,7 +82,7 @@ Partial Public Class mainFrm
 
                         ' Types 16 and 17 pack register and bit into IONo: IONo 4007 means
                         ' register 40, bit 7.
-                        If Poll.IOType <> 17 And Poll.IOType <> 16 Then
+                        If Poll.IOType <> INPUTREG_BIT And Poll.IOType <> HOLDREG_BIT Then
                             RegNo = IOVRecord(IOVNo).IONo
                         Else
                             RegNo = IOVRecord(IOVNo).IONo \ 100
@@ -124,7 +123,7 @@ Partial Public Class mainFrm
                         End If
                         ' Single-bit write: the other bits come from RawRegister of the last read.
                         ' For example, IONo 4003 with NewValue 1 clears bit 3 and ORs in 8.
-                        If Poll.IOType = 16 Then
+                        If Poll.IOType = HOLDREG_BIT Then
                             bitval = 1
                             m = IOVRecord(IOVNo).IONo Mod 100
                             convval = IOVRecord(IOVNo).NewValue
@@ -137,18 +136,18 @@ Partial Public Class mainFrm
                             IOVRecord(IOVNo).NewValue = (IOVRecordb(IOVNo).RawRegister And bitval)
                             IOVRecord(IOVNo).NewValue = IOVRecord(IOVNo).NewValue Or convval
                         End If
-                        If Poll.IOType = 1 Or Poll.IOType = 16 Then
+                        If Poll.IOType = HOLDREG Or Poll.IOType = HOLDREG_BIT Then
                             Call WriteAOP_Modbus(Poll.Address, Poll.Start, IOVRecord(IOVNo).NewValue)
                             ' NewValue was overwritten with the packed register, so it is set back
                             ' to the point's value.
                             IOVRecord(IOVNo).NewValue = IOVRecord(IOVNo).Value
                         End If
-                        If Poll.IOType = 14 Then
+                        If Poll.IOType = HOLDREG_SIGN Then
                             lwd10 = IOVRecord(IOVNo).NewValue
                             Call WriteAOP_Modbus(Poll.Address, Poll.Start, lwd10)
                             IOVRecord(IOVNo).NewValue = IOVRecord(IOVNo).Value
                         End If
-                        If Poll.IOType = 2 Then
+                        If Poll.IOType = HOLDREG_LONG Then
                             ' Type 2 sends lwd32 (the high word, NewValue \ &H10000) first and the
                             ' low 16 bits second. Type 3 sends them in the reverse order.
                             lwd32 = IOVRecord(IOVNo).NewValue \ &H10000
@@ -156,25 +155,25 @@ Partial Public Class mainFrm
                             Call Write2AOPs_Modbus(Poll.Address, Poll.Start, lwd32, lwd10)
                             IOVRecord(IOVNo).NewValue = IOVRecord(IOVNo).Value
                         End If
-                        If Poll.IOType = 3 Then
+                        If Poll.IOType = HOLDREG_REV_LONG Then
                             lwd32 = IOVRecord(IOVNo).NewValue \ &H10000
                             lwd10 = IOVRecord(IOVNo).NewValue And &HFFFF&
                             Call Write2AOPs_Modbus(Poll.Address, Poll.Start, lwd10, lwd32)
                             IOVRecord(IOVNo).NewValue = IOVRecord(IOVNo).Value
                         End If
-                        If Poll.IOType = 4 Then
+                        If Poll.IOType = HOLDREG_FP Then
                             ' The words sent are lwd32 and lwd10 as left by ConvertToIEEE754. Type
                             ' 5 swaps their order.
                             Call ConvertToIEEE754(IOVRecord(IOVNo).NewValue)
                             Call Write2AOPs_Modbus(Poll.Address, Poll.Start, lwd32, lwd10)
                             IOVRecord(IOVNo).NewValue = IOVRecord(IOVNo).Value
                         End If
-                        If Poll.IOType = 5 Then
+                        If Poll.IOType = HOLDREG_REV_FP Then
                             Call ConvertToIEEE754(IOVRecord(IOVNo).NewValue)
                             Call Write2AOPs_Modbus(Poll.Address, Poll.Start, lwd10, lwd32)
                             IOVRecord(IOVNo).NewValue = IOVRecord(IOVNo).Value
                         End If
-                        If Poll.IOType = 11 Then
+                        If Poll.IOType = COIL Then
                             Call WriteDOP_Modbus(Poll.Address, Poll.Start, IOVRecord(IOVNo).NewValue)
                             IOVRecord(IOVNo).NewValue = IOVRecord(IOVNo).Value
                         End If
@@ -221,15 +220,14 @@ Partial Public Class mainFrm
                 If ComStage = 0 Then
                     ' Each pass starts with every point unmarked, so each point is read once per
                     ' pass.
-                    For IOVIdx = 1 To 1024
+                    For IOVIdx = 1 To NUM_IOV
                         IOVRecord(IOVIdx).Polled = False
                     Next
                     ComStage = 1
-                    PollNo = 1
                 End If
                 If ComStage = 1 Then
                     'find address
-                    For IOVIdx = 1 To 1024
+                    For IOVIdx = 1 To NUM_IOV
                         ' IOVs lists the records in the current request and ends at the first 0.
                         ' Stage 3 relies on that terminator.
                         IOVs(IOVIdx) = 0
@@ -237,7 +235,7 @@ Partial Public Class mainFrm
                     SegNo = 1
                     IOVIdx = 1
                     bFound = False
-                    Do While IOVIdx <= 1024 And Not bFound
+                    Do While IOVIdx <= NUM_IOV And Not bFound
                         If Not IOVRecord(IOVIdx).Polled And IOVRecord(IOVIdx).ModbusAddr > 0 Then
                             bFound = True
                         Else
@@ -247,7 +245,7 @@ Partial Public Class mainFrm
                     If bFound Then
                         Poll.Address = IOVRecord(IOVIdx).ModbusAddr
                         Poll.IOType = IOVRecord(IOVIdx).IOType
-                        If Poll.IOType <> 17 And Poll.IOType <> 16 Then
+                        If Poll.IOType <> INPUTREG_BIT And Poll.IOType <> HOLDREG_BIT Then
                             RegNo = IOVRecord(IOVIdx).IONo
                         Else
                             RegNo = IOVRecord(IOVIdx).IONo \ 100
@@ -257,10 +255,10 @@ Partial Public Class mainFrm
                         Poll.Num = 2
                         AddressIncrement = 1
                         ' Types 2 to 5 and 7 to 10 span two registers.
-                        If Poll.IOType > 1 And Poll.IOType <= 5 Then AddressIncrement = 2
-                        If Poll.IOType > 6 And Poll.IOType <= 10 Then AddressIncrement = 2
+                        If Poll.IOType > HOLDREG And Poll.IOType <= HOLDREG_REV_FP Then AddressIncrement = 2
+                        If Poll.IOType > INPUTREG And Poll.IOType <= INPUTREG_REV_FP Then AddressIncrement = 2
                         gPacketSize = gSizeOfPacket * 2
-                        If gModbusType <> 0 Then
+                        If gModbusType <> RTUs Then
                             gPacketSize = gSizeOfPacket
                         End If
                         ' Only points in the same segment as the first one are grouped, so a
@@ -274,8 +272,8 @@ Partial Public Class mainFrm
                         End If
                         IOVs(SegNo) = IOVIdx
                         SegNo += 1
-                        For IOVIdx2 = IOVIdx + 1 To 1024
-                            If Poll.IOType <> 17 And Poll.IOType <> 16 Then
+                        For IOVIdx2 = IOVIdx + 1 To NUM_IOV
+                            If Poll.IOType <> INPUTREG_BIT And Poll.IOType <> HOLDREG_BIT Then
                                 RegNo = IOVRecord(IOVIdx2).IONo
                             Else
                                 RegNo = IOVRecord(IOVIdx2).IONo \ 100
@@ -314,7 +312,7 @@ Partial Public Class mainFrm
                                 Do While idx < SegNo And Not bFound
                                     j = IOVRecord(IOVs(idx)).IONo
                                     ' Bit types hold register * 100 + bit; the walk is by register.
-                                    If Poll.IOType = 16 Or Poll.IOType = 17 Then j = j \ 100
+                                    If Poll.IOType = HOLDREG_BIT Or Poll.IOType = INPUTREG_BIT Then j = j \ 100
                                     If j = IOVIdx2 Then
                                         bFound = True
                                         CurrentRegOffset = IOVIdx2
@@ -330,8 +328,8 @@ Partial Public Class mainFrm
                         ' For example, type 2 with Start 100 and Finish 104 gives Num 6 (100 to
                         ' 105).
                         Poll.Num = Poll.Finish - Poll.Start + 1
-                        If Poll.IOType > 1 And Poll.IOType <= 5 Then Poll.Num = Poll.Finish - Poll.Start + 2
-                        If Poll.IOType > 6 And Poll.IOType <= 10 Then Poll.Num = Poll.Finish - Poll.Start + 2
+                        If Poll.IOType > HOLDREG And Poll.IOType <= HOLDREG_REV_FP Then Poll.Num = Poll.Finish - Poll.Start + 2
+                        If Poll.IOType > INPUTREG And Poll.IOType <= INPUTREG_REV_FP Then Poll.Num = Poll.Finish - Poll.Start + 2
                         ComStage = 2
                     Else  'go back and find other points on different addresses
                         ComStage = 4
@@ -339,14 +337,14 @@ Partial Public Class mainFrm
                     If ComStage = 2 Then
                         ' Types 1 to 5, 14 and 16 are read with ReadAOPs, types 6 to 10, 15 and 17
                         ' with ReadAIPs, and coil types 11 and 12 with ReadDOPs and ReadDIPs.
-                        If Poll.IOType >= 1 And Poll.IOType <= 5 Then ReadAOPs_Modbus(Poll.Address, Poll.Start, Poll.Num)
-                        If Poll.IOType = 14 Then ReadAOPs_Modbus(Poll.Address, Poll.Start, Poll.Num)
-                        If Poll.IOType = 16 Then ReadAOPs_Modbus(Poll.Address, Poll.Start, Poll.Num)
-                        If Poll.IOType >= 6 And Poll.IOType <= 10 Then ReadAIPs_Modbus(Poll.Address, Poll.Start, Poll.Num)
-                        If Poll.IOType = 15 Then ReadAIPs_Modbus(Poll.Address, Poll.Start, Poll.Num)
-                        If Poll.IOType = 17 Then ReadAIPs_Modbus(Poll.Address, Poll.Start, Poll.Num)
-                        If Poll.IOType = 11 Then ReadDOPs_Modbus(Poll.Address, Poll.Start, Poll.Num)
-                        If Poll.IOType = 12 Then ReadDIPs_Modbus(Poll.Address, Poll.Start, Poll.Num)
+                        If Poll.IOType >= HOLDREG And Poll.IOType <= HOLDREG_REV_FP Then ReadAOPs_Modbus(Poll.Address, Poll.Start, Poll.Num)
+                        If Poll.IOType = HOLDREG_SIGN Then ReadAOPs_Modbus(Poll.Address, Poll.Start, Poll.Num)
+                        If Poll.IOType = HOLDREG_BIT Then ReadAOPs_Modbus(Poll.Address, Poll.Start, Poll.Num)
+                        If Poll.IOType >= INPUTREG And Poll.IOType <= INPUTREG_REV_FP Then ReadAIPs_Modbus(Poll.Address, Poll.Start, Poll.Num)
+                        If Poll.IOType = INPUTREG_SIGN Then ReadAIPs_Modbus(Poll.Address, Poll.Start, Poll.Num)
+                        If Poll.IOType = INPUTREG_BIT Then ReadAIPs_Modbus(Poll.Address, Poll.Start, Poll.Num)
+                        If Poll.IOType = COIL Then ReadDOPs_Modbus(Poll.Address, Poll.Start, Poll.Num)
+                        If Poll.IOType = INPSTATUS Then ReadDIPs_Modbus(Poll.Address, Poll.Start, Poll.Num)
                         ' Cleared before sending so a flag left from the previous exchange is not
                         ' taken as this reply.
                         ReadComPort_Modbus = 0
@@ -382,7 +380,7 @@ Partial Public Class mainFrm
                 If ComStage = 3 Then
                     IOVIdx = 1
                     Do While IOVs(IOVIdx) <> 0
-                        If Poll.IOType = 1 Or Poll.IOType = 6 Then
+                        If Poll.IOType = HOLDREG Or Poll.IOType = INPUTREG Then
                             IOPoint = IOVs(IOVIdx)
                             SegNo = IOVRecord(IOPoint).IONo
                             If SegNo >= Poll.Start And SegNo <= Poll.Finish Then
@@ -415,7 +413,7 @@ Partial Public Class mainFrm
                                 End If
                             End If
                         End If
-                        If Poll.IOType = 16 Or Poll.IOType = 17 Then
+                        If Poll.IOType = HOLDREG_BIT Or Poll.IOType = INPUTREG_BIT Then
                             IOPoint = IOVs(IOVIdx)
                             order2 = IOVRecord(IOPoint).IONo Mod 100
                             bitval = 1
@@ -434,7 +432,7 @@ Partial Public Class mainFrm
                                 IOVRecord(IOPoint).Value = value
                             End If
                         End If
-                        If Poll.IOType = 14 Or Poll.IOType = 15 Then
+                        If Poll.IOType = HOLDREG_SIGN Or Poll.IOType = INPUTREG_SIGN Then
                             IOPoint = IOVs(IOVIdx)
                             SegNo = IOVRecord(IOPoint).IONo
                             If SegNo >= Poll.Start And SegNo <= Poll.Finish Then
@@ -448,7 +446,7 @@ Partial Public Class mainFrm
                                 IOVRecord(IOPoint).Value = value
                             End If
                         End If
-                        If Poll.IOType = 2 Or Poll.IOType = 7 Then
+                        If Poll.IOType = HOLDREG_LONG Or Poll.IOType = INPUTREG_LONG Then
                             IOPoint = IOVs(IOVIdx)
                             SegNo = IOVRecord(IOPoint).IONo
                             If SegNo >= Poll.Start And SegNo <= Poll.Finish Then
@@ -460,7 +458,7 @@ Partial Public Class mainFrm
                                 IOVRecord(IOPoint).Value = value
                             End If
                         End If
-                        If Poll.IOType = 3 Or Poll.IOType = 8 Then
+                        If Poll.IOType = HOLDREG_REV_LONG Or Poll.IOType = INPUTREG_REV_LONG Then
                             IOPoint = IOVs(IOVIdx)
                             SegNo = IOVRecord(IOPoint).IONo
                             If SegNo >= Poll.Start And SegNo <= Poll.Finish Then
@@ -472,7 +470,7 @@ Partial Public Class mainFrm
                                 IOVRecord(IOPoint).Value = value
                             End If
                         End If
-                        If Poll.IOType = 4 Or Poll.IOType = 9 Then
+                        If Poll.IOType = HOLDREG_FP Or Poll.IOType = INPUTREG_FP Then
                             IOPoint = IOVs(IOVIdx)
                             SegNo = IOVRecord(IOPoint).IONo
                             If SegNo >= Poll.Start And SegNo <= Poll.Finish Then
@@ -482,7 +480,7 @@ Partial Public Class mainFrm
                                 IOVRecord(IOPoint).Value = value
                             End If
                         End If
-                        If Poll.IOType = 5 Or Poll.IOType = 10 Then
+                        If Poll.IOType = HOLDREG_REV_FP Or Poll.IOType = INPUTREG_REV_FP Then
                             IOPoint = IOVs(IOVIdx)
                             SegNo = IOVRecord(IOPoint).IONo
                             If SegNo >= Poll.Start And SegNo <= Poll.Finish Then
@@ -493,7 +491,7 @@ Partial Public Class mainFrm
                                 IOVRecord(IOPoint).Value = value
                             End If
                         End If
-                        If Poll.IOType = 11 Or Poll.IOType = 12 Then
+                        If Poll.IOType = COIL Or Poll.IOType = INPSTATUS Then
                             IOPoint = IOVs(IOVIdx)
                             SegNo = IOVRecord(IOPoint).IONo
                             If SegNo >= Poll.Start And SegNo <= Poll.Finish Then

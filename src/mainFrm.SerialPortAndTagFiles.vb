@@ -25,7 +25,7 @@ Partial Public Class mainFrm
         mModBusComplete = 0
 
         'test for modbus RTU 
-        If gModbusType = 0 Then
+        If gModbusType = RTUs Then
 
             ' Reads one byte per pass until the receive buffer is empty; mBytes is taken before
             ' the read, so the loop ends on the pass that finds nothing.
@@ -133,7 +133,7 @@ Partial Public Class mainFrm
 
         End If
 
-        If Not (gModbusType = 0) Then
+        If Not (gModbusType = RTUs) Then
             'ModBus ASCII
 
             Do
@@ -312,7 +312,7 @@ Partial Public Class mainFrm
         Dim i As Integer
         Dim mFileDlgRes As Integer
         Dim mFile As String
-        Dim mFileNo As Object
+        Dim mFileNo As Integer
         Dim mLine As String
         Dim mTypePos As Integer
 
@@ -337,7 +337,7 @@ Partial Public Class mainFrm
         PrintLine(mFileNo, mLine)
 
         ' modbus tcp 
-        For i = 1 To 1024
+        For i = 1 To NUM_IOV
 
             mLine = IOVRecord(i).TagName
 
@@ -349,60 +349,60 @@ Partial Public Class mainFrm
             ' A pair of AnOrDig and IOType not listed here writes an empty IO TYPE field, so the
             ' later columns stay in place.
             mTypePos = Len(mLine)
-            If IOVRecord(i).AnOrDig = 0 And IOVRecord(i).IOType = 13 Then
+            If IOVRecord(i).AnOrDig = ANALOG And IOVRecord(i).IOType = DAQVARIABLE Then
                 mLine = mLine + ",ANVAR"
             End If
-            If IOVRecord(i).AnOrDig = 0 And IOVRecord(i).IOType = 1 Then
+            If IOVRecord(i).AnOrDig = ANALOG And IOVRecord(i).IOType = HOLDREG Then
                 mLine = mLine + ",HOLDREG"
             End If
-            If IOVRecord(i).AnOrDig = 0 And IOVRecord(i).IOType = 14 Then
+            If IOVRecord(i).AnOrDig = ANALOG And IOVRecord(i).IOType = HOLDREG_SIGN Then
                 mLine = mLine + ",HOLDREG_SIGN"
             End If
-            If IOVRecord(i).AnOrDig = 0 And IOVRecord(i).IOType = 2 Then
+            If IOVRecord(i).AnOrDig = ANALOG And IOVRecord(i).IOType = HOLDREG_LONG Then
                 mLine = mLine + ",HOLDREG_LONG"
             End If
-            If IOVRecord(i).AnOrDig = 0 And IOVRecord(i).IOType = 3 Then
+            If IOVRecord(i).AnOrDig = ANALOG And IOVRecord(i).IOType = HOLDREG_REV_LONG Then
                 mLine = mLine + ",HOLDREG_REV_LONG"
             End If
-            If IOVRecord(i).AnOrDig = 0 And IOVRecord(i).IOType = 4 Then
+            If IOVRecord(i).AnOrDig = ANALOG And IOVRecord(i).IOType = HOLDREG_FP Then
                 mLine = mLine + ",HOLDREG_FP"
             End If
-            If IOVRecord(i).AnOrDig = 0 And IOVRecord(i).IOType = 5 Then
+            If IOVRecord(i).AnOrDig = ANALOG And IOVRecord(i).IOType = HOLDREG_REV_FP Then
                 mLine = mLine + ",HOLDREG_REV_FP"
             End If
-            If IOVRecord(i).AnOrDig = 0 And IOVRecord(i).IOType = 6 Then
+            If IOVRecord(i).AnOrDig = ANALOG And IOVRecord(i).IOType = INPUTREG Then
                 mLine = mLine + ",INPUTREG"
             End If
-            If IOVRecord(i).AnOrDig = 0 And IOVRecord(i).IOType = 15 Then
+            If IOVRecord(i).AnOrDig = ANALOG And IOVRecord(i).IOType = INPUTREG_SIGN Then
                 mLine = mLine + ",INPUTREG_SIGN"
             End If
-            If IOVRecord(i).AnOrDig = 0 And IOVRecord(i).IOType = 7 Then
+            If IOVRecord(i).AnOrDig = ANALOG And IOVRecord(i).IOType = INPUTREG_LONG Then
                 mLine = mLine + ",INPUTREG_LONG"
             End If
-            If IOVRecord(i).AnOrDig = 0 And IOVRecord(i).IOType = 8 Then
+            If IOVRecord(i).AnOrDig = ANALOG And IOVRecord(i).IOType = INPUTREG_REV_LONG Then
                 mLine = mLine + ",INPUTREG_REV_LONG"
             End If
-            If IOVRecord(i).AnOrDig = 0 And IOVRecord(i).IOType = 9 Then
+            If IOVRecord(i).AnOrDig = ANALOG And IOVRecord(i).IOType = INPUTREG_FP Then
                 mLine = mLine + ",INPUTREG_FP"
             End If
-            If IOVRecord(i).AnOrDig = 0 And IOVRecord(i).IOType = 10 Then
+            If IOVRecord(i).AnOrDig = ANALOG And IOVRecord(i).IOType = INPUTREG_REV_FP Then
                 mLine = mLine + ",INPUTREG_REV_FP"
             End If
 
-            If IOVRecord(i).AnOrDig = 1 And IOVRecord(i).IOType = 13 Then
+            If IOVRecord(i).AnOrDig = DIGITAL And IOVRecord(i).IOType = DAQVARIABLE Then
                 mLine = mLine + ",DIGVAR"
             End If
 
-            If IOVRecord(i).AnOrDig = 1 And IOVRecord(i).IOType = 11 Then
+            If IOVRecord(i).AnOrDig = DIGITAL And IOVRecord(i).IOType = COIL Then
                 mLine = mLine + ",COIL"
             End If
-            If IOVRecord(i).AnOrDig = 1 And IOVRecord(i).IOType = 12 Then
+            If IOVRecord(i).AnOrDig = DIGITAL And IOVRecord(i).IOType = INPSTATUS Then
                 mLine = mLine + ",INPSTATUS"
             End If
-            If IOVRecord(i).AnOrDig = 1 And IOVRecord(i).IOType = 16 Then
+            If IOVRecord(i).AnOrDig = DIGITAL And IOVRecord(i).IOType = HOLDREG_BIT Then
                 mLine = mLine + ",HOLDREG_BIT"
             End If
-            If IOVRecord(i).AnOrDig = 1 And IOVRecord(i).IOType = 17 Then
+            If IOVRecord(i).AnOrDig = DIGITAL And IOVRecord(i).IOType = INPUTREG_BIT Then
                 mLine = mLine + ",INPUTREG_BIT"
             End If
             If Len(mLine) = mTypePos Then mLine = mLine + ","
@@ -452,7 +452,7 @@ Partial Public Class mainFrm
         Dim mdbindex As Integer
         Dim mFileDlgRes As Integer
         Dim mFile As String
-        Dim mFileNo As Object
+        Dim mFileNo As Integer
         Dim mFirstChar As Integer
         Dim mIOsubtype As Integer
         Dim mIOno_L As Long
@@ -502,16 +502,16 @@ Partial Public Class mainFrm
 
 
         ' input title line 
-        mLine = LineInput(CInt(mFileNo))
+        mLine = LineInput(mFileNo)
 
         'input all channel lines up to max chan or EOF
 
         i = 1
         ' Lines after the 1024th are not read; slots after the last line read keep their old
         ' contents.
-        Do While Not EOF(CInt(mFileNo)) And i <= 1024
+        Do While Not EOF(mFileNo) And i <= NUM_IOV
             mFirstChar = 1
-            mLine = LineInput(CInt(mFileNo))
+            mLine = LineInput(mFileNo)
             ' Fields are split on plain commas with no quoting, so a comma inside a description
             ' shifts every later field.
             mdbindex = InStr(mFirstChar, mLine, ",", CompareMethod.Text)
@@ -545,93 +545,93 @@ Partial Public Class mainFrm
                 ' An unrecognised type string leaves the type values from the previous line in
                 ' place.
                 If mStr = "DIGVAR" Then
-                    mIOsubtype = 1
-                    mIOVType = 13
+                    mIOsubtype = DIGITAL
+                    mIOVType = DAQVARIABLE
                     mIOtypeStr = "Digital Variable"
                 End If
                 If mStr = "COIL" Then
-                    mIOsubtype = 1
-                    mIOVType = 11
+                    mIOsubtype = DIGITAL
+                    mIOVType = COIL
                     mIOtypeStr = "Coil"
                 End If
                 If mStr = "INPSTATUS" Then
-                    mIOsubtype = 1
-                    mIOVType = 12
+                    mIOsubtype = DIGITAL
+                    mIOVType = INPSTATUS
                     mIOtypeStr = "Status"
                 End If
                 If mStr = "ANVAR" Then
-                    mIOsubtype = 0
-                    mIOVType = 13
+                    mIOsubtype = ANALOG
+                    mIOVType = DAQVARIABLE
                     mIOtypeStr = "Analog Variable"
                 End If
                 If mStr = "HOLDREG" Then
-                    mIOsubtype = 0
-                    mIOVType = 1
+                    mIOsubtype = ANALOG
+                    mIOVType = HOLDREG
                     mIOtypeStr = "Holding Register(Integer)"
                 End If
                 If mStr = "HOLDREG_SIGN" Then
-                    mIOsubtype = 0
-                    mIOVType = 14
+                    mIOsubtype = ANALOG
+                    mIOVType = HOLDREG_SIGN
                     mIOtypeStr = "Holding Register(Sign Integer)"
                 End If
                 If mStr = "HOLDREG_LONG" Then
-                    mIOsubtype = 0
-                    mIOVType = 2
+                    mIOsubtype = ANALOG
+                    mIOVType = HOLDREG_LONG
                     mIOtypeStr = "Holding Register(Long)"
                 End If
                 If mStr = "HOLDREG_REV_LONG" Then
-                    mIOsubtype = 0
-                    mIOVType = 3
+                    mIOsubtype = ANALOG
+                    mIOVType = HOLDREG_REV_LONG
                     mIOtypeStr = "Holding Register(Reverse Long)"
                 End If
                 If mStr = "HOLDREG_FP" Then
-                    mIOsubtype = 0
-                    mIOVType = 4
+                    mIOsubtype = ANALOG
+                    mIOVType = HOLDREG_FP
                     mIOtypeStr = "Holding Register(Float Pt)"
                 End If
                 If mStr = "HOLDREG_REV_FP" Then
-                    mIOsubtype = 0
-                    mIOVType = 5
+                    mIOsubtype = ANALOG
+                    mIOVType = HOLDREG_REV_FP
                     mIOtypeStr = "Holding Register(Reverse Float Pt)"
                 End If
                 If mStr = "INPUTREG" Then
-                    mIOsubtype = 0
-                    mIOVType = 6
+                    mIOsubtype = ANALOG
+                    mIOVType = INPUTREG
                     mIOtypeStr = "Input Register(Integer)"
                 End If
                 If mStr = "INPUTREG_SIGN" Then
-                    mIOsubtype = 0
-                    mIOVType = 15
+                    mIOsubtype = ANALOG
+                    mIOVType = INPUTREG_SIGN
                     mIOtypeStr = "Input Register(Sign Integer)"
                 End If
                 If mStr = "INPUTREG_LONG" Then
-                    mIOsubtype = 0
-                    mIOVType = 7
+                    mIOsubtype = ANALOG
+                    mIOVType = INPUTREG_LONG
                     mIOtypeStr = "Input Register(Long)"
                 End If
                 If mStr = "INPUTREG_REV_LONG" Then
-                    mIOsubtype = 0
-                    mIOVType = 8
+                    mIOsubtype = ANALOG
+                    mIOVType = INPUTREG_REV_LONG
                     mIOtypeStr = "Input Register(Reverse Long)"
                 End If
                 If mStr = "INPUTREG_FP" Then
-                    mIOsubtype = 0
-                    mIOVType = 9
+                    mIOsubtype = ANALOG
+                    mIOVType = INPUTREG_FP
                     mIOtypeStr = "Input Register(Float Pt)"
                 End If
                 If mStr = "INPUTREG_REV_FP" Then
-                    mIOsubtype = 0
-                    mIOVType = 10
+                    mIOsubtype = ANALOG
+                    mIOVType = INPUTREG_REV_FP
                     mIOtypeStr = "Input Register(Reverse Float Pt)"
                 End If
                 If mStr = "HOLDREG_BIT" Then
-                    mIOsubtype = 1
-                    mIOVType = 16
+                    mIOsubtype = DIGITAL
+                    mIOVType = HOLDREG_BIT
                     mIOtypeStr = "Holding Register(Bit)"
                 End If
                 If mStr = "INPUTREG_BIT" Then
-                    mIOsubtype = 1
-                    mIOVType = 17
+                    mIOsubtype = DIGITAL
+                    mIOVType = INPUTREG_BIT
                     mIOtypeStr = "Input Register(Bit)"
                 End If
                 mFirstChar = mdbindex + 1
@@ -747,7 +747,7 @@ Partial Public Class mainFrm
 
             ' Digital points get a fixed raw 0..1 to eng 0..1 range, so their scaling is m = 1, c
             ' = 0.
-            If mIOsubtype = 0 Then
+            If mIOsubtype = ANALOG Then
                 IOVRecord(i).RawValue1 = CLng(mRawval)
                 IOVRecord(i).EngValue1 = mEngValLo
                 IOVRecord(i).RawValue2 = CLng(mIOVal)
@@ -787,7 +787,7 @@ Partial Public Class mainFrm
 ImportError:
         ' A field that does not convert ends the import here, keeping the lines read before it.
         If Err.Number <> 0 Then MsgBox("Error Importing File - " & Err.Description)
-        FileClose(CInt(mFileNo))
+        FileClose(mFileNo)
 
         ' Runs after every line is loaded so it sees the full imported set.
         LoadAndSortDbIndex()

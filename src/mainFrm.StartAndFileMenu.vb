@@ -61,7 +61,7 @@ Partial Public Class mainFrm
             gTimeOut = 0.5
             bConsecutive = False
 
-            For j = 1 To 50
+            For j = 1 To NUM_TRENDS
                 For i = 0 To 4
                     ' Every trend row gets the values 0 to 4 in order, so gTrendInfo(7, 3) = 3.
                     gTrendInfo(j, i) = i
@@ -70,7 +70,7 @@ Partial Public Class mainFrm
             gTrendNo = 1
 
             ' Alarm slots are 1 to 50; index 0 is never touched here.
-            For n = 1 To 50
+            For n = 1 To NUM_ALARMS
                 gAlarms(n).Tag = ""
                 gAlarms(n).TagNumber = 0
                 gAlarms(n).HiVal = 0
@@ -83,7 +83,7 @@ Partial Public Class mainFrm
             gAlarmEnable = 0
 
             ' Control rules are slots 1 to 150.
-            For k = 1 To 150
+            For k = 1 To NUM_CONTROLS
                 gControlArray(k).Ifa = ""
                 gControlArray(k).Thena = ""
                 gControlArray(k).Elsea = ""
@@ -93,7 +93,7 @@ Partial Public Class mainFrm
             gLogDaily = 0
             ' DateValue drops the time of day, keeping today's date at midnight.
             gLogOldDate = DateValue(Now)
-            DAQTYPE = 1
+            DAQTYPE = DAQ_MODBUS
         Else
             ' TCP_On = 0 selects serial Modbus; any other value selects Modbus TCP.
             If TCP_On = 0 Then
@@ -145,9 +145,8 @@ Partial Public Class mainFrm
         OpenFD.Filter = "Configuration Files (*.SUF)|*.SUF|Show all|*.*"
         OpenFD.FileName = ""
         ans = OpenFD.ShowDialog()
-        ' ShowDialog returns DialogResult; the value 2 is Cancel, which leaves the current file
-        ' and settings untouched.
-        If ans = 2 Then Exit Sub
+        ' Cancel leaves the current file and settings untouched.
+        If ans = DialogResult.Cancel Then Exit Sub
 
         gSourceFile = OpenFD.FileName
         FileVersion = ""
@@ -181,7 +180,7 @@ Partial Public Class mainFrm
             SaveFD.FileName = ""
             Ans = SaveFD.ShowDialog()
             ' Cancel here leaves gSourceFile empty and skips the save.
-            If Ans = 2 Then Exit Sub
+            If Ans = DialogResult.Cancel Then Exit Sub
             gSourceFile = SaveFD.FileName
             Call WriteConfigFile(SaveFD.FileName)
         End If

@@ -6,7 +6,6 @@ Imports System.Threading
 Imports VB = Microsoft.VisualBasic
 Imports Microsoft.VisualBasic.ControlChars
 Imports System.Diagnostics.FileVersionInfo
-Imports DASFUNCS
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class mainFrm
@@ -15,18 +14,11 @@ Partial Public Class mainFrm
 #Region "Form Specific Declarations"
 'Form Declarations & Common Code
     Dim Poll As PollType
-    Dim ComStage As Integer, PollNo As Integer
-    ''' <summary>
-    ''' Upper bound is 256 * 4 + 10 = 1034, so the array has 1035 elements, indexed 0 to 1034.
-    ''' NUM_IOV_256 is used here before its declaration, which VB allows for class-level constants.
-    ''' </summary>
-    Dim IOVs(NUM_IOV_256 * 4 + 10) As Integer, CommCnt As Long
+    Dim ComStage As Integer
+    Dim IOVs(TOT_NUM_IOV) As Integer
     Dim FileVersion As String
     Dim mComPtr As Integer
-    Dim mj As Integer
     Dim mOldTime As Object
-    Dim iChNum As Integer
-    Dim ill As Object
     ''' <summary>
     ''' VB takes the bound as the last index, so this holds three entries, 0 to 2.
     ''' </summary>
@@ -41,7 +33,6 @@ Partial Public Class mainFrm
     Private Const NUM_SCREENS_10 As Integer = 10
     Private Const NUM_ALARMS_20 As Integer = 20
     Private Const NUM_CONTROLS_30 As Integer = 30
-    Private Const NUM_ALARMS_50 As Integer = 50
     Private Const NUM_FIELDS_34 As Integer = 34
     Private Const NUM_FIELDS_10 As Integer = 10
     Private Const NUM_TRENDS_4 As Integer = 4
@@ -97,8 +88,8 @@ Partial Public Class mainFrm
     Friend WithEvents SaveFD As System.Windows.Forms.SaveFileDialog
     Friend WithEvents mnuAbout As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents CommPort As System.IO.Ports.SerialPort
-    Friend WithEvents Timer1 As System.Windows.Forms.Timer
-    Friend WithEvents Timer2 As System.Windows.Forms.Timer
+    Friend WithEvents PollTimer As System.Windows.Forms.Timer
+    Friend WithEvents IOPeriodTimer As System.Windows.Forms.Timer
     Friend WithEvents LblLog As System.Windows.Forms.Label
     Friend WithEvents LblAlarm As System.Windows.Forms.Label
     Friend WithEvents LblPoll As System.Windows.Forms.Label

@@ -65,7 +65,7 @@ Public Class AlarmTests
         Dim Crossing = Sub(Value As Single)
                            IOVRecord(1).Value = Value
                            gOldTime = -1
-                           Invoke(Main, "Timer2_Tick")
+                           Invoke(Main, "IOPeriodTimer_Tick")
                        End Sub
         Crossing(90)
         Assert.Matches("^ALARM \S+ \S+ UNUSED1 HIGH$", Main.LblAlarmDesc.Text)

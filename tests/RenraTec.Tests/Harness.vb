@@ -145,18 +145,18 @@ Friend Module Harness
         My.Forms.TitleScreenFrm.Show()
         Dim Main As mainFrm = My.Forms.mainFrm
         Main.Show()
-        Main.Timer1.Enabled = False
-        Main.Timer2.Enabled = False
+        Main.PollTimer.Enabled = False
+        Main.IOPeriodTimer.Enabled = False
         Return Main
     End Function
 
     ''' <summary>
-    ''' Runs Timer2's work (trends, logging, controls, alarms) Seconds times, a new second each.
+    ''' Runs IOPeriodTimer's work (trends, logging, controls, alarms) Seconds times, a new second each.
     ''' </summary>
     Friend Sub Seconds(ByVal Main As mainFrm, ByVal Count As Integer)
         For Second As Integer = 1 To Count
             gOldTime = -1
-            Invoke(Main, "Timer2_Tick")
+            Invoke(Main, "IOPeriodTimer_Tick")
         Next
     End Sub
 

@@ -29,7 +29,7 @@ Public Class ModbusTcpTests
 
             Invoke(Main, "cmdPoll_Click")
             WaitFor(Function() Enumerable.Range(1, 18).All(Function(N) Math.Abs(IOVRecord(N).Value - Expected(N - 1)) < 0.001),
-                    Sub() Invoke(Main, "Timer1_Tick"))
+                    Sub() Invoke(Main, "PollTimer_Tick"))
             Assert.StartsWith("[0]", Main.TxtTx.Text)
             Assert.NotEqual("", Main.TxtRx.Text)
             Dim Comms As CommsFrm = My.Forms.CommsFrm
@@ -38,7 +38,7 @@ Public Class ModbusTcpTests
 
             ' The device goes away: the link closes and each failed exchange counts down.
             Answering(Sub() Stub.Stop(), 1)
-            WaitFor(Function() ModbusRecord(1).CommsOK = 0, Sub() Invoke(Main, "Timer1_Tick"))
+            WaitFor(Function() ModbusRecord(1).CommsOK = 0, Sub() Invoke(Main, "PollTimer_Tick"))
             Invoke(Comms, "PollTimer_Tick")
             Assert.Equal("No Communication", Comms.txtStatus1.Text)
         End Using
@@ -58,7 +58,7 @@ Public Class ModbusTcpTests
             DefineTag(1, "BIT3", HOLDREG_BIT, 5003)
             DefineTag(2, "NEXT", HOLDREG, 51)
             Invoke(Main, "cmdPoll_Click")
-            WaitFor(Function() IOVRecord(1).Value = 1 AndAlso IOVRecord(2).Value = 7, Sub() Invoke(Main, "Timer1_Tick"))
+            WaitFor(Function() IOVRecord(1).Value = 1 AndAlso IOVRecord(2).Value = 7, Sub() Invoke(Main, "PollTimer_Tick"))
         End Using
     End Sub
 
@@ -78,7 +78,7 @@ Public Class ModbusTcpTests
             Assert.True(gbOutput)
             ' The next reads of the device give back what was written.
             WaitFor(Function() Math.Abs(IOVRecord(1).Value - 32.1) < 0.001 AndAlso IOVRecord(2).Value = 1 AndAlso IOVRecord(3).Value = 98304,
-                    Sub() Invoke(Main, "Timer1_Tick"))
+                    Sub() Invoke(Main, "PollTimer_Tick"))
             Assert.False(gbOutput)
         End Using
     End Sub
@@ -91,13 +91,13 @@ Public Class ModbusTcpTests
             DefineTag(1, "SETPOINT", HOLDREG, 100)
             Invoke(Main, "cmdPoll_Click")
             ' Reads until a reply has been taken; the next tick ends the pass.
-            WaitFor(Function() ModbusRecord(1).CommsOK >= 2, Sub() Invoke(Main, "Timer1_Tick"))
-            Invoke(Main, "Timer1_Tick")
+            WaitFor(Function() ModbusRecord(1).CommsOK >= 2, Sub() Invoke(Main, "PollTimer_Tick"))
+            Invoke(Main, "PollTimer_Tick")
             Answering(Sub() Stub.Stop(), 1)
             Dim Before As Integer = ModbusRecord(1).CommsOK
             SetVarValue("@SETPOINT", 5)
-            Invoke(Main, "Timer1_Tick")
-            Invoke(Main, "Timer1_Tick")
+            Invoke(Main, "PollTimer_Tick")
+            Invoke(Main, "PollTimer_Tick")
             Assert.Equal(Before - 1, ModbusRecord(1).CommsOK)
         End Using
     End Sub
@@ -145,7 +145,7 @@ Public Class ModbusTcpTests
         Assert.Contains("refused", Messages(0), StringComparison.OrdinalIgnoreCase)
         Invoke(Main, "cmdPoll_Click")
         DefineTag(1, "HR", HOLDREG, 1)
-        Invoke(Main, "Timer1_Tick")
+        Invoke(Main, "PollTimer_Tick")
         Assert.Equal("Running", Main.LblPoll.Text)
     End Sub
 

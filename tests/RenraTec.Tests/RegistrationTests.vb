@@ -43,14 +43,14 @@ Public Class RegistrationTests
         Invoke(Main, "cmdControl_Click")
         gLogOn = 255
         RegTimer = 1800
-        Invoke(Main, "Timer2_Tick")
+        Invoke(Main, "IOPeriodTimer_Tick")
         Assert.Equal({0, 0, 0}, {gLogOn, gAlarmEnable, gEnableControl})
         Assert.False(gbPolling)
 
         Invoke(Main, "cmdPoll_Click")
         Dim Messages As List(Of String) = Answering(Sub()
                                                         For Tick As Integer = 1 To DEMO_TIME
-                                                            Invoke(Main, "Timer1_Tick")
+                                                            Invoke(Main, "PollTimer_Tick")
                                                         Next
                                                     End Sub, 1)
         ' Serial polling may also report that no serial port opens here.

@@ -119,7 +119,7 @@ Public Class ScreenTests
             Assert.True(IOVRecord(1).WriteValue)
             Assert.True(gbOutput)
             Invoke(Main, "cmdPoll_Click")
-            WaitFor(Function() Math.Abs(IOVRecord(1).Value - 4.2) < 0.001, Sub() Invoke(Main, "Timer1_Tick"))
+            WaitFor(Function() Math.Abs(IOVRecord(1).Value - 4.2) < 0.001, Sub() Invoke(Main, "PollTimer_Tick"))
 
             ' A second Enter commits nothing, and a value left by Tab is not written.
             Invoke(View, "tempTxtVal_KeyDown", View.txtValAn1, New KeyEventArgs(Keys.Enter))
