@@ -1,4 +1,4 @@
-Module DAQTEST
+Module TAGDB
     ''' <summary>
     ''' Only the index is rebuilt from IOVRecord, so the record's TagName must already be cleared
     ''' there for the name to drop out of IODb.
@@ -16,18 +16,15 @@ Module DAQTEST
         'searches to see if TagName is in the Database and returns its
         'TagNumber in TN.  TN is 0 if it cannot be found
 
-        Dim Mid, Hi, [Char], bFound, i As Integer
-        Dim sTagName1, sTagName2 As String
+        Dim Mid, Hi, Order, bFound As Integer
         TN = 0
 
         If TagName = "" Then
             TN = 0
         Else
-            sTagName2 = TagName
-
             ' These fixed names map to 1025 to 1030, above NUM_IOV and within TOT_NUM_IOV, so they
             ' are answered without touching the index.
-            Select Case sTagName2
+            Select Case TagName
                 Case "TS"
                     TN = 1025
                 Case "HR"
@@ -48,12 +45,8 @@ Module DAQTEST
             ' takes 10 values, 512 down to 1, so there are 10 comparisons.
             Hi = NUM_IOV \ 2
             Mid = Hi
-            For i = 1 To 16
-                sTagName1 = IODb(i).TagName
-            Next i
             bFound = 0
             While (Hi >= 1) And (bFound = 0)
-                sTagName1 = IODb(Mid).TagName
                 If IODb(Mid).TagName = TagName Then
                     bFound = True
                 Else
@@ -61,20 +54,20 @@ Module DAQTEST
                     If (IODb(Mid).TagName) = "" Then
                         Mid = Mid + (Hi \ 2)
                     Else
-                        ' StrComp with compare mode 1 is case-insensitive and returns -1, 0 or 1,
+                        ' StrComp with CompareMethod.Text is case-insensitive and returns -1, 0 or 1,
                         ' so Mid moves down when TagName sorts before the entry and up when it
                         ' sorts after.
-                        [Char] = StrComp(TagName, IODb(Mid).TagName, 1)
-                        Mid = Mid + ([Char] * (Hi \ 2))
+                        Order = StrComp(TagName, IODb(Mid).TagName, CompareMethod.Text)
+                        Mid = Mid + (Order * (Hi \ 2))
                     End If
                 End If
                 Hi = Hi \ 2
             End While
             ' The stepping can reach at most 512 + 511 = 1023, so slot 1024 is checked on its own.
             If bFound = 0 Then
-                If IODb(1024).TagName = TagName Then
+                If IODb(NUM_IOV).TagName = TagName Then
                     bFound = True
-                    Mid = 1024
+                    Mid = NUM_IOV
                 End If
             End If
             If bFound = True Then
@@ -130,7 +123,6 @@ Module DAQTEST
     ''' </summary>
     Public Sub LoadAndSortDbIndex()
         Dim i As Integer
-        Dim sTagName As String
         'loads up the Tag number db index and sorts it into ascending order
         For i = 1 To NUM_IOV
             IODb(i).TagName = IOVRecord(i).TagName
@@ -139,10 +131,7 @@ Module DAQTEST
             IODb(i).TagNumber = i
         Next i
         ' Slots 1 to 1024 (NUM_IOV) are sorted and slot 0 is left out.
-        Qsort(1, 1024)
-        For i = 1 To 16
-            sTagName = IODb(i).TagName
-        Next i
+        Qsort(1, NUM_IOV)
     End Sub
 
     ''' <summary>
@@ -162,10 +151,10 @@ Module DAQTEST
         xTagName = IODb((ileft + iright) / 2).TagName
         Do
             ' The i < iright and j > ileft limits keep both scans inside the range being sorted.
-            While (StrComp(IODb(i).TagName, xTagName, 1) = -1) And (i < iright)
+            While (StrComp(IODb(i).TagName, xTagName, CompareMethod.Text) = -1) And (i < iright)
                 i = i + 1
             End While
-            While (StrComp(xTagName, IODb(j).TagName, 1) = -1) And (j > ileft)
+            While (StrComp(xTagName, IODb(j).TagName, CompareMethod.Text) = -1) And (j > ileft)
                 j = j - 1
             End While
             ' Entries equal to the pivot stop both scans and are swapped, so long runs of
@@ -682,18 +671,16 @@ Module DASFUNCS
     ''' </summary>
     Public Sub InitDAQ()
         Select Case DAQTYPE
-            Case 0 'Demo DAQ
-            Case 1 'Modbus DAQ
+            Case DAQ_TEST 'Demo DAQ
+            Case DAQ_MODBUS 'Modbus DAQ
                 InitDaq_Modbus()
         End Select
     End Sub
 
     Public Sub WriteAOPs(ByVal i As Integer)
-        Dim j As Integer
         Select Case DAQTYPE
-            Case 0 'Demo DAQ
-            Case 1 'Modbus DAQ
-                j = 1
+            Case DAQ_TEST 'Demo DAQ
+            Case DAQ_MODBUS 'Modbus DAQ
         End Select
     End Sub
     Public Sub WriteDOPs(ByVal iDOP As Integer)
@@ -702,8 +689,8 @@ Module DASFUNCS
         'different muxes in order and that the slots are also going in order
         ' first all muxes in slot 2, then go to slot 3
         Select Case DAQTYPE
-            Case 0 'Demo DAQ
-            Case 1 'Modbus DAQ
+            Case DAQ_TEST 'Demo DAQ
+            Case DAQ_MODBUS 'Modbus DAQ
         End Select
     End Sub
 

@@ -24,14 +24,14 @@ Public Class ScreenSetupFrm
             chkReadWrite(Slot).Location = New Point(lblSlot.Left + 190, lblSlot.Top - 3)
             chkReadWrite(Slot).Size = New Size(90, 21)
             chkReadWrite(Slot).Text = "Read/Write"
-            For Idx = 1 To 1024
+            For Idx = 1 To NUM_IOV
                 If IOVRecord(Idx).TagName <> "" Then cboTags(Slot).Items.Add(IOVRecord(Idx).TagName)
             Next Idx
             Me.Controls.AddRange(New Control() {lblSlot, cboTags(Slot), chkReadWrite(Slot)})
         Next Slot
 
         cboJump.Items.Clear()
-        For Idx = 0 To 50
+        For Idx = 0 To NUM_SCREENS
             cboJump.Items.Add(Idx)
         Next Idx
 
@@ -44,7 +44,7 @@ Public Class ScreenSetupFrm
 
         txtScreenNum.Text = ScreenNo
         txtScreenTitle.Text = ScreenTitle(ScreenNo).Title
-        If ScreenTitle(ScreenNo).Jump >= 0 And ScreenTitle(ScreenNo).Jump <= 50 Then
+        If ScreenTitle(ScreenNo).Jump >= 0 And ScreenTitle(ScreenNo).Jump <= NUM_SCREENS Then
             cboJump.SelectedIndex = ScreenTitle(ScreenNo).Jump
         Else
             cboJump.SelectedIndex = 0
@@ -52,7 +52,7 @@ Public Class ScreenSetupFrm
 
         ' Rebuilt on each display so titles saved by SaveScreen show in the list.
         cboGoTo.Items.Clear()
-        For Idx = 1 To 50
+        For Idx = 1 To NUM_SCREENS
             cboGoTo.Items.Add(Idx & "-" & ScreenTitle(Idx).Title)
         Next Idx
 
@@ -96,7 +96,7 @@ Public Class ScreenSetupFrm
         If SaveScreen() = -1 Then Exit Sub
         ' Wraps around, so screen 50 steps on to 1.
         ScreenNo = ScreenNo + 1
-        If ScreenNo > 50 Then ScreenNo = 1
+        If ScreenNo > NUM_SCREENS Then ScreenNo = 1
         DisplayScreen()
     End Sub
 
@@ -104,7 +104,7 @@ Public Class ScreenSetupFrm
         If SaveScreen() = -1 Then Exit Sub
         ' Wraps around, so screen 1 steps back to 50.
         ScreenNo = ScreenNo - 1
-        If ScreenNo < 1 Then ScreenNo = 50
+        If ScreenNo < 1 Then ScreenNo = NUM_SCREENS
         DisplayScreen()
     End Sub
 

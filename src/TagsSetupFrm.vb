@@ -73,11 +73,11 @@ Public Class TagsSetupFrm
 
         ' Names are stored upper-case, so the search text is upper-cased to match exactly.
         SearchText = UCase$(SearchText)
-        For tagno = 1 To 1024
+        For tagno = 1 To NUM_IOV
             If SearchText = IOVRecord(tagno).TagName Then Exit For
         Next tagno
         ' When no name matches, the For loop leaves tagno at 1025.
-        If tagno > 1024 Then GoTo NotFound
+        If tagno > NUM_IOV Then GoTo NotFound
         If SearchText <> IOVRecord(tagno).TagName Then GoTo NotFound
         APtr = tagno
         LoadTag()
@@ -97,11 +97,11 @@ NotFound:
         If TempStr = "" Then Exit Sub
         TempStr = UCase$(TempStr)
 
-        For TagNo = 1 To 1024
+        For TagNo = 1 To NUM_IOV
             If TempStr = IOVRecord(TagNo).TagName Then Exit For
         Next TagNo
 
-        If TagNo > 1024 Then GoTo NotFound
+        If TagNo > NUM_IOV Then GoTo NotFound
         If TempStr <> IOVRecord(TagNo).TagName Then GoTo NotFound
         APtr = TagNo
         LoadTag()
@@ -184,7 +184,7 @@ NotFound:
         Dim TempStr As String
 
         cboSearch.Items.Clear()
-        For loadno = 1 To 1024
+        For loadno = 1 To NUM_IOV
             TempStr = IOVRecord(loadno).TagName & " - " & IOVRecord(loadno).label
             cboSearch.Items.Add(TempStr)
         Next
@@ -206,7 +206,7 @@ NotFound:
         cboIOType.Text = IOVRecord(APtr).IOName
         txtIOAddress.Text = IOVRecord(APtr).IONo
 
-        If IOVRecord(APtr).AnOrDig = 0 Then
+        If IOVRecord(APtr).AnOrDig = ANALOG Then
             txtRawVal1.Text = IOVRecord(APtr).RawValue1
             txtEngVal1.Text = IOVRecord(APtr).EngValue1
             txtRawVal2.Text = IOVRecord(APtr).RawValue2
@@ -245,7 +245,7 @@ NotFound:
 
         Dim i, j As Integer
 
-        For i = 1 To 1024
+        For i = 1 To NUM_IOV
 
             If IOVRecord(i).TagName = "" Then
                 MsgBox("Tag Number " & i & " cannot have a blank name. If not used name it as a variable", , "ERROR")
@@ -254,8 +254,8 @@ NotFound:
             End If
         Next
 
-        For i = 1 To 1023
-            For j = i + 1 To 1024
+        For i = 1 To NUM_IOV - 1
+            For j = i + 1 To NUM_IOV
                 If IOVRecord(i).TagName = IOVRecord(j).TagName Then
                     MsgBox("Duplicate Tag Names. See Tag Numbers " & i & " and " & j & ".", , "ERROR")
                     CheckTags = 1
@@ -334,9 +334,9 @@ NotFound:
         ' Coi, Sta), so the list entries in Load must keep those prefixes. The exact full text
         ' then picks the IOType code.
         If TextVal = "Ana" Then
-            AnOrDig = 0
+            AnOrDig = ANALOG
             ' Both variable kinds share IOType 13; only AnOrDig tells analog from digital.
-            IOType = 13 ' ANVAR
+            IOType = DAQVARIABLE
             ' Val gives 0 for a blank or non-numeric I/O address, here and in each branch below,
             ' which the address checks refuse for inputs and outputs.
             TmpLong = Val(txtIOAddress.Text)
@@ -352,8 +352,8 @@ NotFound:
             End If
         End If
         If TextVal = "Dig" Then
-            AnOrDig = 1
-            IOType = 13 ' DIGVAR
+            AnOrDig = DIGITAL
+            IOType = DAQVARIABLE
             TmpLong = Val(txtIOAddress.Text)
             If ModbusAddr <> 0 Then
                 MsgBox("Modbus Address Must be 0 for a variable", , "ERROR")
@@ -367,28 +367,28 @@ NotFound:
             End If
         End If
         If TextVal = "Inp" Then
-            AnOrDig = 0
-            If cboIOType.Text = "Input Register(Integer)" Then IOType = 6 ' ISW1
-            If cboIOType.Text = "Input Register(Sign Integer)" Then IOType = 15 ' ISW1_SIGN
+            AnOrDig = ANALOG
+            If cboIOType.Text = "Input Register(Integer)" Then IOType = INPUTREG
+            If cboIOType.Text = "Input Register(Sign Integer)" Then IOType = INPUTREG_SIGN
 
-            If cboIOType.Text = "Input Register(Long)" Then IOType = 7 ' ISW2
-            If cboIOType.Text = "Input Register(Reverse Long)" Then IOType = 8 ' RSW2
+            If cboIOType.Text = "Input Register(Long)" Then IOType = INPUTREG_LONG
+            If cboIOType.Text = "Input Register(Reverse Long)" Then IOType = INPUTREG_REV_LONG
 
-            If cboIOType.Text = "Input Register(Float Pt)" Then IOType = 9 ' ISW4
-            If cboIOType.Text = "Input Register(Reverse Float Pt)" Then IOType = 10 ' RSW4
+            If cboIOType.Text = "Input Register(Float Pt)" Then IOType = INPUTREG_FP
+            If cboIOType.Text = "Input Register(Reverse Float Pt)" Then IOType = INPUTREG_REV_FP
 
             TmpLong = Val(txtIOAddress.Text)
             ' Inputs and outputs need a device address from 1 to 243, while variables need 0.
             ' Together these match the 0..243 list built in Load.
-            If ModbusAddr <= 0 Or ModbusAddr > 243 Then
+            If ModbusAddr <= 0 Or ModbusAddr > MAX_RTUS Then
                 MsgBox("Modbus Address must be between 1 and 243 for an input and output", , "ERROR")
                 SaveTag = 1
                 Exit Function
             End If
             If cboIOType.Text = "Input Register(Bit)" Then
                 ' Entered as word * 100 + bit, as for Holding Register(Bit).
-                IOType = 17
-                AnOrDig = 1
+                IOType = INPUTREG_BIT
+                AnOrDig = DIGITAL
                 WordAddr = TmpLong \ 100
                 BitNo = TmpLong - (WordAddr * 100)
                 If WordAddr < 1 Or WordAddr > 65535 Or BitNo < 0 Or BitNo > 15 Then
@@ -405,9 +405,9 @@ NotFound:
         If TextVal = "Hol" Then
             TmpLong = Val(txtIOAddress.Text)
             If cboIOType.Text = "Holding Register(Bit)" Then
-                IOType = 16
-                AnOrDig = 1
-                If ModbusAddr <= 0 Or ModbusAddr > 243 Then
+                IOType = HOLDREG_BIT
+                AnOrDig = DIGITAL
+                If ModbusAddr <= 0 Or ModbusAddr > MAX_RTUS Then
                     MsgBox("Modbus Address must be between 1 and 243 for an input and output", , "ERROR")
                     SaveTag = 1
                     Exit Function
@@ -423,17 +423,17 @@ NotFound:
                     Exit Function
                 End If
             Else
-                AnOrDig = 0
-                If cboIOType.Text = "Holding Register(Integer)" Then IOType = 1 ' OSW1
-                If cboIOType.Text = "Holding Register(Sign Integer)" Then IOType = 14 ' OSW1_SIGN
+                AnOrDig = ANALOG
+                If cboIOType.Text = "Holding Register(Integer)" Then IOType = HOLDREG
+                If cboIOType.Text = "Holding Register(Sign Integer)" Then IOType = HOLDREG_SIGN
 
-                If cboIOType.Text = "Holding Register(Long)" Then IOType = 2 ' OSW2
-                If cboIOType.Text = "Holding Register(Reverse Long)" Then IOType = 3 ' ROSW2
+                If cboIOType.Text = "Holding Register(Long)" Then IOType = HOLDREG_LONG
+                If cboIOType.Text = "Holding Register(Reverse Long)" Then IOType = HOLDREG_REV_LONG
 
-                If cboIOType.Text = "Holding Register(Float Pt)" Then IOType = 4 ' OSW4
-                If cboIOType.Text = "Holding Register(Reverse Float Pt)" Then IOType = 5 ' ROSW4
+                If cboIOType.Text = "Holding Register(Float Pt)" Then IOType = HOLDREG_FP
+                If cboIOType.Text = "Holding Register(Reverse Float Pt)" Then IOType = HOLDREG_REV_FP
 
-                If ModbusAddr <= 0 Or ModbusAddr > 243 Then
+                If ModbusAddr <= 0 Or ModbusAddr > MAX_RTUS Then
                     MsgBox("Modbus Address must be between 1 and 243 for an input and output", , "ERROR")
                     SaveTag = 1
                     Exit Function
@@ -446,10 +446,10 @@ NotFound:
             End If
         End If
         If TextVal = "Coi" Then
-            AnOrDig = 1
-            IOType = 11 ' COIL
+            AnOrDig = DIGITAL
+            IOType = COIL
             TmpLong = Val(txtIOAddress.Text)
-            If ModbusAddr <= 0 Or ModbusAddr > 243 Then
+            If ModbusAddr <= 0 Or ModbusAddr > MAX_RTUS Then
                 MsgBox("Modbus Address must be between 1 and 243 for an input and output", , "ERROR")
                 SaveTag = 1
                 Exit Function
@@ -461,10 +461,10 @@ NotFound:
             End If
         End If
         If TextVal = "Sta" Then
-            AnOrDig = 1
-            IOType = 12 ' INPSTATUS
+            AnOrDig = DIGITAL
+            IOType = INPSTATUS
             TmpLong = Val(txtIOAddress.Text)
-            If ModbusAddr <= 0 Or ModbusAddr > 243 Then
+            If ModbusAddr <= 0 Or ModbusAddr > MAX_RTUS Then
                 MsgBox("Modbus Address must be between 1 and 243 for an input and output", , "ERROR")
                 SaveTag = 1
                 Exit Function
@@ -506,7 +506,7 @@ NotFound:
             If IOVRecord(APtr).IOType <> IOType Then retcode = -1
             If IOVRecord(APtr).AnOrDig <> AnOrDig Then retcode = -1
             If IOVRecord(APtr).IONo <> TmpLong Then retcode = -1
-            If AnOrDig = 0 Then
+            If AnOrDig = ANALOG Then
                 If IOVRecord(APtr).RawValue1 <> CDbl(txtRawVal1.Text) Then retcode = -1
                 If IOVRecord(APtr).EngValue1 <> CDbl(txtEngVal1.Text) Then retcode = -1
                 If IOVRecord(APtr).RawValue2 <> CDbl(txtRawVal2.Text) Then retcode = -1
@@ -542,7 +542,7 @@ NotFound:
 
                     ' ***EDIT SCREENS IF TAG CHANGED****
                     retcode = 0
-                    For i = 1 To 50
+                    For i = 1 To NUM_SCREENS
                         For CTemp = 1 To 34
                             If ScreenRecord(i, CTemp).TagName = IOVRecord(APtr).TagName Then
                                 ScreenRecord(i, CTemp).TagName = newTag
@@ -558,7 +558,7 @@ NotFound:
 
                     ' EDIT CONTROL STATMENTS IF TAG CHANGED
 
-                    For i = 1 To 150
+                    For i = 1 To NUM_CONTROLS
 
                         retcode = 0
                         SearchPos = 1
@@ -615,7 +615,7 @@ NotFound:
                 IOVRecord(APtr).ModbusAddr = ModbusAddr
                 IOVRecord(APtr).IONo = TmpLong
 
-                If AnOrDig = 0 Then
+                If AnOrDig = ANALOG Then
                     ' Bit extraction settings are stored only for analog tags; digital tags keep
                     ' what IOVRecorda already held.
                     IOVRecorda(APtr).ExtractBits = chkExtractBits.CheckState
@@ -672,7 +672,7 @@ NotFound:
 
         ' ***CHECK CONTROL STATMENTS FOR RUNNING TAG***
 
-        For tagno = 1 To 150
+        For tagno = 1 To NUM_CONTROLS
             rc = 0
             ' This is a substring search that ignores case, so a statement that mentions a longer
             ' name containing this one also blocks the delete.
@@ -694,23 +694,23 @@ NotFound:
 
         ' Screens refer to tags by name and number, trends and alarms by tag number. The numbers
         ' of later tags go down one, as the tags move up one slot below.
-        For tmpScrNo = 1 To 50
+        For tmpScrNo = 1 To NUM_SCREENS
             For tmpFldNo = 1 To 34
                 If ScreenRecord(tmpScrNo, tmpFldNo).TagName = deleteTag Then
                     ScreenRecord(tmpScrNo, tmpFldNo).TagName = ""
                     ScreenRecord(tmpScrNo, tmpFldNo).TagNumber = 0
-                ElseIf ScreenRecord(tmpScrNo, tmpFldNo).TagNumber > APtr And ScreenRecord(tmpScrNo, tmpFldNo).TagNumber <= 1024 Then
+                ElseIf ScreenRecord(tmpScrNo, tmpFldNo).TagNumber > APtr And ScreenRecord(tmpScrNo, tmpFldNo).TagNumber <= NUM_IOV Then
                     ScreenRecord(tmpScrNo, tmpFldNo).TagNumber -= 1
                 End If
             Next tmpFldNo
         Next tmpScrNo
 
         ' ***DELETE TAG FROM TRENDS***
-        For tmpScrNo = 1 To 50
+        For tmpScrNo = 1 To NUM_TRENDS
             For tmpFldNo = 1 To 4
                 If gTrendInfo(tmpScrNo, tmpFldNo) = APtr Then
                     gTrendInfo(tmpScrNo, tmpFldNo) = 0
-                ElseIf gTrendInfo(tmpScrNo, tmpFldNo) > APtr And gTrendInfo(tmpScrNo, tmpFldNo) <= 1024 Then
+                ElseIf gTrendInfo(tmpScrNo, tmpFldNo) > APtr And gTrendInfo(tmpScrNo, tmpFldNo) <= NUM_IOV Then
                     gTrendInfo(tmpScrNo, tmpFldNo) -= 1
                 End If
             Next tmpFldNo
@@ -718,28 +718,28 @@ NotFound:
 
         ' ***REMOVE FROM ALARM LIST****
         rc = 0
-        For tagno = 1 To 50
+        For tagno = 1 To NUM_ALARMS
             ' rc ends at the last alarm entry for this tag. That entry is removed by moving
             ' entries rc+1..50 down one place and blanking slot 50, so only one entry goes per
             ' delete.
             If gAlarms(tagno).TagNumber = APtr Then rc = tagno
         Next tagno
         If rc > 0 Then
-            For tmpFldNo = rc To 49
+            For tmpFldNo = rc To NUM_ALARMS - 1
                 gAlarms(tmpFldNo) = gAlarms(tmpFldNo + 1)
             Next tmpFldNo
-            gAlarms(50).Tag = ""
-            gAlarms(50).TagNumber = 0
-            gAlarms(50).HiVal = 0.0
-            gAlarms(50).HiAlmMsg = ""
-            gAlarms(50).LoVal = 0.0
-            gAlarms(50).LoAlmMsg = ""
-            gAlarms(50).NormMsg = ""
-            gAlarms(50).Msg = ""
+            gAlarms(NUM_ALARMS).Tag = ""
+            gAlarms(NUM_ALARMS).TagNumber = 0
+            gAlarms(NUM_ALARMS).HiVal = 0.0
+            gAlarms(NUM_ALARMS).HiAlmMsg = ""
+            gAlarms(NUM_ALARMS).LoVal = 0.0
+            gAlarms(NUM_ALARMS).LoAlmMsg = ""
+            gAlarms(NUM_ALARMS).NormMsg = ""
+            gAlarms(NUM_ALARMS).Msg = ""
             gAlarmMsg(50) = ""
         End If
-        For tagno = 1 To 50
-            If gAlarms(tagno).TagNumber > APtr And gAlarms(tagno).TagNumber <= 1024 Then gAlarms(tagno).TagNumber -= 1
+        For tagno = 1 To NUM_ALARMS
+            If gAlarms(tagno).TagNumber > APtr And gAlarms(tagno).TagNumber <= NUM_IOV Then gAlarms(tagno).TagNumber -= 1
         Next tagno
 
         ' ***REMOVE FROM TAG DB AND MOVE TAGS UP 1 PLACE****
@@ -751,19 +751,19 @@ NotFound:
 
         ' Every later tag is renumbered: deleting tag 9 makes tag 10 the new tag 9. When APtr is
         ' 1024 the loop does not run and slot 1024 is simply reset below.
-        For i = tagno To 1023
+        For i = tagno To NUM_IOV - 1
             IOVRecord(i) = IOVRecord(i + 1)
             IOVRecorda(i) = IOVRecorda(i + 1)
         Next i
 
-        tagno = 1024
+        tagno = NUM_IOV
         IOVRecord(tagno).label = ""
         ' gLastTagNo keeps each placeholder name different, because CheckTags rejects duplicate
         ' names. It is incremented after use at the end of this routine.
         IOVRecord(tagno).TagName = "UNUSED" & gLastTagNo
         ' The placeholder is a variable (IOType 13, Modbus address 0, I/O number 0), which meets
         ' the variable rules in SaveTag.
-        IOVRecord(tagno).IOType = 13
+        IOVRecord(tagno).IOType = DAQVARIABLE
         IOVRecord(tagno).ModbusAddr = 0
         IOVRecord(tagno).IONo = 0
         IOVRecord(tagno).RawValue1 = 0
@@ -822,7 +822,7 @@ NotFound:
 
         cboModbusAddr.Items.Clear()
         ' Address 0 is for variables and 1 to 243 for devices, matching the checks in SaveTag.
-        For rc = 0 To 243
+        For rc = 0 To MAX_RTUS
             cboModbusAddr.Items.Add(rc)
         Next
 
@@ -863,7 +863,7 @@ NotFound:
         If retval = 0 Then
             APtr += 1
             ' Clamped at 1024, so Next on the last tag just reloads it.
-            If APtr > 1024 Then APtr = 1024
+            If APtr > NUM_IOV Then APtr = NUM_IOV
             LoadTag()
             LoadSearch()
         End If
@@ -927,7 +927,7 @@ NotFound:
         ' Discards the header line.
         TmpStr = LineInput(MyOpenFile)
         Index = Val(txtTagNum.Text)
-        While Not EOF(MyOpenFile) And Index <= 1024
+        While Not EOF(MyOpenFile) And Index <= NUM_IOV
             MTemp = 1
             TmpStr = LineInput(MyOpenFile)
             ' PARSE THE RECORD
@@ -962,24 +962,24 @@ NotFound:
                 ExtStr = Mid$(TmpStr, MTemp, (MTemp2 - MTemp))
                 ' Type names are matched exactly and case-sensitively. An unknown name keeps the
                 ' previous row's AnOrDig, IOType2 and IOName. These are the names export writes.
-                If ExtStr = "DIGVAR" Then AnOrDig = 1 : IOType2 = 13 : IOName = "Digital Variable"
-                If ExtStr = "COIL" Then AnOrDig = 1 : IOType2 = 11 : IOName = "Coil"
-                If ExtStr = "INPSTATUS" Then AnOrDig = 1 : IOType2 = 12 : IOName = "Status"
-                If ExtStr = "ANVAR" Then AnOrDig = 0 : IOType2 = 13 : IOName = "Analog Variable"
-                If ExtStr = "HOLDREG" Then AnOrDig = 0 : IOType2 = 1 : IOName = "Holding Register(Integer)"
-                If ExtStr = "HOLDREG_SIGN" Then AnOrDig = 0 : IOType2 = 14 : IOName = "Holding Register(Sign Integer)"
-                If ExtStr = "HOLDREG_LONG" Then AnOrDig = 0 : IOType2 = 2 : IOName = "Holding Register(Long)"
-                If ExtStr = "HOLDREG_REV_LONG" Then AnOrDig = 0 : IOType2 = 3 : IOName = "Holding Register(Reverse Long)"
-                If ExtStr = "HOLDREG_FP" Then AnOrDig = 0 : IOType2 = 4 : IOName = "Holding Register(Float Pt)"
-                If ExtStr = "HOLDREG_REV_FP" Then AnOrDig = 0 : IOType2 = 5 : IOName = "Holding Register(Reverse Float Pt)"
-                If ExtStr = "INPUTREG" Then AnOrDig = 0 : IOType2 = 6 : IOName = "Input Register(Integer)"
-                If ExtStr = "INPUTREG_SIGN" Then AnOrDig = 0 : IOType2 = 15 : IOName = "Input Register(Sign Integer)"
-                If ExtStr = "INPUTREG_LONG" Then AnOrDig = 0 : IOType2 = 7 : IOName = "Input Register(Long)"
-                If ExtStr = "INPUTREG_REV_LONG" Then AnOrDig = 0 : IOType2 = 8 : IOName = "Input Register(Reverse Long)"
-                If ExtStr = "INPUTREG_FP" Then AnOrDig = 0 : IOType2 = 9 : IOName = "Input Register(Float Pt)"
-                If ExtStr = "INPUTREG_REV_FP" Then AnOrDig = 0 : IOType2 = 10 : IOName = "Input Register(Reverse Float Pt)"
-                If ExtStr = "HOLDREG_BIT" Then AnOrDig = 1 : IOType2 = 16 : IOName = "Holding Register(Bit)"
-                If ExtStr = "INPUTREG_BIT" Then AnOrDig = 1 : IOType2 = 17 : IOName = "Input Register(Bit)"
+                If ExtStr = "DIGVAR" Then AnOrDig = DIGITAL : IOType2 = DAQVARIABLE : IOName = "Digital Variable"
+                If ExtStr = "COIL" Then AnOrDig = DIGITAL : IOType2 = COIL : IOName = "Coil"
+                If ExtStr = "INPSTATUS" Then AnOrDig = DIGITAL : IOType2 = INPSTATUS : IOName = "Status"
+                If ExtStr = "ANVAR" Then AnOrDig = ANALOG : IOType2 = DAQVARIABLE : IOName = "Analog Variable"
+                If ExtStr = "HOLDREG" Then AnOrDig = ANALOG : IOType2 = HOLDREG : IOName = "Holding Register(Integer)"
+                If ExtStr = "HOLDREG_SIGN" Then AnOrDig = ANALOG : IOType2 = HOLDREG_SIGN : IOName = "Holding Register(Sign Integer)"
+                If ExtStr = "HOLDREG_LONG" Then AnOrDig = ANALOG : IOType2 = HOLDREG_LONG : IOName = "Holding Register(Long)"
+                If ExtStr = "HOLDREG_REV_LONG" Then AnOrDig = ANALOG : IOType2 = HOLDREG_REV_LONG : IOName = "Holding Register(Reverse Long)"
+                If ExtStr = "HOLDREG_FP" Then AnOrDig = ANALOG : IOType2 = HOLDREG_FP : IOName = "Holding Register(Float Pt)"
+                If ExtStr = "HOLDREG_REV_FP" Then AnOrDig = ANALOG : IOType2 = HOLDREG_REV_FP : IOName = "Holding Register(Reverse Float Pt)"
+                If ExtStr = "INPUTREG" Then AnOrDig = ANALOG : IOType2 = INPUTREG : IOName = "Input Register(Integer)"
+                If ExtStr = "INPUTREG_SIGN" Then AnOrDig = ANALOG : IOType2 = INPUTREG_SIGN : IOName = "Input Register(Sign Integer)"
+                If ExtStr = "INPUTREG_LONG" Then AnOrDig = ANALOG : IOType2 = INPUTREG_LONG : IOName = "Input Register(Long)"
+                If ExtStr = "INPUTREG_REV_LONG" Then AnOrDig = ANALOG : IOType2 = INPUTREG_REV_LONG : IOName = "Input Register(Reverse Long)"
+                If ExtStr = "INPUTREG_FP" Then AnOrDig = ANALOG : IOType2 = INPUTREG_FP : IOName = "Input Register(Float Pt)"
+                If ExtStr = "INPUTREG_REV_FP" Then AnOrDig = ANALOG : IOType2 = INPUTREG_REV_FP : IOName = "Input Register(Reverse Float Pt)"
+                If ExtStr = "HOLDREG_BIT" Then AnOrDig = DIGITAL : IOType2 = HOLDREG_BIT : IOName = "Holding Register(Bit)"
+                If ExtStr = "INPUTREG_BIT" Then AnOrDig = DIGITAL : IOType2 = INPUTREG_BIT : IOName = "Input Register(Bit)"
                 MTemp = MTemp2 + 1
             End If
             ' READ IN ADDRESS
@@ -1075,7 +1075,7 @@ NotFound:
             IOVRecord(Index).ModbusAddr = ModbusAddr
             IOVRecord(Index).IONo = IOAddress
 
-            If AnOrDig = 0 Then
+            If AnOrDig = ANALOG Then
                 IOVRecord(Index).RawValue1 = rv1
                 IOVRecord(Index).EngValue1 = ev1
                 IOVRecord(Index).RawValue2 = rv2
@@ -1164,27 +1164,27 @@ ImportError:
             ' Both AnOrDig and IOType are tested because IOType 13 stands for both ANVAR and
             ' DIGVAR. The names mirror the import table; a pair not listed gets an empty field.
             TypePos = Len(TmpStr)
-            If IOVRecord(index).AnOrDig = 0 And IOVRecord(index).IOType = 13 Then TmpStr = TmpStr & ",ANVAR"
+            If IOVRecord(index).AnOrDig = ANALOG And IOVRecord(index).IOType = DAQVARIABLE Then TmpStr = TmpStr & ",ANVAR"
 
-            If IOVRecord(index).AnOrDig = 0 And IOVRecord(index).IOType = 1 Then TmpStr = TmpStr & ",HOLDREG"
-            If IOVRecord(index).AnOrDig = 0 And IOVRecord(index).IOType = 14 Then TmpStr = TmpStr & ",HOLDREG_SIGN"
-            If IOVRecord(index).AnOrDig = 0 And IOVRecord(index).IOType = 2 Then TmpStr = TmpStr & ",HOLDREG_LONG"
-            If IOVRecord(index).AnOrDig = 0 And IOVRecord(index).IOType = 3 Then TmpStr = TmpStr & ",HOLDREG_REV_LONG"
-            If IOVRecord(index).AnOrDig = 0 And IOVRecord(index).IOType = 4 Then TmpStr = TmpStr & ",HOLDREG_FP"
-            If IOVRecord(index).AnOrDig = 0 And IOVRecord(index).IOType = 5 Then TmpStr = TmpStr & ",HOLDREG_REV_FP"
+            If IOVRecord(index).AnOrDig = ANALOG And IOVRecord(index).IOType = HOLDREG Then TmpStr = TmpStr & ",HOLDREG"
+            If IOVRecord(index).AnOrDig = ANALOG And IOVRecord(index).IOType = HOLDREG_SIGN Then TmpStr = TmpStr & ",HOLDREG_SIGN"
+            If IOVRecord(index).AnOrDig = ANALOG And IOVRecord(index).IOType = HOLDREG_LONG Then TmpStr = TmpStr & ",HOLDREG_LONG"
+            If IOVRecord(index).AnOrDig = ANALOG And IOVRecord(index).IOType = HOLDREG_REV_LONG Then TmpStr = TmpStr & ",HOLDREG_REV_LONG"
+            If IOVRecord(index).AnOrDig = ANALOG And IOVRecord(index).IOType = HOLDREG_FP Then TmpStr = TmpStr & ",HOLDREG_FP"
+            If IOVRecord(index).AnOrDig = ANALOG And IOVRecord(index).IOType = HOLDREG_REV_FP Then TmpStr = TmpStr & ",HOLDREG_REV_FP"
 
-            If IOVRecord(index).AnOrDig = 0 And IOVRecord(index).IOType = 6 Then TmpStr = TmpStr & ",INPUTREG"
-            If IOVRecord(index).AnOrDig = 0 And IOVRecord(index).IOType = 15 Then TmpStr = TmpStr & ",INPUTREG_SIGN"
-            If IOVRecord(index).AnOrDig = 0 And IOVRecord(index).IOType = 7 Then TmpStr = TmpStr & ",INPUTREG_LONG"
-            If IOVRecord(index).AnOrDig = 0 And IOVRecord(index).IOType = 8 Then TmpStr = TmpStr & ",INPUTREG_REV_LONG"
-            If IOVRecord(index).AnOrDig = 0 And IOVRecord(index).IOType = 9 Then TmpStr = TmpStr & ",INPUTREG_FP"
-            If IOVRecord(index).AnOrDig = 0 And IOVRecord(index).IOType = 10 Then TmpStr = TmpStr & ",INPUTREG_REV_FP"
+            If IOVRecord(index).AnOrDig = ANALOG And IOVRecord(index).IOType = INPUTREG Then TmpStr = TmpStr & ",INPUTREG"
+            If IOVRecord(index).AnOrDig = ANALOG And IOVRecord(index).IOType = INPUTREG_SIGN Then TmpStr = TmpStr & ",INPUTREG_SIGN"
+            If IOVRecord(index).AnOrDig = ANALOG And IOVRecord(index).IOType = INPUTREG_LONG Then TmpStr = TmpStr & ",INPUTREG_LONG"
+            If IOVRecord(index).AnOrDig = ANALOG And IOVRecord(index).IOType = INPUTREG_REV_LONG Then TmpStr = TmpStr & ",INPUTREG_REV_LONG"
+            If IOVRecord(index).AnOrDig = ANALOG And IOVRecord(index).IOType = INPUTREG_FP Then TmpStr = TmpStr & ",INPUTREG_FP"
+            If IOVRecord(index).AnOrDig = ANALOG And IOVRecord(index).IOType = INPUTREG_REV_FP Then TmpStr = TmpStr & ",INPUTREG_REV_FP"
 
-            If IOVRecord(index).AnOrDig = 1 And IOVRecord(index).IOType = 13 Then TmpStr = TmpStr & ",DIGVAR"
-            If IOVRecord(index).AnOrDig = 1 And IOVRecord(index).IOType = 11 Then TmpStr = TmpStr & ",COIL"
-            If IOVRecord(index).AnOrDig = 1 And IOVRecord(index).IOType = 12 Then TmpStr = TmpStr & ",INPSTATUS"
-            If IOVRecord(index).AnOrDig = 1 And IOVRecord(index).IOType = 16 Then TmpStr = TmpStr & ",HOLDREG_BIT"
-            If IOVRecord(index).AnOrDig = 1 And IOVRecord(index).IOType = 17 Then TmpStr = TmpStr & ",INPUTREG_BIT"
+            If IOVRecord(index).AnOrDig = DIGITAL And IOVRecord(index).IOType = DAQVARIABLE Then TmpStr = TmpStr & ",DIGVAR"
+            If IOVRecord(index).AnOrDig = DIGITAL And IOVRecord(index).IOType = COIL Then TmpStr = TmpStr & ",COIL"
+            If IOVRecord(index).AnOrDig = DIGITAL And IOVRecord(index).IOType = INPSTATUS Then TmpStr = TmpStr & ",INPSTATUS"
+            If IOVRecord(index).AnOrDig = DIGITAL And IOVRecord(index).IOType = HOLDREG_BIT Then TmpStr = TmpStr & ",HOLDREG_BIT"
+            If IOVRecord(index).AnOrDig = DIGITAL And IOVRecord(index).IOType = INPUTREG_BIT Then TmpStr = TmpStr & ",INPUTREG_BIT"
             If Len(TmpStr) = TypePos Then TmpStr = TmpStr & ","
 
             TmpStr = TmpStr & "," & IOVRecord(index).IONo

@@ -55,7 +55,7 @@ Public Class TrendsSetupFrm
         ' SelectedIndex 0-49 maps to trend 1-50. With nothing selected, -1 becomes 0 and is raised
         ' to 1.
         gTrendNo = cboGoTo.SelectedIndex + 1    'put selected record in gTrendNo
-        If gTrendNo > 50 Then gTrendNo = 50
+        If gTrendNo > NUM_TRENDS Then gTrendNo = NUM_TRENDS
         If gTrendNo < 1 Then gTrendNo = 1
         DisplayTrend()
     End Sub
@@ -68,7 +68,7 @@ Public Class TrendsSetupFrm
 
         ' Wraps around, so trend 1 steps back to 50.
         gTrendNo = gTrendNo - 1                 'decrement trend number
-        If gTrendNo < 1 Then gTrendNo = 50
+        If gTrendNo < 1 Then gTrendNo = NUM_TRENDS
         txtTrendNum.Text = gTrendNo
 
         DisplayTrend()
@@ -82,7 +82,7 @@ Public Class TrendsSetupFrm
 
         ' Wraps around, so trend 50 steps on to 1.
         gTrendNo = gTrendNo + 1
-        If gTrendNo > 50 Then gTrendNo = 1
+        If gTrendNo > NUM_TRENDS Then gTrendNo = 1
         txtTrendNum.Text = gTrendNo
 
         DisplayTrend()
@@ -108,11 +108,11 @@ Public Class TrendsSetupFrm
         cboGoTo.Items.Clear()
 
         ' Rebuilt on each display so titles saved by CheckTrends show in the list.
-        For Idx = 1 To 50                   'add trend titles into cbogoto box
+        For Idx = 1 To NUM_TRENDS           'add trend titles into cbogoto box
             cboGoTo.Items.Add(gTrendTitle(Idx))
         Next
 
-        For Idx = 1 To 1024                 'add the tag names into the comboboxes
+        For Idx = 1 To NUM_IOV              'add the tag names into the comboboxes
             cboTagPen1.Items.Add(IOVRecord(Idx).TagName) 'pass tag name into cboTagPen1
             cboTagPen2.Items.Add(IOVRecord(Idx).TagName) 'pass tag name into cboTagPen2
             cboTagPen3.Items.Add(IOVRecord(Idx).TagName) 'pass tag name into cboTagPen3

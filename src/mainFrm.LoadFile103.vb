@@ -57,9 +57,9 @@ Partial Public Class mainFrm
         Next
         ' The index is sorted only after all 1024 tags have been added.
         For i = 1 To DASFUNCS.NUM_IOV
-            DAQTEST.AddToDb(DASFUNCS.IOVRecord(i).TagName, i)
+            TAGDB.AddToDb(DASFUNCS.IOVRecord(i).TagName, i)
         Next
-        DAQTEST.LoadAndSortDbIndex()
+        TAGDB.LoadAndSortDbIndex()
         For i = 1 To DASFUNCS.NUM_SCREENS
             FileGet(1, DASFUNCS.ScreenTitle(i))
             For j = 1 To NUM_FIELDS_10

@@ -61,10 +61,10 @@ Partial Public Class mainFrm
         For i = 1 To DASFUNCS.NUM_IOV
             ' Every tag is added before LoadAndSortDbIndex runs, so the index is sorted once over
             ' all 1024 entries.
-            DAQTEST.AddToDb(DASFUNCS.IOVRecord(i).TagName, i)
+            TAGDB.AddToDb(DASFUNCS.IOVRecord(i).TagName, i)
         Next
 
-        DAQTEST.LoadAndSortDbIndex()
+        TAGDB.LoadAndSortDbIndex()
 
 
         For i = 1 To DASFUNCS.NUM_SCREENS

@@ -1,7 +1,6 @@
 Partial Public Class mainFrm
     Inherits System.Windows.Forms.Form
 
-    Dim mStateValue As Integer
     Dim nBytes As Integer
 
     ''' <summary>
