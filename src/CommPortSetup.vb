@@ -49,9 +49,9 @@ Public Class CommPortSetup
 
 
             If rbRTU.Checked Then
-                gModbusType = 0   'Binary
+                gModbusType = RTUs
             Else
-                gModbusType = 1  'ascii
+                gModbusType = ASCII
             End If
         End If
 

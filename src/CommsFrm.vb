@@ -17,7 +17,7 @@ Public Class CommsFrm
             tempLabel.Text = i
             'try to set the current comms status of the device in the associated textbox (if it exists)
             tempTextBox = CType(GetControlByName("txtStatus" & CStr(i - StartAddr + 1)), System.Windows.Forms.TextBox)
-            If i <= 243 Then
+            If i <= MAX_RTUS Then
                 If tempTextBox.Visible = False Then tempTextBox.Visible = True
                 ' Only a CommsOK of 0 reads as failure; any other value shows success.
                 If ModbusRecord(i).CommsOK = 0 Then tempTextBox.Text = "No Communication" Else tempTextBox.Text = "Poll Successful"

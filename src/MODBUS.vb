@@ -7,7 +7,7 @@ Module MODBUS
     Dim CRCL(255) As Short
     Private LRC As Short
     Private iCh(2) As Short
-    Private iChNum As Integer, ill As Object
+    Private iChNum As Integer, CharsChecked As Object
     Public HoldRegs(10000) As Short, InputRegs(320) As Short
     Public RxReg As Integer, RxRTUAddr As Integer, RxModFunc As Integer, RxNoOfRegs As Integer, RxStartReg As UShort
     Public InBuf(250) As Short, OutBuf(50) As Byte
@@ -18,7 +18,7 @@ Module MODBUS
     Public ComPortMsg As Integer, gsMsg As String
     Public mRTU As Integer, mModFunc As Integer
     Public ReadComPort_Modbus
-    Dim v, w, x, y As Integer
+    Dim RxPos, RxLength, RxFunction As Integer
 
     ''' <summary>
     ''' This also fills the checksum tables, so it has to run before any frame is built or checked.
@@ -58,9 +58,8 @@ Module MODBUS
     End Sub
 
     Sub CRC16(ByVal DataLen As Integer, ByVal Direction As Integer)
-        Dim j As Integer, I As Integer
+        Dim I As Integer
         Dim Index As Integer
-        Dim CRCTemp As Integer
         ' Both halves start at 255, and the result is left in CRCHi and CRCLo. DataLen 0 leaves
         ' both at 255.
         CRCHi = 255
@@ -75,15 +74,10 @@ Module MODBUS
             ' The tables are indexed by the running high byte XORed with the data byte. InitArrays
             ' must run first, because until then every table entry is 0.
             Index = Index And 255
-            CRCTemp = CRCH(Index)
             CRCHi = CRCLo Xor CRCH(Index)
             CRCHi = CRCHi And 255
-            j = CRCHi
             CRCLo = CRCL(Index)
-            j = CRCLo
         Next
-        j = CRCHi And 255
-        j = CRCLo And 255
     End Sub
     Public Sub InitArrays()
 
@@ -177,7 +171,7 @@ Module MODBUS
         OutBuf(4) = State
         OutBuf(5) = 0
         If TCP_On = 0 Then
-            If gModbusType = 0 Then
+            If gModbusType = RTUs Then
                 CRC16(6, OUTP)
                 OutBuf(6) = CRCHi
                 OutBuf(7) = CRCLo
@@ -197,10 +191,9 @@ Module MODBUS
     End Sub
     Public Sub SerialOut(ByVal iNumCh As Integer)
         Dim Q As Integer, iTemp As Byte, s As String, s1 As String
-        Dim BufArray(60) As Byte
         ' Write errors are ignored here, so the caller gets no sign that sending failed.
         On Error Resume Next
-        If gModbusType = 0 Then
+        If gModbusType = RTUs Then
             s1 = ""
             For Q = 0 To iNumCh
                 s1 = s1 & Str(OutBuf(Q)) & " "
@@ -284,7 +277,7 @@ Module MODBUS
         OutBuf(4) = lReg \ 256
         OutBuf(5) = lReg Mod 256
         If TCP_On = 0 Then
-            If gModbusType = 0 Then
+            If gModbusType = RTUs Then
                 CRC16(6, OUTP)
                 OutBuf(6) = CRCHi
                 OutBuf(7) = CRCLo
@@ -312,7 +305,7 @@ Module MODBUS
         OutBuf(4) = NoOfRegs \ 256
         OutBuf(5) = NoOfRegs Mod 256
         If TCP_On = 0 Then
-            If gModbusType = 0 Then
+            If gModbusType = RTUs Then
                 CRC16(6, OUTP)
                 OutBuf(6) = CRCHi
                 OutBuf(7) = CRCLo
@@ -341,7 +334,7 @@ Module MODBUS
         OutBuf(4) = NoOfRegs \ 256
         OutBuf(5) = NoOfRegs Mod 256
         If TCP_On = 0 Then
-            If gModbusType = 0 Then
+            If gModbusType = RTUs Then
                 CRC16(6, OUTP)
                 OutBuf(6) = CRCHi
                 OutBuf(7) = CRCLo
@@ -369,7 +362,7 @@ Module MODBUS
         OutBuf(4) = NoOfRegs \ 256
         OutBuf(5) = NoOfRegs Mod 256
         If TCP_On = 0 Then
-            If gModbusType = 0 Then
+            If gModbusType = RTUs Then
                 CRC16(6, OUTP)
                 OutBuf(6) = CRCHi
                 OutBuf(7) = CRCLo
@@ -398,7 +391,7 @@ Module MODBUS
         OutBuf(4) = NoOfRegs \ 256
         OutBuf(5) = NoOfRegs Mod 256
         If TCP_On = 0 Then
-            If gModbusType = 0 Then
+            If gModbusType = RTUs Then
                 CRC16(6, OUTP)
                 OutBuf(6) = CRCHi
                 OutBuf(7) = CRCLo
@@ -446,7 +439,7 @@ Module MODBUS
         ' and the LRC goes to index 11.
         c = c + 4
         If TCP_On = 0 Then
-            If gModbusType = 0 Then
+            If gModbusType = RTUs Then
                 CRC16(c, OUTP)
                 OutBuf(c) = CRCHi
                 OutBuf(c + 1) = CRCLo
@@ -494,10 +487,8 @@ Module MODBUS
         gsMsg = ""
     End Sub
     Public Function ReadComPortModbus(ByVal iRTU As Integer, ByVal Stage As Integer)
-        Dim j As Integer, dB As Integer
-        Dim m As Integer, n As Integer, iTemp3 As Integer, ifEnd As Integer, Iter As Integer
-        Dim Bufff() As Byte
-        Dim RxData As Object
+        Dim j As Integer
+        Dim n As Integer, ifEnd As Integer, Iter As Integer
         Dim ch As String
         ' Kept between calls, so a later stage measures from the stage 0 call.
         Static sTime As New Stopwatch
@@ -506,18 +497,17 @@ Module MODBUS
 
         Loopcount = 1
         ifEnd = 0
-        ' State is kept between calls in the module fields v (next byte index), y (function code)
-        ' and x (expected frame length). Stage 0 resets that state and discards whatever input is
-        ' already waiting. In ASCII mode v = -1 means a ':' has not been seen yet.
+        ' State is kept between calls in the module fields RxPos (next byte index), RxFunction
+        ' (function code) and RxLength (expected frame length). Stage 0 resets that state and discards whatever input is
+        ' already waiting. In ASCII mode RxPos = -1 means a ':' has not been seen yet.
         If Stage = 0 Then 'Initialisation
             sTime.Restart()
-            If gModbusType = 0 Then
-                v = 0
+            If gModbusType = RTUs Then
+                RxPos = 0
             Else
-                v = -1
+                RxPos = -1
             End If
-            y = 0
-            w = 0
+            RxFunction = 0
             Do
                 ch = mainFrm.CommPort.ReadExisting()
                 Loopcount = Len(ch)
@@ -531,7 +521,7 @@ Module MODBUS
             Exit Function
         End If
 
-        If gModbusType = 0 Then 'Modbus RTU
+        If gModbusType = RTUs Then 'Modbus RTU
             Iter = 0
             Do
                 Loopcount = 0
@@ -540,93 +530,93 @@ Module MODBUS
                     Loopcount = mainFrm.CommPort.BytesToRead
                     j = mainFrm.CommPort.ReadByte()
                     Iter = -1
-                    If v = 0 Then
-                        y = 0
+                    If RxPos = 0 Then
+                        RxFunction = 0
 
                         ' A frame is only taken up when its first byte matches the polled address.
                         ' Any other byte leaves v at 0, so the parser waits for the next
                         ' candidate.
                         If j = iRTU Then
-                            InBuf(v) = j
+                            InBuf(RxPos) = j
                         Else
                             Iter = 0
                         End If
                     End If
-                    If v = 1 Then
+                    If RxPos = 1 Then
                         Select Case j
                             Case 1 To 6, 15, 16
-                                InBuf(v) = j
-                                y = j
+                                InBuf(RxPos) = j
+                                RxFunction = j
                             Case Else
-                                v = 0
+                                RxPos = 0
                                 Iter = 0
 
                         End Select
                     End If
-                    If v = 2 Then
-                        Select Case y
+                    If RxPos = 2 Then
+                        Select Case RxFunction
                             Case 1, 2
-                                InBuf(v) = j
+                                InBuf(RxPos) = j
                                 ' A read reply holds address, function and byte count, then j data
                                 ' bytes and two CRC bytes, so it is j + 5 bytes long. Reading 2
                                 ' registers gives count 4, x = 9, and the CRC check runs when v
                                 ' reaches 8.
-                                x = j + 5
+                                RxLength = j + 5
                             Case 3, 4
-                                InBuf(v) = j
-                                x = j + 5
+                                InBuf(RxPos) = j
+                                RxLength = j + 5
                             ' Replies to functions 5, 6, 15 and 16 have a fixed length of 8 bytes,
                             ' so the third byte is stored without being used as a length.
                             Case 5, 6, 15, 16
-                                InBuf(v) = j
-                                x = 8
+                                InBuf(RxPos) = j
+                                RxLength = 8
                             Case Else
-                                v = 0
+                                RxPos = 0
                                 Iter = 0
                         End Select
                     End If
-                    If v > 2 Then
-                        InBuf(v) = j
+                    If RxPos > 2 Then
+                        InBuf(RxPos) = j
                     End If
-                    If v = x - 1 Then 'Checksum
+                    If RxPos = RxLength - 1 Then 'Checksum
                         ' The CRC covers every byte except the last two. Those are compared high
                         ' byte first, in the same order the senders append them.
-                        CRC16(x - 2, Inp)
-                        If (CRCHi = InBuf(v - 1)) And (CRCLo = InBuf(v)) Then
+                        CRC16(RxLength - 2, Inp)
+                        If (CRCHi = InBuf(RxPos - 1)) And (CRCLo = InBuf(RxPos)) Then
                             StoreReadings_Modbus()
                             ifEnd = 1
                         End If
                         ' After a good or a failed checksum the parser restarts at byte 0. A frame
                         ' whose checksum fails is dropped without any report.
-                        v = 0
+                        RxPos = 0
                         Iter = 0
                     End If
                     If Iter = -1 Then
-                        v = v + 1
+                        RxPos = RxPos + 1
                     End If
                 End If
                 Application.DoEvents()
             Loop While (Loopcount > 0)
             ReadComPort_Modbus = ifEnd
         End If
-        If gModbusType <> 0 Then 'Modbus ASCII
+        If gModbusType <> RTUs Then 'Modbus ASCII
             Iter = 0
             Do
                 Loopcount = 0
-                If (v = -1) And mainFrm.CommPort.BytesToRead <> 0 Then
+                If (RxPos = -1) And mainFrm.CommPort.BytesToRead <> 0 Then
                     Loopcount = mainFrm.CommPort.BytesToRead
                     j = mainFrm.CommPort.ReadByte()
                     If (j = &H3A) Then
-                        v = 0  'check for ':'
+                        RxPos = 0  'check for ':'
                         iChNum = 0 'Initialize ASCII Characters Checked
-                        ill = 0 'Initialize Counter of Check
+                        CharsChecked = 0 'Initialize Counter of Check
                     End If
                 End If
-                If (v >= 0) And mainFrm.CommPort.BytesToRead <> 0 Then
-                    If (ill >= 23) Then
+                If (RxPos >= 0) And mainFrm.CommPort.BytesToRead <> 0 Then
+                    If (CharsChecked >= 23) Then
                         Loopcount = mainFrm.CommPort.BytesToRead
                     End If
-                    ill = ill + 1
+                    CharsChecked = CharsChecked + 1
                     iCh(iChNum) = mainFrm.CommPort.ReadByte()
                     iChNum = iChNum + 1
                     If (iChNum = 2) Then 'Dont come here for ':' or CrLf, only Characters after ':' are stored to iCh(0), iCh(1)
@@ -647,62 +637,62 @@ Module MODBUS
                         End If
                         j = 16 * iCh(0) + iCh(1) 'If both are 0-F, then iCh(0)*16+iCh(1) Will Be 0-Ff
                         Iter = -1
-                        If v = 0 Then
-                            y = 0
+                        If RxPos = 0 Then
+                            RxFunction = 0
                             If j = iRTU Then
-                                InBuf(v) = j
+                                InBuf(RxPos) = j
                             Else
                                 Iter = 0
                             End If
                         End If
-                        If v = 1 Then
+                        If RxPos = 1 Then
                             Select Case j
                                 Case 1 To 6, 15, 16
-                                    InBuf(v) = j
-                                    y = j
+                                    InBuf(RxPos) = j
+                                    RxFunction = j
                                 Case Else
-                                    v = 0
+                                    RxPos = 0
                                     Iter = 0
                             End Select
                         End If
-                        If v = 2 Then
-                            Select Case y
+                        If RxPos = 2 Then
+                            Select Case RxFunction
                                 Case 1, 2
-                                    InBuf(v) = j
+                                    InBuf(RxPos) = j
                                     ' ASCII frames end in one LRC byte instead of two CRC bytes,
                                     ' so the decoded length is one less than in RTU mode.
-                                    x = j + 4
+                                    RxLength = j + 4
                                 Case 3, 4
-                                    InBuf(v) = j
-                                    x = j + 4
+                                    InBuf(RxPos) = j
+                                    RxLength = j + 4
                                 Case 5, 6, 15, 16
-                                    InBuf(v) = j
-                                    x = 7
+                                    InBuf(RxPos) = j
+                                    RxLength = 7
                                 Case Else
-                                    v = 0
+                                    RxPos = 0
                                     Iter = 0
                             End Select
                         End If
-                        If v > 2 Then
-                            InBuf(v) = j
+                        If RxPos > 2 Then
+                            InBuf(RxPos) = j
                         End If
-                        If v = x - 1 Then 'Checksum
-                            ' The LRC covers every decoded byte before it, indexes 0 to x - 2, and
-                            ' is compared with the byte at x - 1.
-                            n = CalcRxLRC(x - 1)
-                            If n = InBuf(v) Then
+                        If RxPos = RxLength - 1 Then 'Checksum
+                            ' The LRC covers every decoded byte before it, indexes 0 to RxLength - 2,
+                            ' and is compared with the byte at RxLength - 1.
+                            n = CalcRxLRC(RxLength - 1)
+                            If n = InBuf(RxPos) Then
                                 StoreReadings_Modbus()
                                 ifEnd = 1
                             End If
-                            v = 0
+                            RxPos = 0
                             Iter = 0
                         End If
                         ' A rejected pair or a finished frame waits for the next ':', so line ends
                         ' and the next marker are not decoded as data.
                         If Iter = -1 Then
-                            v = v + 1
+                            RxPos = RxPos + 1
                         Else
-                            v = -1
+                            RxPos = -1
                         End If
                         iChNum = 0
                     End If
@@ -807,7 +797,7 @@ serr:
     End Sub
     Public Function IntegerToIEEE754(ByVal iw32 As Long, ByVal iw10 As Long) As Single
 
-        Dim v, exp, ans, mVal, m23, neg As Long
+        Dim v, exp, mVal, m23, neg As Long
         Dim fact, fact2 As Single
         Dim i
 
@@ -853,8 +843,8 @@ serr:
     Public Sub ConvertToIEEE754(ByVal fp As Single)
         Dim ipart As Single
         Dim i, ee
-        Dim j As Long, m As Long, msb_lsb As Long
-        Dim exp, mantissa, neg, mant23, temp, i1, i2 As Long, test_fact As Single
+        Dim m As Long, msb_lsb As Long
+        Dim exp, mantissa, neg, mant23 As Long, test_fact As Single
 
         neg = 0
         exp = 0

@@ -10,8 +10,6 @@ Module ModbusTCP
     '###########################################
     Dim Client As socketClient
 
-    Private Property CheckForIllegalCrossThreadCalls As Boolean
-
     Dim TCP_RxState As Integer
     Dim TCLastN As Integer
     Dim InTCPPkLn As Integer
@@ -70,7 +68,7 @@ Module ModbusTCP
         'this is how you can access the string receieved
         'Data can contain the Byte Message and you can convert Data into a Byte array to read the value.
         Dim WhichChar%, ThisChar%
-        Dim InBufIndex As Integer = 0
+        Dim Advance As Integer = 0
         Dim MBID As Integer
         Dim TCByteCntr As Integer
         Dim TCStrArr() As Char
@@ -92,7 +90,7 @@ Module ModbusTCP
                 gsMsg = gsMsg & "[" & Hex(ThisChar) & "]"
                 ' -1 means "byte accepted, advance"; any branch that sets 0 sends the state back
                 ' to the start.
-                InBufIndex = -1
+                Advance = -1
 
                 If TCP_RxState = 0 Then
                     ' Bytes 0-1 must echo the transaction ID we sent, e.g. PollID 258 expects 1
@@ -101,7 +99,7 @@ Module ModbusTCP
                     If ThisChar = MBID Then
                         TCPInBuf(TCP_RxState) = ThisChar
                     Else
-                        InBufIndex = 0
+                        Advance = 0
                     End If
                 End If
 
@@ -110,7 +108,7 @@ Module ModbusTCP
                     If ThisChar = MBID Then
                         TCPInBuf(TCP_RxState) = ThisChar
                     Else
-                        InBufIndex = 0
+                        Advance = 0
                     End If
                 End If
 
@@ -118,7 +116,7 @@ Module ModbusTCP
                     If ThisChar = 0 Then
                         TCPInBuf(TCP_RxState) = ThisChar
                     Else
-                        InBufIndex = 0
+                        Advance = 0
                     End If
                 End If
 
@@ -127,7 +125,7 @@ Module ModbusTCP
                     If ThisChar = 0 Then
                         TCPInBuf(TCP_RxState) = ThisChar
                     Else
-                        InBufIndex = 0
+                        Advance = 0
                     End If
                 End If
 
@@ -143,7 +141,7 @@ Module ModbusTCP
                     If ThisChar = mRTU Then
                         TCPInBuf(TCP_RxState) = ThisChar
                     Else
-                        InBufIndex = 0
+                        Advance = 0
                     End If
                 End If
 
@@ -154,7 +152,7 @@ Module ModbusTCP
                             mModFunc = ThisChar
                         Case Else
                             TCP_RxState = 0
-                            InBufIndex = 0
+                            Advance = 0
                     End Select
                 End If
 
@@ -175,12 +173,12 @@ Module ModbusTCP
                             TCLastN = 12
                         Case Else
                             TCP_RxState = 0
-                            InBufIndex = 0
+                            Advance = 0
                     End Select
                     ' Keeps the last index inside TCPInBuf (0-250); larger counts are dropped.
                     If TCP_RxState = 8 AndAlso TCLastN > TCPInBuf.Length Then
                         TCP_RxState = 0
-                        InBufIndex = 0
+                        Advance = 0
                     End If
                 End If
 
@@ -201,11 +199,11 @@ Module ModbusTCP
 
                     TCP_RxState = 0
                     ' Forces the step below to restart at state 0 for the next reply.
-                    InBufIndex = 0
+                    Advance = 0
 
                 End If
 
-                If InBufIndex = -1 Then
+                If Advance = -1 Then
                     TCP_RxState = TCP_RxState + 1
                 Else
                     TCP_RxState = 0

@@ -87,9 +87,9 @@ Public Class ModemSetupFrm
         'Open And Read Modem File
         FileOpen(FNo, sFile, OpenMode.Input)
 
-        ' ship fills slots in file order; an eleventh PHONE line would index past 9 and jump to
+        ' Slot fills slots in file order; an eleventh PHONE line would index past 9 and jump to
         ' Errorreading.
-        Dim ship As Integer, Part1, Part2 As String, ML As Integer
+        Dim Slot As Integer, Part1, Part2 As String, ML As Integer
         While Not (EOF(FNo))
             Part1 = LineInput(FNo)
             'Look for ":INITIALISATION,String
@@ -126,9 +126,9 @@ Public Class ModemSetupFrm
                 ' Name lies between the first and second comma, e.g. ":PHONE, Site A, 555" gives
                 ' "Site A" and "555"; with no second comma Substring fails and control goes to
                 ' Errorreading.
-                sName(ship) = Trim(Part2.Substring(0, ML - 1))
-                sPhone(ship) = Trim(Mid(Part2, ML + 1))
-                ship = ship + 1
+                sName(Slot) = Trim(Part2.Substring(0, ML - 1))
+                sPhone(Slot) = Trim(Mid(Part2, ML + 1))
+                Slot = Slot + 1
             End If
         End While
         'Display Initial Modem Parameters
@@ -166,7 +166,7 @@ Errorreading:
         End If
         ' The steps use separate Ifs, so a step that advances runs the next step in the same tick.
         If DialStep = 1 Then
-            mainFrm.CommPort.write(sInit & vbCrLf)
+            mainFrm.CommPort.Write(sInit & vbCrLf)
             DialStep = 2
             Counter = 0
             lblStatus.Text = "Initialisation"
@@ -175,8 +175,8 @@ Errorreading:
         If DialStep = 2 Then
             Counter = Counter + 1
 
-            While mainFrm.CommPort.Bytestoread > 0
-                Received = Chr(mainFrm.CommPort.readbyte())
+            While mainFrm.CommPort.BytesToRead > 0
+                Received = Chr(mainFrm.CommPort.ReadByte())
                 temp = temp & Received
                 lblStatus.Text = temp
             End While
@@ -187,7 +187,7 @@ Errorreading:
         End If
         If DialStep = 3 Then
             ' Dials the entry on screen, e.g. "ATDT" & "555".
-            mainFrm.CommPort.write(sDialup & sPhone(ModemPtr) & vbCrLf)
+            mainFrm.CommPort.Write(sDialup & sPhone(ModemPtr) & vbCrLf)
 
             DialStep = 4
             Counter = 0
@@ -208,7 +208,7 @@ Errorreading:
         End If
         If DialStep = 10 Then
             ' Sent as typed, with no CR LF appended.
-            mainFrm.CommPort.write(sHangup)
+            mainFrm.CommPort.Write(sHangup)
             DialStep = 11
             Counter = 0
             lblStatus.Text = "Hanging Up"

@@ -108,7 +108,7 @@ Partial Public Class mainFrm
                     ' bytes, high then low; the frame is reset whether or not it matched, so a
                     ' failed frame is simply dropped.
                     If mComPtr = nBytes - 1 Then
-                        CRC16(nBytes - 2, 0)
+                        CRC16(nBytes - 2, Inp)
                         If CRCHi = InBuf(mComPtr - 1) And CRCLo = InBuf(mComPtr) Then
                             StoreReadings_Modbus()
                             mModBusComplete = 1
