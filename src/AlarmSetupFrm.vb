@@ -47,19 +47,19 @@ Public Class AlarmSetupFrm
 
     Private Sub cmdDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDelete.Click
         ' Each later alarm moves down one slot, so deleting alarm 3 puts 4 in 3 and 50 in 49.
-        For i = AlarmNo To 49
+        For i = AlarmNo To NUM_ALARMS - 1
             gAlarms(i) = gAlarms(i + 1)
         Next i
         ' After the shift, slot 50 still holds the alarm now also held in 49, so it is blanked.
-        gAlarms(50).Tag = ""
-        gAlarms(50).TagNumber = 0
-        gAlarms(50).HiVal = 0
-        gAlarms(50).HiAlmMsg = ""
-        gAlarms(50).LoVal = 0
-        gAlarms(50).LoAlmMsg = ""
-        gAlarms(50).NormMsg = ""
-        gAlarms(50).Msg = ""
-        gAlarmMsg(50) = ""
+        gAlarms(NUM_ALARMS).Tag = ""
+        gAlarms(NUM_ALARMS).TagNumber = 0
+        gAlarms(NUM_ALARMS).HiVal = 0
+        gAlarms(NUM_ALARMS).HiAlmMsg = ""
+        gAlarms(NUM_ALARMS).LoVal = 0
+        gAlarms(NUM_ALARMS).LoAlmMsg = ""
+        gAlarms(NUM_ALARMS).NormMsg = ""
+        gAlarms(NUM_ALARMS).Msg = ""
+        gAlarmMsg(NUM_ALARMS) = ""
         ' Shows the alarm now in this slot, so the next save does not write the deleted one back.
         Call DisplayAlarms()
     End Sub
@@ -92,7 +92,7 @@ Public Class AlarmSetupFrm
             gAlarms(AlarmNo).LoVal = 0
             gAlarms(AlarmNo).LoAlmMsg = ""
             gAlarms(AlarmNo).NormMsg = ""
-            gAlarms(AlarmNo).Status = 0
+            gAlarms(AlarmNo).Status = NOALARM
             Return TestError
         Else
             If Not IsNumeric(txtHighAlarmVal.Text) Or Not IsNumeric(txtLowAlarmVal.Text) Then
@@ -100,7 +100,7 @@ Public Class AlarmSetupFrm
                 TestError = 1
                 ' Skips the high/low comparison, since Val of non-numeric text gives meaningless
                 ' numbers.
-                GoTo Saye
+                GoTo StoreIfValid
             End If
             'Check for High Less Than Low Values
             HighAlarmVal = Val(txtHighAlarmVal.Text)
@@ -110,7 +110,7 @@ Public Class AlarmSetupFrm
                 MsgBox("High Alarm Value must be greater than Low Alarm Value", MsgBoxStyle.OkOnly, "Error")
                 TestError = 1
             End If
-Saye:
+StoreIfValid:
             If (TestError = 0) Then
                 gAlarms(AlarmNo).Tag = TagName
                 gAlarms(AlarmNo).TagNumber = RC
@@ -131,7 +131,7 @@ Saye:
         If TestError = 0 Then
             AlarmNo = AlarmNo + 1
             ' Stepping past alarm 50 wraps to alarm 1.
-            If AlarmNo > 50 Then AlarmNo = 1
+            If AlarmNo > NUM_ALARMS Then AlarmNo = 1
             Call DisplayAlarms()
         End If
     End Sub
@@ -145,7 +145,7 @@ Saye:
         If TestError = 0 Then
             AlarmNo = AlarmNo - 1
             ' Stepping back from alarm 1 wraps to alarm 50.
-            If AlarmNo < 1 Then AlarmNo = 50
+            If AlarmNo < 1 Then AlarmNo = NUM_ALARMS
             Call DisplayAlarms()
         End If
 
@@ -156,7 +156,7 @@ Saye:
         AlarmNo = 1
 
         cboTagName.Items.Clear()
-        For i = 1 To 1024
+        For i = 1 To NUM_IOV
             If IOVRecord(i).TagName <> "" Then
                 cboTagName.Items.Add(IOVRecord(i).TagName)
             End If
@@ -164,7 +164,7 @@ Saye:
         cboTagName.Text = gAlarms(AlarmNo).Tag
 
         cboGoToAlarm.Items.Clear()
-        For i = 1 To 50
+        For i = 1 To NUM_ALARMS
             cboGoToAlarm.Items.Add(i)
         Next i
 
@@ -183,7 +183,7 @@ Saye:
     Private Sub cboGoToAlarm_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboGoToAlarm.SelectedIndexChanged
         ' Item 0 is alarm 1. Unlike Next and Previous, jumping does not save the current entries.
         AlarmNo = cboGoToAlarm.SelectedIndex + 1
-        If AlarmNo > 50 Then AlarmNo = 50
+        If AlarmNo > NUM_ALARMS Then AlarmNo = NUM_ALARMS
         If AlarmNo < 1 Then AlarmNo = 1
         txtAlarmNum.Text = AlarmNo
         Call DisplayAlarms()

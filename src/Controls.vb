@@ -57,12 +57,12 @@ Module CONTROLS
         Dim P1 As String, PP, Bracketcount As Integer
         ' Tokens use indices 1 to 30 and pending operators, including the first #, 1 to 10. Going
         ' past either bound raises an index error.
-        Dim OpStart(0 To 30) As Object
-        Dim MemaOps(0 To 30) As Object
+        Dim TokenText(0 To 30) As Object
+        Dim TokenKinds(0 To 30) As Object
         Dim pStr(0 To 30) As String
         Dim Lastop(0 To 10) As Object
         Dim Bcount As Integer
-        Dim Kount, LastT As Integer, P2 As String
+        Dim TokenNo, LastT As Integer, P2 As String
         Dim ID As Integer, PrevT As Object, ThisT As Object
         For I = 1 To 30
             pStr(I) = ""
@@ -169,22 +169,22 @@ Module CONTROLS
                     Exit Function
                 End If
             End If
-            OpStart(I) = P1
-            MemaOps(I) = PP
+            TokenText(I) = P1
+            TokenKinds(I) = PP
             I = I + 1
         Loop While S <= n
-        Kount = 1
+        TokenNo = 1
         Bcount = 0
         Bracketcount = 0
         Do
             P2 = ""
             LastT = 0
-            P1 = OpStart(Kount)
-            If MemaOps(Kount) = 1 Or MemaOps(Kount) = 2 Then
-                pStr(P) = OpStart(Kount)
+            P1 = TokenText(TokenNo)
+            If TokenKinds(TokenNo) = 1 Or TokenKinds(TokenNo) = 2 Then
+                pStr(P) = TokenText(TokenNo)
                 P = P + 1
             End If
-            If MemaOps(Kount) = 3 Then P2 = OpStart(Kount)
+            If TokenKinds(TokenNo) = 3 Then P2 = TokenText(TokenNo)
             'operand and whole mathematics operators
             If P2 = "=" Or P2 = "<" Or P2 = "<=" Or P2 = ">" Or P2 = ">=" Or P2 = "<>" Or P2 = "#" Or P2 = "(" Or P2 = ")" Or P2 = "&" Or P2 = "|" Then
                 If Count > 1 Then
@@ -238,7 +238,7 @@ Module CONTROLS
                 End If
             End If
             ' 1 pushes the operator. 2 moves the stack top to the output and revisits the same
-            ' token, since Kount is stepped back. 3 drops a matching "(". 4 means the closing #
+            ' token, since TokenNo is stepped back. 3 drops a matching "(". 4 means the closing #
             ' met the opening # with the stack empty. 5 marks an unmatched bracket.
             Select Case LastT
                 Case 1
@@ -248,7 +248,7 @@ Module CONTROLS
                     pStr(P) = Lastop(Count - 1)
                     Count = Count - 1
                     P = P + 1
-                    Kount = Kount - 1
+                    TokenNo = TokenNo - 1
                 Case 3
                     Count = Count - 1
                 Case 4
@@ -256,8 +256,8 @@ Module CONTROLS
                 Case 5
                     Bracketcount = -1
             End Select
-            Kount = Kount + 1
-        Loop While Kount <= I And Bracketcount = 0 And Bcount = 0
+            TokenNo = TokenNo + 1
+        Loop While TokenNo <= I And Bracketcount = 0 And Bcount = 0
         pStr(P) = ""
         IfStr = ""
         ' IfStr is filled only when the closing # was reached cleanly, otherwise it stays empty.
@@ -278,13 +278,12 @@ returnit:
     Sub DoControlLanguage()
         ' Runs controls 1 to gNum_Controls in order on each call, and does nothing while
         ' gEnableControl or gNum_Controls is 0.
-        Dim A As String, I As Integer, Init As Integer, X As Integer, y As Integer, c As Integer
-        Dim n As String, Ctrln As Integer, S1 As String
+        Dim A As String, Init As Integer, X As Integer, y As Integer
+        Dim Ctrln As Integer, S1 As String
         If gEnableControl = 0 Then Exit Sub
         If gNum_Controls = 0 Then Exit Sub
         For Ctrln = 1 To gNum_Controls
-            n = gControlArray(Ctrln).ParsedIf
-            S1 = n
+            S1 = gControlArray(Ctrln).ParsedIf
             X = SolveIfStatement(S1)
             Init = X
             'can only be true once
@@ -302,7 +301,6 @@ returnit:
                 If gControlArray(Ctrln).Thena <> "" Then
                     A = gControlArray(Ctrln).ParsedThen
                     If A <> "" Then
-                        X = Len(A)
                         X = 1
                         Do
                             ' The list holds several assignments separated by "!", each solved in
@@ -313,7 +311,7 @@ returnit:
                             Else
                                 S1 = Mid(A, X, y - X)
                             End If
-                            c = SolveThenStatement(S1)
+                            SolveThenStatement(S1)
                             X = y + 1
                         Loop While y > 0
                     End If
@@ -326,7 +324,6 @@ returnit:
                 If gControlArray(Ctrln).Elsea <> "" Then
                     A = gControlArray(Ctrln).ParsedElse
                     If A <> "" Then
-                        X = Len(A)
                         X = 1
                         Do
                             y = InStr(X, A, "!", CompareMethod.Text)
@@ -335,7 +332,7 @@ returnit:
                             Else
                                 S1 = Mid(A, X, y - X)
                             End If
-                            c = SolveThenStatement(S1)
+                            SolveThenStatement(S1)
                             X = y + 1
                         Loop While y > 0
                     End If
@@ -350,11 +347,9 @@ returnit:
     Function GetVarValue(ByVal Var As Object, ByRef ErrStatus As Integer)
         ' Var carries a leading @, which is dropped before the lookup; an unknown tag yields 0 and
         ' hands ErrStatus -1 back to the caller.
-        Dim ID As Integer, TagPart As String, Tnam As String
+        Dim ID As Integer
         ErrStatus = 0
-        TagPart = Mid(Var, 1)
-        Tnam = Mid(TagPart, 2)
-        Call FindDbTagName(Tnam, ID)
+        Call FindDbTagName(Mid(Var, 2), ID)
         If ID <> 0 Then
             GetVarValue = IOVRecord(ID).Value
         Else
@@ -386,7 +381,7 @@ returnit:
         IOVRecord(1030).label = "Start Up Flag"
         IOVRecord(1030).Units = ""
         For I = 1025 To 1030
-            IOVRecord(I).AnOrDig = 0
+            IOVRecord(I).AnOrDig = ANALOG
             IOVRecord(I).ModbusAddr = 1
             'don't need the fields below but set standard values anyway
             IOVRecord(I).IONo = 0
@@ -405,12 +400,12 @@ returnit:
     'used in control language to set a tagname to a value
     Function SetVarValue(ByVal Var As String, ByVal Varval As Object) As Integer
         ' Returns 1 on success, or -1 for an unknown tag or a digital value other than 0 or 1.
-        Dim ID As Integer, SP As Integer, NAR, PAR As Integer, C As Integer
+        Dim ID As Integer, C As Integer
         Var = Mid(Var, 2) 'removes @
         Call FindDbTagName(Var, ID)
         If ID > 0 Then
-            If IOVRecord(ID).AnOrDig = 0 Then
-                If IOVRecord(ID).IOType = 1 Then
+            If IOVRecord(ID).AnOrDig = ANALOG Then
+                If IOVRecord(ID).IOType = HOLDREG Then
                     ' The check is in engineering units, so a write is queued only when the value
                     ' changes.
                     If Varval <> IOVRecord(ID).Value Then
@@ -425,19 +420,18 @@ returnit:
                         gbOutput = True
                     End If
                 End If
-                ' IOType 13 tags take the value directly, with no scaling and no change check.
-                If IOVRecord(ID).IOType = 13 Then IOVRecord(ID).Value = Varval
+                ' Variables take the value directly, with no scaling and no change check.
+                If IOVRecord(ID).IOType = DAQVARIABLE Then IOVRecord(ID).Value = Varval
             Else
                 ' Digital tags accept only 0 or 1.
                 If Varval = 0 Or Varval = 1 Then
-                    If IOVRecord(ID).IOType = 13 Then IOVRecord(ID).Value = Varval
-                    If IOVRecord(ID).IOType = 11 Then
+                    If IOVRecord(ID).IOType = DAQVARIABLE Then IOVRecord(ID).Value = Varval
+                    If IOVRecord(ID).IOType = COIL Then
                         If Varval <> IOVRecord(ID).Value Then
                             C = Varval
                             IOVRecord(ID).NewValue = C
                             IOVRecord(ID).WriteValue = True
                             gbOutput = True
-                            SP = IOVRecord(ID).ModbusAddr
                         End If
                     End If
                 Else
@@ -457,53 +451,52 @@ returnit:
         ' Reduces the postfix list by applying the leftmost operator to the two fields before it,
         ' until no operator remains. With @A=7 and @B=1, "@A,5,>,@B,1,=,&" goes to 1,@B,1,=,& then
         ' 1,1,& then 1.
-        Dim X As Integer, c As Object, KL As Integer, Ename As Integer
-        Dim Er As Integer, Res As Object, N1 As Object, N2 As Object, F As Integer, Finish As Integer
-        Dim Mema(0 To 30) As Object, Y As Integer, Oper As Object, Escape As Integer
+        Dim X As Integer, c As Object, TagError As Integer, Ename As Integer
+        Dim CommaPos As Integer, Res As Object, N1 As Object, N2 As Object, Finish As Integer
+        Dim Tokens(0 To 30) As Object, Y As Integer, Oper As Object, Escape As Integer
         Y = 1
         X = 1
-        F = Len(sStr)
         'If no if condition return true
         If sStr = "," Then
             SolveIfStatement = 1
             Exit Function
         End If
         Do
-            Er = InStr(X, sStr, ",", CompareMethod.Text)
-            If Er > 0 Then
-                Mema(Y) = Mid(sStr, X, Er - X)
-                X = Er + 1
+            CommaPos = InStr(X, sStr, ",", CompareMethod.Text)
+            If CommaPos > 0 Then
+                Tokens(Y) = Mid(sStr, X, CommaPos - X)
+                X = CommaPos + 1
             Else
-                Mema(Y) = Mid(sStr, X)
+                Tokens(Y) = Mid(sStr, X)
             End If
             Y = Y + 1
-        Loop While Er >= 1
+        Loop While CommaPos >= 1
         ' Escape indexes the first empty field after the list; each reduction moves it down by
         ' two.
         Escape = Y - 2
-        KL = 0
+        TagError = 0
         c = False
         Do While c = False And Finish = 0
             Y = 1
-            Do While Mema(Y) <> "=" And Mema(Y) <> ">" And Mema(Y) <> "<" And Mema(Y) <> ">=" And Mema(Y) <> "<=" And Mema(Y) <> "<>" And Mema(Y) <> "|" And Mema(Y) <> "&" And Mema(Y) <> ""
+            Do While Tokens(Y) <> "=" And Tokens(Y) <> ">" And Tokens(Y) <> "<" And Tokens(Y) <> ">=" And Tokens(Y) <> "<=" And Tokens(Y) <> "<>" And Tokens(Y) <> "|" And Tokens(Y) <> "&" And Tokens(Y) <> ""
                 Y = Y + 1
             Loop
-            Oper = Mema(Y)
-            If Mema(Y) = "" Then
+            Oper = Tokens(Y)
+            If Tokens(Y) = "" Then
                 c = True
             Else
                 ' A field that is not numeric is read as a tag value.
-                If Not IsNumeric(Mema(Y - 2)) Then
-                    N1 = GetVarValue(Mema(Y - 2), Ename)
-                    If Ename <> 0 Then KL = -1
+                If Not IsNumeric(Tokens(Y - 2)) Then
+                    N1 = GetVarValue(Tokens(Y - 2), Ename)
+                    If Ename <> 0 Then TagError = -1
                 Else
-                    N1 = Val(Mema(Y - 2))
+                    N1 = Val(Tokens(Y - 2))
                 End If
-                If Not IsNumeric(Mema(Y - 1)) Then
-                    N2 = GetVarValue(Mema(Y - 1), Ename)
-                    If Ename <> 0 Then KL = -1
+                If Not IsNumeric(Tokens(Y - 1)) Then
+                    N2 = GetVarValue(Tokens(Y - 1), Ename)
+                    If Ename <> 0 Then TagError = -1
                 Else
-                    N2 = Val(Mema(Y - 1))
+                    N2 = Val(Tokens(Y - 1))
                 End If
                 Select Case Oper
                     Case "="
@@ -527,27 +520,21 @@ returnit:
                 ' The result replaces the first operand, later fields shift left two places and
                 ' the tail is blanked. Str gives " 1" with a leading space, which IsNumeric and
                 ' the numeric compare still accept.
-                Mema(Y - 2) = Str(Res)
-                Oper = Mema(4)
+                Tokens(Y - 2) = Str(Res)
                 For X = Y + 1 To Escape
-                    Mema(X - 2) = Mema(X)
+                    Tokens(X - 2) = Tokens(X)
                 Next X
-                Oper = Mema(2)
                 Escape = Escape - 2
-                Mema(Escape) = ""
+                Tokens(Escape) = ""
             End If
-            Oper = ""
-            For Y = 1 To Escape
-                Oper = Oper & Mema(Y) & ","
-            Next Y
         Loop
-        If KL = -1 Then
+        If TagError = -1 Then
             SolveIfStatement = -2
             Exit Function
         End If
-        If IsNumeric(Mema(1)) Then
+        If IsNumeric(Tokens(1)) Then
             ' Only a final 1 or 0 is returned as is; any other value gives -1.
-            If Mema(1) = 1 Or Mema(1) = 0 Then SolveIfStatement = Mema(1) : Exit Function
+            If Tokens(1) = 1 Or Tokens(1) = 0 Then SolveIfStatement = Tokens(1) : Exit Function
             SolveIfStatement = -1
         Else
             SolveIfStatement = -1
@@ -560,53 +547,53 @@ returnit:
         ' The first field names the target tag and the rest is a postfix list reduced as in
         ' SolveIfStatement. For example, "@X,@A,2,3,*,+,," with @A = 4 goes to @A,6,+ and then
         ' writes 10 to @X.
-        Dim X As Integer, c As Object, KL As Integer, Ename As Integer
-        Dim Er As Integer, N2 As Object
-        Dim Mema(0 To 30) As Object, y As Integer, Oper As Object, Escape As Integer
+        Dim X As Integer, c As Object, TagError As Integer, Ename As Integer
+        Dim CommaPos As Integer, N2 As Object
+        Dim Tokens(0 To 30) As Object, y As Integer, Oper As Object, Escape As Integer
         Dim Varname As String, Varval As Object
         y = 0
         X = 1
         Varname = ""
         Do
-            Er = InStr(X, sStr, ",", CompareMethod.Text)
-            If Er > 0 Then
-                ' With y at 0 the first field goes to Varname, so Mema(1) holds the first postfix
+            CommaPos = InStr(X, sStr, ",", CompareMethod.Text)
+            If CommaPos > 0 Then
+                ' With y at 0 the first field goes to Varname, so Tokens(1) holds the first postfix
                 ' token.
                 If y = 0 Then
-                    Varname = Mid(sStr, X, Er - X)
-                    X = Er + 1
+                    Varname = Mid(sStr, X, CommaPos - X)
+                    X = CommaPos + 1
                 Else
-                    Mema(y) = Mid(sStr, X, Er - X)
-                    X = Er + 1
+                    Tokens(y) = Mid(sStr, X, CommaPos - X)
+                    X = CommaPos + 1
                 End If
             Else
-                Mema(y) = Mid(sStr, X)
+                Tokens(y) = Mid(sStr, X)
             End If
             y = y + 1
-        Loop While Er >= 1
+        Loop While CommaPos >= 1
         Escape = y - 2
-        KL = 0
+        TagError = 0
         c = False
-        Do While c = False And KL = 0
+        Do While c = False And TagError = 0
             y = 1
-            Do While Mema(y) <> "+" And Mema(y) <> "-" And Mema(y) <> "*" And Mema(y) <> "/" And Mema(y) <> "%" And Mema(y) <> "^" And Mema(y) <> "" And Mema(y) <> "SIN" And Mema(y) <> "COS" And Mema(y) <> "TAN" And Mema(y) <> "ATN" And Mema(y) <> "ABS" And Mema(y) <> "LOG" And Mema(y) <> "EXP" And Mema(y) <> "SQR"
+            Do While Tokens(y) <> "+" And Tokens(y) <> "-" And Tokens(y) <> "*" And Tokens(y) <> "/" And Tokens(y) <> "%" And Tokens(y) <> "^" And Tokens(y) <> "" And Tokens(y) <> "SIN" And Tokens(y) <> "COS" And Tokens(y) <> "TAN" And Tokens(y) <> "ATN" And Tokens(y) <> "ABS" And Tokens(y) <> "LOG" And Tokens(y) <> "EXP" And Tokens(y) <> "SQR"
                 y = y + 1
             Loop
-            Oper = Mema(y)
-            If Mema(y) = "" Then
+            Oper = Tokens(y)
+            If Tokens(y) = "" Then
                 c = True
             Else
-                If Not IsNumeric(Mema(y - 2)) Then
-                    Varval = GetVarValue(Mema(y - 2), Ename)
-                    If Ename <> 0 Then KL = -1
+                If Not IsNumeric(Tokens(y - 2)) Then
+                    Varval = GetVarValue(Tokens(y - 2), Ename)
+                    If Ename <> 0 Then TagError = -1
                 Else
-                    Varval = Val(Mema(y - 2))
+                    Varval = Val(Tokens(y - 2))
                 End If
-                If Not IsNumeric(Mema(y - 1)) Then
-                    N2 = GetVarValue(Mema(y - 1), Ename)
-                    If Ename <> 0 Then KL = -1
+                If Not IsNumeric(Tokens(y - 1)) Then
+                    N2 = GetVarValue(Tokens(y - 1), Ename)
+                    If Ename <> 0 Then TagError = -1
                 Else
-                    N2 = Val(Mema(y - 1))
+                    N2 = Val(Tokens(y - 1))
                 End If
                 Select Case Oper
                     Case "+"
@@ -646,33 +633,27 @@ returnit:
                     Case "EXP"
                         Varval = Exp(N2)
                 End Select
-                Mema(y - 2) = Str(Varval)
-                Oper = Mema(4)
+                Tokens(y - 2) = Str(Varval)
                 For X = y + 1 To Escape
-                    Mema(X - 2) = Mema(X)
+                    Tokens(X - 2) = Tokens(X)
                 Next X
-                Oper = Mema(2)
                 Escape = Escape - 2
-                Mema(Escape) = ""
+                Tokens(Escape) = ""
             End If
-            Oper = ""
-            For y = 1 To Escape
-                Oper = Oper & Mema(y) & ","
-            Next y
         Loop
         'return error
-        If KL = -1 Then
+        If TagError = -1 Then
             SolveThenStatement = -1
             Exit Function
         End If
         'set variable to value
-        If IsNumeric(Mema(1)) Then
+        If IsNumeric(Tokens(1)) Then
             ' A numeric result is written directly; if a single tag remains, that tag's value is
             ' copied instead.
-            X = SetVarValue(Varname, Mema(1))
+            X = SetVarValue(Varname, Tokens(1))
             If X = 1 Then SolveThenStatement = 1 Else SolveThenStatement = -1
         Else
-            Varval = GetVarValue(Mema(1), Ename)
+            Varval = GetVarValue(Tokens(1), Ename)
             If Ename <> 0 Then SolveThenStatement = -1 : Exit Function
             X = SetVarValue(Varname, Varval)
             If X = 1 Then SolveThenStatement = 1 Else SolveThenStatement = -1
@@ -688,7 +669,7 @@ returnit:
         Dim A As String, I As Integer, CT As Integer, Count As Integer, VBeg As Integer, V As Integer, PP As Integer, S As Integer
         Dim N As String, n1 As Integer, P As String, P1 As Integer, VarName As String, ID As Integer
         Dim X As Integer, J As Integer, K As Integer, Bcount As Integer, Bracketcount As Integer
-        Dim PSD(0 To 30) As Object
+        Dim TokenKinds(0 To 30) As Object
         Dim pStr(0 To 30) As Object, Lastop(0 To 10) As Object, Stack(0 To 10) As Object, ThisOp As Object
         'set up control variables & strings
         VarName = ""
@@ -709,7 +690,7 @@ returnit:
         If ID = 0 Then
             DecodeThenStatement = -2
             ErrStr = VarName
-            GoTo xx
+            GoTo Finished
         End If
         'get parameters in decoded statement
         sStr = "#" & sStr & "#"
@@ -767,7 +748,7 @@ returnit:
                         PP = 4
                         DecodeThenStatement = -2
                         ErrStr = P
-                        GoTo xx
+                        GoTo Finished
                     End If
                 End If
                 If A = "=" Or A = "+" Or A = "-" Or A = "*" Or A = "/" Or A = "%" Or A = "^" Or A = "#" Or A = "(" Or A = ")" Then
@@ -785,7 +766,7 @@ returnit:
             ' becomes 1,@A,SIN.
             If N = "1" Then
                 pStr(I) = N
-                PSD(I) = 1
+                TokenKinds(I) = 1
                 I = I + 1
             End If
             If PP = 2 Then
@@ -794,11 +775,11 @@ returnit:
                 If ID = 0 Then
                     DecodeThenStatement = -2
                     ErrStr = P
-                    GoTo xx
+                    GoTo Finished
                 End If
             End If
             pStr(I) = P
-            PSD(I) = PP
+            TokenKinds(I) = PP
             I = I + 1
         Loop While S <= n1
         'correct for significant minus sign not recognised
@@ -807,17 +788,17 @@ returnit:
             If pStr(J) = "-" Then
                 X = 0
                 If J = 2 Then
-                    If PSD(J + 1) = 1 Then
+                    If TokenKinds(J + 1) = 1 Then
                         A = pStr(J) & pStr(J + 1)
                         pStr(J) = pStr(J) & pStr(J + 1)
-                        PSD(J) = 1
+                        TokenKinds(J) = 1
                         X = -1
                     End If
                 Else
                     ' After a closing bracket the minus is a subtraction, not a sign.
-                    If PSD(J - 1) = 3 And pStr(J - 1) <> ")" And PSD(J + 1) = 1 Then
+                    If TokenKinds(J - 1) = 3 And pStr(J - 1) <> ")" And TokenKinds(J + 1) = 1 Then
                         pStr(J) = pStr(J) & pStr(J + 1)
-                        PSD(J) = 1
+                        TokenKinds(J) = 1
                         X = -1
                     End If
                 End If
@@ -826,7 +807,7 @@ returnit:
                 If X = -1 Then
                     For K = J + 1 To I - 1
                         pStr(K) = pStr(K + 1)
-                        PSD(K) = PSD(K + 1)
+                        TokenKinds(K) = TokenKinds(K + 1)
                     Next K
                     pStr(I) = ""
                     PP = 0
@@ -841,11 +822,11 @@ returnit:
         Do
             A = ""
             V = 0
-            If PSD(J) = 1 Or PSD(J) = 2 Then
+            If TokenKinds(J) = 1 Or TokenKinds(J) = 2 Then
                 Stack(Count) = pStr(J)
                 Count = Count + 1
             End If
-            If PSD(J) = 3 Then
+            If TokenKinds(J) = 3 Then
                 A = pStr(J)
                 If P1 > 1 Then
                     If A = "#" And P1 > 1 Then
@@ -929,7 +910,7 @@ returnit:
         If Bracketcount = -1 Or Bcount = 0 Then
             ' Also reached when the closing # was never matched.
             DecodeThenStatement = -1
-            GoTo xx
+            GoTo Finished
         End If
         'here so all values ok so decode outputs
         Stack(Count) = ""
@@ -939,7 +920,7 @@ returnit:
                 ThenStr = ThenStr & Stack(I) & ","
             Next I
         End If
-xx:
+Finished:
     End Function
 '
 End Module

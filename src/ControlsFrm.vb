@@ -18,9 +18,9 @@ Public Class ControlsFrm
     ''' </summary>
     Private Function CheckIfthen(ByVal ControlPtr As Integer) As Integer
         Dim lngRslt As Integer
-        Dim MessageText As String
+        Dim LineBreak As String
         Dim pos As Integer
-        Dim PLen As Integer
+        Dim StmtRslt As Integer
         Dim Remainder As String
         Dim ElseRemainder As String
         Dim TagName As String
@@ -30,7 +30,7 @@ Public Class ControlsFrm
         Dim ParsedIf As String
         Dim ParsedThen As String
         Dim ParsedElse As String
-        Dim lmpos As Integer
+        Dim LineEnd As Integer
 
         ParsedIf = ""
         TagName = ""
@@ -70,32 +70,32 @@ Public Class ControlsFrm
         ThenString = Trim$(UCase(Replace(Replace(txtThen.Text, vbCrLf, vbLf), vbLf, vbCrLf)))
         If ThenString <> "" Then
             ParsedThen = ""
-            MessageText = vbCrLf
+            LineBreak = vbCrLf
             pos = 1
 DotheThen:
             ' Each line of the multiline box is one statement. For "A" & vbCrLf & "B", the first
-            ' pass takes "A" (pos 1, lmpos 2) and the second takes "B" from pos 4.
-            lmpos = InStr(pos, ThenString, MessageText, vbTextCompare)
-            If lmpos = 0 Then
+            ' pass takes "A" (pos 1, LineEnd 2) and the second takes "B" from pos 4.
+            LineEnd = InStr(pos, ThenString, LineBreak, vbTextCompare)
+            If LineEnd = 0 Then
                 IfString = Mid$(ThenString, pos)
             Else
-                IfString = Mid$(ThenString, pos, lmpos - pos)
+                IfString = Mid$(ThenString, pos, LineEnd - pos)
             End If
             ' A trailing line break leaves an empty last piece, and it goes through the decoder
             ' like any other.
-            PLen = DecodeThenStatement(IfString, Remainder, TagName)
-            If PLen = -1 Then
+            StmtRslt = DecodeThenStatement(IfString, Remainder, TagName)
+            If StmtRslt = -1 Then
                 MsgBox("Syntax Error in Then Statement", , "Error")
                 Return -1
-            ElseIf PLen = -2 Then
+            ElseIf StmtRslt = -2 Then
                 MsgBox("Unknown Token " & TagName & " in Then Statement", , "Error")
                 Return -1
             End If
-            PLen = SolveThenStatement(Remainder)
-            If PLen = -1 Then
+            StmtRslt = SolveThenStatement(Remainder)
+            If StmtRslt = -1 Then
                 MsgBox("Syntax Error in Then Statement", , "Error")
                 Return -1
-            ElseIf PLen = -2 Then
+            ElseIf StmtRslt = -2 Then
                 MsgBox("Unknown Token in Then Statement", , "Error")
                 Return -1
             End If
@@ -103,8 +103,8 @@ DotheThen:
             ParsedThen = ParsedThen & Remainder & "!"
             ' Steps past the two characters of vbCrLf. The loop ends once no further break is
             ' found.
-            pos = lmpos + 2
-            If lmpos > 0 Then GoTo DotheThen
+            pos = LineEnd + 2
+            If LineEnd > 0 Then GoTo DotheThen
         Else
             ParsedThen = ""
         End If
@@ -116,35 +116,35 @@ DotheThen:
         ElseString = Trim$(UCase(Replace(Replace(txtElse.Text, vbCrLf, vbLf), vbLf, vbCrLf)))
         If ElseString <> "" Then
             ParsedElse = ""
-            MessageText = vbCrLf
+            LineBreak = vbCrLf
             pos = 1
 DotheElse:
-            lmpos = InStr(pos, ElseString, MessageText, vbTextCompare)
-            If lmpos = 0 Then
+            LineEnd = InStr(pos, ElseString, LineBreak, vbTextCompare)
+            If LineEnd = 0 Then
                 IfString = Mid$(ElseString, pos)
             Else
-                IfString = Mid$(ElseString, pos, lmpos - pos)
+                IfString = Mid$(ElseString, pos, LineEnd - pos)
             End If
             ' Else lines use the same grammar and routines as Then lines.
-            PLen = DecodeThenStatement(IfString, ElseRemainder, TagName)
-            If PLen = -1 Then
+            StmtRslt = DecodeThenStatement(IfString, ElseRemainder, TagName)
+            If StmtRslt = -1 Then
                 MsgBox("Syntax Error in Else Statement", , "Error")
                 Return -1
-            ElseIf PLen = -2 Then
+            ElseIf StmtRslt = -2 Then
                 MsgBox("Unknown Token " & TagName & " in Else Statement", , "Error")
                 Return -1
             End If
-            PLen = SolveThenStatement(ElseRemainder)
-            If PLen = -1 Then
+            StmtRslt = SolveThenStatement(ElseRemainder)
+            If StmtRslt = -1 Then
                 MsgBox("Syntax Error in Else Statement", , "Error")
                 Return -1
-            ElseIf PLen = -2 Then
+            ElseIf StmtRslt = -2 Then
                 MsgBox("Unknown Token in Else Statement", , "Error")
                 Return -1
             End If
             ParsedElse = ParsedElse & ElseRemainder & "!"
-            pos = lmpos + 2
-            If lmpos > 0 Then GoTo DotheElse
+            pos = LineEnd + 2
+            If LineEnd > 0 Then GoTo DotheElse
         Else
             ParsedElse = ""
         End If
@@ -174,7 +174,7 @@ DotheElse:
         cboTag.Items.Clear()
         ' Scans 1024 tag slots. Empty names are skipped, so a cboTag index does not match an
         ' IOVRecord index.
-        For i = 1 To 256 * 4
+        For i = 1 To NUM_IOV
             If IOVRecord(i).TagName <> "" Then
                 cboTag.Items.Add(IOVRecord(i).TagName)
             End If
@@ -183,7 +183,7 @@ DotheElse:
         ' FILL LINE NO LIST BOXES
         '
         cboLine.Items.Clear()
-        For i = 1 To 150
+        For i = 1 To NUM_CONTROLS
             cboLine.Items.Add(i)
         Next i
         '
@@ -206,7 +206,7 @@ DotheElse:
         '
         ' Get last control - Look for First Line and No Then or ELSE
         '
-        For i = 1 To 150
+        For i = 1 To NUM_CONTROLS
             If gControlArray(i).Thena = "" And gControlArray(i).Elsea = "" Then
                 gNum_Controls = i
                 Exit For
@@ -239,7 +239,7 @@ DotheElse:
 
         ' Unlike Next and Previous, this switches lines without checking or saving the shown one.
         ControlNo = cboLine.SelectedIndex + 1
-        If ControlNo > 150 Then ControlNo = 150
+        If ControlNo > NUM_CONTROLS Then ControlNo = NUM_CONTROLS
         If ControlNo < 1 Then ControlNo = 1
         Call DisplayControls()
 
@@ -267,13 +267,13 @@ DotheElse:
 
         ans = MsgBox("Do You Wish to Delete This Line", vbYesNo, "Option")
         If ans = MsgBoxResult.Yes Then
-            For i = ControlNo To 149
+            For i = ControlNo To NUM_CONTROLS - 1
                 gControlArray(i) = gControlArray(i + 1)
             Next i
-            gControlArray(150).Ifa = ""
-            gControlArray(150).Thena = ""
-            gControlArray(150).Elsea = ""
-            gControlArray(150).FTEnable = 0
+            gControlArray(NUM_CONTROLS).Ifa = ""
+            gControlArray(NUM_CONTROLS).Thena = ""
+            gControlArray(NUM_CONTROLS).Elsea = ""
+            gControlArray(NUM_CONTROLS).FTEnable = 0
             Call DisplayControls()
         End If
 
@@ -283,8 +283,8 @@ DotheElse:
 
         Dim i As Integer
 
-        If ControlNo < 150 Then
-            For i = 150 To ControlNo + 1 Step -1
+        If ControlNo < NUM_CONTROLS Then
+            For i = NUM_CONTROLS To ControlNo + 1 Step -1
                 gControlArray(i) = gControlArray(i - 1)
             Next i
             gControlArray(ControlNo).Ifa = ""
@@ -309,9 +309,9 @@ DotheElse:
         gControlArray(ControlNo).Elsea = UCase(txtElse.Text)
         gControlArray(ControlNo).FTEnable = chkIf.CheckState
         ControlNo = ControlNo + 1
-        If ControlNo > 150 Then
+        If ControlNo > NUM_CONTROLS Then
             MsgBox("Maximum number of Controls Entered")
-            ControlNo = 150
+            ControlNo = NUM_CONTROLS
         End If
         Call DisplayControls()
     End Sub

@@ -29,8 +29,7 @@ Public gbPolling As Boolean
     ''' </summary>
     Sub CheckLogStatus()
 
-        Dim Mess As Object
-        Dim LogStatusUn As Integer
+        Dim WasLogging As Integer
         Dim Comp As Object
 
         Dim D As System.DateTime
@@ -38,11 +37,10 @@ Public gbPolling As Boolean
         Dim Total As Long
 
         Comp = False
-        Mess = False
 
         ' Remembers whether logging was already running, so the start time is captured only on the
         ' switch from stopped to started.
-        If gStartLog = 0 Then LogStatusUn = 0 Else LogStatusUn = True
+        If gStartLog = 0 Then WasLogging = 0 Else WasLogging = True
         If gLogMode = 0 Then 'AS Soon As Possible
             gStartLog = 0
             ' A sample limit of 0 means log without limit; otherwise logging ends once gLogSamples
@@ -116,7 +114,7 @@ Public gbPolling As Boolean
                     If Total <= gLogStopSecs Then gStartLog = 1
                 End If
             End If
-            If LogStatusUn = 0 And gStartLog = 1 Then
+            If WasLogging = 0 And gStartLog = 1 Then
                 FindLogDateTime()
             End If
         End If
@@ -130,15 +128,15 @@ Public gbPolling As Boolean
         Dim Days As Double
 
         StartPos = 1
-        EndPos = 10000
+        EndPos = NUM_TREND_PTS
 
         D = Now()
         ' IOPeriod is taken as seconds, e.g. 60 gives 1/1440 of a day between slots.
         Days = IOPeriod / (60 * 60 * 24)
         ' Slot 10000 gets the current time and each earlier slot is one period older, to match
         ' StartPos 1 and EndPos 10000.
-        For Count = 10000 To 1 Step -1
-            For Cnt = 1 To 200
+        For Count = NUM_TREND_PTS To 1 Step -1
+            For Cnt = 1 To NUM_TREND_LINES
                 AIs(Cnt, Count) = 0
             Next Cnt
             AIsTime(Count) = D
@@ -162,9 +160,9 @@ Public gbPolling As Boolean
         ' Both ends move together and wrap from 10000 to 1, so the buffer always spans 10000
         ' slots.
         EndPos = EndPos + 1
-        If EndPos > 10000 Then EndPos = 1
+        If EndPos > NUM_TREND_PTS Then EndPos = 1
         StartPos = StartPos + 1
-        If StartPos > 10000 Then StartPos = 1
+        If StartPos > NUM_TREND_PTS Then StartPos = 1
 
     End Sub
 
@@ -251,7 +249,7 @@ Public gbPolling As Boolean
             Print(2, LogValStr)
             ' This must select the same channels in the same order as AddLogHeading, or values
             ' land under the wrong headings.
-            For Cnt = 1 To 1024
+            For Cnt = 1 To NUM_IOV
                 If IOVRecord(Cnt).LOGDATA Then
                     ' The first value follows the trailing comma of the prefix; each later value
                     ' needs its own comma.
@@ -279,7 +277,6 @@ Public gbPolling As Boolean
     Sub OpenLogFile()
 
         Dim Test As String, Pos As Integer
-        Dim Mess As Object
 
         On Error GoTo ErrFile
         ' With gLogDaily 0 one fixed file is used: a nonzero gNewLogFile overwrites it with a
@@ -307,7 +304,7 @@ Public gbPolling As Boolean
         Exit Sub
 ErrFile:
         ' Clearing gLogOn stops LOGDATA from writing to a file that did not open.
-        Mess = MsgBox("Error Problem Opening Log File " + gLogFile + " " + "Check it is a Valid File Name")
+        MsgBox("Error Problem Opening Log File " + gLogFile + " " + "Check it is a Valid File Name")
         gLogOn = 0
     End Sub
 
@@ -327,7 +324,7 @@ ErrFile:
                 Scomma = ","
                 logStr = logStr & Scomma & "DATE"
             End If
-            For Cnt = 1 To 1024
+            For Cnt = 1 To NUM_IOV
                 If IOVRecord(Cnt).LOGDATA Then
                     Scomma = ","
                     logStr = logStr & Scomma & IOVRecord(Cnt).label

@@ -8,8 +8,8 @@ Public Class LogConditionsFrm
     ''' </summary>
     Private Sub cmdExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdExit.Click
         Dim StopVal, StartVal As Single
-        Dim StartHour, StartMins, StartTimeIsUsed As Integer
-        Dim StopHour, StopMins, StopTimeIsUsed As Integer
+        Dim StartHour, StartMins, StartColon As Integer
+        Dim StopHour, StopMins, StopColon As Integer
         Dim ErrCount As Integer
         Dim CName As String
         Dim IONo As Integer
@@ -65,7 +65,7 @@ Public Class LogConditionsFrm
             FindDbTagName(CName, IONo)
 
             ' 1 to 1024 is the IOVRecord range that Load fills the tag list from.
-            If IONo < 1 Or IONo > 1024 Then
+            If IONo < 1 Or IONo > NUM_IOV Then
                 MessageBox.Show("Tag Name Could not be found", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 ErrCount = 0
             End If
@@ -107,10 +107,10 @@ Public Class LogConditionsFrm
             ' InStr gives the 1-based position of the colon, or 0 if there is none. Requiring more
             ' than 1 needs at least one digit before it. For "07:30" the colon is at 3, hour is 7,
             ' minutes are 30, and seconds from midnight are 7*3600 + 30*60 = 27000.
-            StartTimeIsUsed = InStr(1, txtStartTime.Text, ":", CompareMethod.Text)
-            If StartTimeIsUsed > 1 Then
-                StartHour = Val(Mid(txtStartTime.Text, 1, StartTimeIsUsed - 1))
-                StartMins = Val(Mid(txtStartTime.Text, StartTimeIsUsed + 1))
+            StartColon = InStr(1, txtStartTime.Text, ":", CompareMethod.Text)
+            If StartColon > 1 Then
+                StartHour = Val(Mid(txtStartTime.Text, 1, StartColon - 1))
+                StartMins = Val(Mid(txtStartTime.Text, StartColon + 1))
                 If StartHour < 24 And StartHour >= 0 And StartMins >= 0 And StartMins < 60 Then
                     gLogStartHours = StartHour
                     gLogStartMins = StartMins
@@ -128,10 +128,10 @@ Public Class LogConditionsFrm
         ' The stop time is only examined when a start time was entered.
         If txtStartTime.Text <> "" Then
             If txtStopTime.Text <> "" Then
-                StopTimeIsUsed = InStr(1, txtStopTime.Text, ":", CompareMethod.Text)
-                If StopTimeIsUsed > 1 Then
-                    StopHour = Val(Mid(txtStopTime.Text, 1, StopTimeIsUsed - 1))
-                    StopMins = Val(Mid(txtStopTime.Text, StopTimeIsUsed + 1))
+                StopColon = InStr(1, txtStopTime.Text, ":", CompareMethod.Text)
+                If StopColon > 1 Then
+                    StopHour = Val(Mid(txtStopTime.Text, 1, StopColon - 1))
+                    StopMins = Val(Mid(txtStopTime.Text, StopColon + 1))
 
                     If StopHour < 24 And StopHour >= 0 And StopMins >= 0 And StopMins < 60 Then
                         gLogStopHours = StopHour
@@ -193,13 +193,13 @@ Public Class LogConditionsFrm
 
         cboTagName.Items.Clear()
         ' Combo item n-1 holds the tag for IONo n, since the table is read from 1.
-        For IONo = 1 To 1024
+        For IONo = 1 To NUM_IOV
 
             cboTagName.Items.Add(IOVRecord(IONo).TagName)
 
         Next
 
-        If gAnStartLogIP > 0 And gAnStartLogIP <= 1024 Then
+        If gAnStartLogIP > 0 And gAnStartLogIP <= NUM_IOV Then
             cboTagName.Text = IOVRecord(gAnStartLogIP).TagName
             ' Str puts a leading space before positive numbers. Val ignores it when the value is
             ' read back.
@@ -210,7 +210,7 @@ Public Class LogConditionsFrm
 
         If gAnStartLogStatus = 0 Then rbStartLess.Checked = True Else rbStartGreater.Checked = True
 
-        If gAnStartLogIP > 0 And gAnStartLogIP <= 1024 Then txtTagStopVal.Text = Str(gAnStopLogVal) Else txtTagStopVal.Text = ""
+        If gAnStartLogIP > 0 And gAnStartLogIP <= NUM_IOV Then txtTagStopVal.Text = Str(gAnStopLogVal) Else txtTagStopVal.Text = ""
 
         If gAnStopLogStatus = 0 Then rbStopLess.Checked = True Else rbStopGreater.Checked = True
 

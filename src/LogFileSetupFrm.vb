@@ -19,12 +19,7 @@ Public Class LogFileSetupFrm
         LOGFUNCS.gNewLogFile = rbNewFile.Checked
         Me.Close()
     End Sub
-    Private Sub chkDailyLogFiles_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        lblFileName.Text = ""
-        LOGFUNCS.gLogDaily = rbDailyLogFiles.Checked
-    End Sub
-
-    Private Sub LogSetupFrm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub LogFileSetupFrm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' if make a change that generates a file name when this form is initially loaded, make the first process cause startup to go true and disable popup window
         startup = True
         If LOGFUNCS.gLogDateFormat = 0 Then
@@ -68,7 +63,7 @@ Public Class LogFileSetupFrm
 
     Private Sub btnOpenLogFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOpenLogFile.Click
         Dim fd As DialogResult
-        Dim i, j, k As Integer
+        Dim j, k As Integer
         OpenFDLogging.Title = "Open Logging File"
         OpenFDLogging.Filter = "All Files (*.CSV)| *.CSV"
         OpenFDLogging.FileName = "*.CSV"
@@ -165,7 +160,7 @@ Public Class LogFileSetupFrm
     End Sub
 
     Private Sub ExtractDir()
-        Dim i, j, k As Integer
+        Dim j, k As Integer
         j = 1
         Do
             j = InStr(j, LOGFUNCS.gLogFile, "\", CompareMethod.Text)

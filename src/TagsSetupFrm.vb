@@ -736,7 +736,7 @@ NotFound:
             gAlarms(NUM_ALARMS).LoAlmMsg = ""
             gAlarms(NUM_ALARMS).NormMsg = ""
             gAlarms(NUM_ALARMS).Msg = ""
-            gAlarmMsg(50) = ""
+            gAlarmMsg(NUM_ALARMS) = ""
         End If
         For tagno = 1 To NUM_ALARMS
             If gAlarms(tagno).TagNumber > APtr And gAlarms(tagno).TagNumber <= NUM_IOV Then gAlarms(tagno).TagNumber -= 1
