@@ -58,7 +58,7 @@ Public Class MinMaxFrm
         ' Reset the Max/min recordings
         Dim i As Integer
         ' Resets all 1024 records, not only the 256 that can be paged.
-        For i = 1 To 1024
+        For i = 1 To NUM_IOV
             IOVRecord(i).MaxValue = IOVRecord(i).Value
             IOVRecord(i).MinValue = IOVRecord(i).Value
         Next i

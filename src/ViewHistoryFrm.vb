@@ -21,23 +21,19 @@ Public Class ViewHistoryFrm
     Dim HistPeriod(NUM_HIST) As String
     Dim HistHead(MAX_HIST) As String
     Dim HistFile As String
-    Dim Y1(199) As Double
-    Dim Y2(199) As Double
-    Dim Y3(199) As Double
-    Dim Y4(199) As Double
-    Dim Y5(199) As Double
-    Dim Y6(199) As Double
-    Dim Y7(199) As Double
-    Dim Y8(199) As Double
-    Dim XT(199) As Double
-    Dim XD(199) As Double
-    Dim XP(199) As Double
-    Dim NumPoints
-    Dim SamplePeriod
-    Dim bLabelled As Boolean
+    Dim Y1(NUM_HIST - 1) As Double
+    Dim Y2(NUM_HIST - 1) As Double
+    Dim Y3(NUM_HIST - 1) As Double
+    Dim Y4(NUM_HIST - 1) As Double
+    Dim Y5(NUM_HIST - 1) As Double
+    Dim Y6(NUM_HIST - 1) As Double
+    Dim Y7(NUM_HIST - 1) As Double
+    Dim Y8(NUM_HIST - 1) As Double
+    Dim XT(NUM_HIST - 1) As Double
+    Dim XD(NUM_HIST - 1) As Double
+    Dim XP(NUM_HIST - 1) As Double
     Dim bLoadNewFile As Boolean
     Dim myPane As ZedGraph.GraphPane
-    Dim lblTemp As Label
     Dim tagTitles(MAX_HIST) As String
     Dim tagPos(NUM_CURVE) As Integer
     Private Sub cmdExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdExit.Click
@@ -253,7 +249,7 @@ Public Class ViewHistoryFrm
                 Me.myPane.XAxis.Scale.FormatAuto = False
                 ' Automation dates count days, so a span of 1 or more means the page covers at
                 ' least a day and the date goes into the labels; 0.5 would be twelve hours.
-                If PointsToPlot(199) - PointsToPlot(0) >= 1 Then
+                If PointsToPlot(NUM_HIST - 1) - PointsToPlot(0) >= 1 Then
                     Me.myPane.XAxis.Type = ZedGraph.AxisType.Date
                     Me.myPane.XAxis.Scale.Format = "d MMM H:mm:ss"
                 Else
@@ -264,7 +260,7 @@ Public Class ViewHistoryFrm
 
             ' Only the x range is fixed to the page; AxisChange below rescales the rest.
             Me.myPane.XAxis.Scale.Min = PointsToPlot(0)
-            Me.myPane.XAxis.Scale.Max = PointsToPlot(199)
+            Me.myPane.XAxis.Scale.Max = PointsToPlot(NUM_HIST - 1)
 
             If tagPos(0) <> 0 Then
                 Dim list1 As New ZedGraph.PointPairList
@@ -435,8 +431,6 @@ FileEOF:
         ' SetupGraph must run first so myPane is set before the radio button change below calls
         ' DisplayGraph.
         Call SetupGraph()
-        NumPoints = 10000
-        NumPoints = 400
         rbPeriod.Checked = True
     End Sub
     Private Sub rbPeriod_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbPeriod.CheckedChanged
@@ -465,7 +459,7 @@ FileEOF:
                 tagTitles(i - 1) = ""
             Next
 
-            For i = 0 To 7
+            For i = 0 To NUM_CURVE - 1
                 tagPos(i) = 0
             Next
 

@@ -24,7 +24,7 @@ Public Class ViewReadingsFrm
         Dim Position As Integer = InStr(1, cboGoToScreen.Text, "-", CompareMethod.Text)
         If Position > 0 Then
             Dim GoToScreenNo As Integer = Mid$(cboGoToScreen.Text, 1, Position - 1)
-            If GoToScreenNo > 0 And GoToScreenNo <= 50 Then 'max defined screens is 50
+            If GoToScreenNo > 0 And GoToScreenNo <= NUM_SCREENS Then
                 ScreenNo = GoToScreenNo
                 DisplayScreen()
             End If
@@ -37,7 +37,7 @@ Public Class ViewReadingsFrm
         ' A Jump of 0 means this screen has no jump target.
         If ScreenTitle(ScreenNo).Jump <> 0 Then
             Dim GoToScreenNo As Integer = ScreenTitle(ScreenNo).Jump
-            If GoToScreenNo > 0 And GoToScreenNo <= 50 Then 'max defined screens is 50
+            If GoToScreenNo > 0 And GoToScreenNo <= NUM_SCREENS Then
                 ScreenNo = GoToScreenNo
                 DisplayScreen()
             End If
@@ -49,7 +49,7 @@ Public Class ViewReadingsFrm
 
         ' Next wraps from screen 50 back to 1.
         ScreenNo = ScreenNo + 1
-        If ScreenNo > 50 Then 'max defined screens is 50
+        If ScreenNo > NUM_SCREENS Then
             ScreenNo = 1
         End If
         DisplayScreen()
@@ -61,7 +61,7 @@ Public Class ViewReadingsFrm
         ' Previous wraps from screen 1 to 50.
         ScreenNo = ScreenNo - 1
         If ScreenNo <= 0 Then
-            ScreenNo = 50 'max defined screens is 50
+            ScreenNo = NUM_SCREENS
         End If
         DisplayScreen()
 
@@ -126,7 +126,7 @@ Public Class ViewReadingsFrm
             tempChkbox = DirectCast(GetControlByName("chkDig" & (index - 20)), CheckBox)
             Dim tag As Integer = ScreenRecord(ScreenNo, index).TagNumber
             ' Readings and constants, as DisplayScreen takes them.
-            If tag < 0 Or tag > 1034 Then tag = 0
+            If tag < 0 Or tag > TOT_NUM_IOV Then tag = 0
             If tag > 0 Then
                 Dim DevNumber As Integer = IOVRecord(tag).ModbusAddr
                 If DevNumber > 0 Then
@@ -160,7 +160,7 @@ Public Class ViewReadingsFrm
         cboGoToScreen.Items.Clear()
         Dim index As Integer
         Dim txt As String
-        For index = 1 To 50 'max defined screens is 50
+        For index = 1 To NUM_SCREENS
             If ScreenTitle(index).Title = "" Then
                 txt = index & "-" & "Screen"
             Else
@@ -197,7 +197,7 @@ Public Class ViewReadingsFrm
             End If
             Dim tag As Integer = ScreenRecord(ScreenNo, index).TagNumber
             ' Tag numbers outside 0 to 1034 are treated as an empty slot.
-            If tag < 0 Or tag > 1034 Then tag = 0 'readings + constants
+            If tag < 0 Or tag > TOT_NUM_IOV Then tag = 0
             If tag > 0 Then
                 tempTxtTag.Visible = True
                 tempTxtVal.Visible = True
@@ -224,7 +224,7 @@ Public Class ViewReadingsFrm
                 tempTxtVal.BackColor = Color.Yellow
             End If
             Dim tag As Integer = ScreenRecord(ScreenNo, index).TagNumber
-            If tag < 0 Or tag > 1034 Then tag = 0 'readings + constants 
+            If tag < 0 Or tag > TOT_NUM_IOV Then tag = 0
             If tag > 0 Then
                 tempTxtTag.Visible = True
                 tempTxtVal.Visible = True
@@ -258,21 +258,19 @@ Public Class ViewReadingsFrm
 
     End Function
 
-    Private Sub tempTxtVal_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles _
+    Private Sub txtValAn_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles _
             txtValAn1.GotFocus, txtValAn2.GotFocus, txtValAn3.GotFocus, txtValAn4.GotFocus, txtValAn5.GotFocus, _
             txtValAn6.GotFocus, txtValAn7.GotFocus, txtValAn8.GotFocus, txtValAn9.GotFocus, txtValAn10.GotFocus, _
             txtValAn11.GotFocus, txtValAn12.GotFocus, txtValAn13.GotFocus, txtValAn14.GotFocus, txtValAn15.GotFocus, _
             txtValAn16.GotFocus, txtValAn17.GotFocus, txtValAn18.GotFocus, txtValAn19.GotFocus, txtValAn20.GotFocus
         ' Characters from position 8 on are the digits after "txtValAn", giving slot 1 to 20.
         ' Renaming these controls breaks this mapping.
-        Dim tagname As String = sender.Name.ToString.Substring(8).Trim
         Dim index As Integer = Val(sender.Name.ToString.Substring(8).Trim)
         If ScreenRecord(ScreenNo, index).TxtEdit = 0 Then
 
             Dim tag As Integer = ScreenRecord(ScreenNo, index).TagNumber
             ' On the first focus, the pending value is seeded from the current reading.
             IOVRecord(tag).NewValue = IOVRecord(tag).Value
-            Dim x As Single = IOVRecord(tag).NewValue
 
         End If
         ' Marks the slot as being edited so the timer refresh leaves its text alone.
@@ -282,19 +280,18 @@ Public Class ViewReadingsFrm
 
     End Sub
 
-    Private Sub tempTxtVal_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles _
+    Private Sub txtValAn_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles _
             txtValAn1.KeyDown, txtValAn2.KeyDown, txtValAn3.KeyDown, txtValAn4.KeyDown, txtValAn5.KeyDown, _
             txtValAn6.KeyDown, txtValAn7.KeyDown, txtValAn8.KeyDown, txtValAn9.KeyDown, txtValAn10.KeyDown, _
             txtValAn11.KeyDown, txtValAn12.KeyDown, txtValAn13.KeyDown, txtValAn14.KeyDown, txtValAn15.KeyDown, _
             txtValAn16.KeyDown, txtValAn17.KeyDown, txtValAn18.KeyDown, txtValAn19.KeyDown, txtValAn20.KeyDown
 
-        Dim tagname As String = sender.Name.ToString.Substring(8).Trim
         Dim index As Integer = Val(sender.Name.ToString.Substring(8).Trim)
         ' Only Enter commits a value. It sets BEntered and runs the lost-focus handler directly,
         ' which writes the value and clears TxtEdit.
         If e.KeyCode = Keys.Enter Then
             BEntered = True
-            tempTxtVal_LostFocus(sender, Nothing)
+            txtValAn_LostFocus(sender, Nothing)
         End If
         If e.KeyCode = Keys.Escape Then
             sender.Text = OldText
@@ -303,7 +300,7 @@ Public Class ViewReadingsFrm
 
     End Sub
 
-    Private Sub tempTxtVal_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles _
+    Private Sub txtValAn_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles _
             txtValAn1.LostFocus, txtValAn2.LostFocus, txtValAn3.LostFocus, txtValAn4.LostFocus, txtValAn5.LostFocus, _
             txtValAn6.LostFocus, txtValAn7.LostFocus, txtValAn8.LostFocus, txtValAn9.LostFocus, txtValAn10.LostFocus, _
             txtValAn11.LostFocus, txtValAn12.LostFocus, txtValAn13.LostFocus, txtValAn14.LostFocus, txtValAn15.LostFocus, _
@@ -319,19 +316,17 @@ Public Class ViewReadingsFrm
         If BEntered Then
             If tag > 0 And ScreenRecord(ScreenNo, index).ReadWrite Then
                 If IsNumeric(sender.Text) Then
-                    If IOVRecord(tag).IOType >= 1 And IOVRecord(tag).IOType <= 5 _
-                          Or IOVRecord(tag).IOType = 13 Or IOVRecord(tag).IOType = 14 Then
+                    If IOVRecord(tag).IOType >= HOLDREG And IOVRecord(tag).IOType <= HOLDREG_REV_FP _
+                          Or IOVRecord(tag).IOType = DAQVARIABLE Or IOVRecord(tag).IOType = HOLDREG_SIGN Then
                         Dim tempval = Val(sender.Text)
-                        Dim DevAddr As Integer = IOVRecord(tag).ModbusAddr
-                        Dim IOChannel As Long = IOVRecord(tag).IONo
                         'write value direct to holding registers
-                        If IOVRecord(tag).IOType = 13 Then
-                            ' Type 13 is stored straight into Value, unscaled, and no device write
+                        If IOVRecord(tag).IOType = DAQVARIABLE Then
+                            ' A variable is stored straight into Value, unscaled, and no device write
                             ' is queued.
                             IOVRecord(tag).Value = tempval
                         End If
                         'Modbus write
-                        If IOVRecord(tag).IOType = 1 Then 'reg holding
+                        If IOVRecord(tag).IOType = HOLDREG Then
                             ' Converts the entered engineering value back to a raw value as (value
                             ' - c) / m. For example, with m = 0.1 and c = 0, typing 25 queues 250.
                             ' The write is queued only for raw values from 0 up to 65534.
@@ -344,7 +339,7 @@ Public Class ViewReadingsFrm
                                 gbOutput = True
                             End If
                         End If
-                        If IOVRecord(tag).IOType = 14 Then 'integer holding
+                        If IOVRecord(tag).IOType = HOLDREG_SIGN Then
                             tempval = (tempval - IOVRecord(tag).c) / IOVRecord(tag).m
                             ' Negative raw values are wrapped into 16-bit two's complement, so -1
                             ' becomes 65535 and -100 becomes 65436. Anything still outside 0 to
@@ -358,26 +353,27 @@ Public Class ViewReadingsFrm
                                 gbOutput = True
                             End If
                         End If
-                        ' Types 2 to 5 use the same scaling but are queued without a range check.
-                        If IOVRecord(tag).IOType = 2 Then 'discrete output coil
+                        ' The long and float types use the same scaling but are queued without a
+                        ' range check.
+                        If IOVRecord(tag).IOType = HOLDREG_LONG Then
                             tempval = (tempval - IOVRecord(tag).c) / IOVRecord(tag).m
                             IOVRecord(tag).NewValue = tempval
                             IOVRecord(tag).WriteValue = True
                             gbOutput = True
                         End If
-                        If IOVRecord(tag).IOType = 3 Then 'discrete input coil
+                        If IOVRecord(tag).IOType = HOLDREG_REV_LONG Then
                             tempval = (tempval - IOVRecord(tag).c) / IOVRecord(tag).m
                             IOVRecord(tag).NewValue = tempval
                             IOVRecord(tag).WriteValue = True
                             gbOutput = True
                         End If
-                        If IOVRecord(tag).IOType = 4 Then 'input reg
+                        If IOVRecord(tag).IOType = HOLDREG_FP Then
                             tempval = (tempval - IOVRecord(tag).c) / IOVRecord(tag).m
                             IOVRecord(tag).NewValue = tempval
                             IOVRecord(tag).WriteValue = True
                             gbOutput = True
                         End If
-                        If IOVRecord(tag).IOType = 5 Then 'integer input
+                        If IOVRecord(tag).IOType = HOLDREG_REV_FP Then
                             tempval = (tempval - IOVRecord(tag).c) / IOVRecord(tag).m
                             IOVRecord(tag).NewValue = tempval
                             IOVRecord(tag).WriteValue = True
@@ -398,7 +394,7 @@ err_handler:
 
     End Sub
 
-    Private Sub tempChkbox_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _
+    Private Sub chkDig_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles _
             chkDig1.CheckedChanged, chkDig2.CheckedChanged, chkDig3.CheckedChanged, chkDig4.CheckedChanged, _
             chkDig5.CheckedChanged, chkDig6.CheckedChanged, chkDig7.CheckedChanged, chkDig8.CheckedChanged, _
             chkDig9.CheckedChanged, chkDig10.CheckedChanged, chkDig11.CheckedChanged, chkDig12.CheckedChanged, _
@@ -406,7 +402,6 @@ err_handler:
 
         ' Characters from position 6 on are the digits after "chkDig". Adding 20 maps boxes 1 to
         ' 14 onto digital slots 21 to 34.
-        Dim tagname As String = sender.Name.ToString.Substring(6).Trim
         Dim index As Integer = Val(sender.Name.ToString.Substring(6).Trim)
         Dim Dindex As Integer = index + 20
         Dim tag As Integer = ScreenRecord(ScreenNo, Dindex).TagNumber
@@ -423,26 +418,24 @@ err_handler:
             End If
         End If
         If tag > 0 And ScreenRecord(ScreenNo, Dindex).ReadWrite Then
-            ' Only IO types 11, 13 and 16 can be written from a checkbox. Other types just show
-            ' the new tick without writing anything.
-            If IOVRecord(tag).IOType = 11 Or IOVRecord(tag).IOType = 13 Or IOVRecord(tag).IOType = 16 Then
+            ' Only coils, variables and holding register bits can be written from a checkbox.
+            ' Other types just show the new tick without writing anything.
+            If IOVRecord(tag).IOType = COIL Or IOVRecord(tag).IOType = DAQVARIABLE Or IOVRecord(tag).IOType = HOLDREG_BIT Then
                 CheckValue = CType(sender.Checked, Single)
                 ' Turns the -1 that True converts to into 1 before it is stored or written.
                 If CheckValue <> False Then
                     CheckValue = 1
                 End If
-                Dim DevAddr As Integer = IOVRecord(tag).ModbusAddr
-                Dim IOChannel As Long = IOVRecord(tag).IONo
                 'write value direct to holding registers
-                If IOVRecord(tag).IOType = 13 Then
+                If IOVRecord(tag).IOType = DAQVARIABLE Then
                     IOVRecord(tag).Value = CheckValue
                 End If
-                If IOVRecord(tag).IOType = 11 Then
+                If IOVRecord(tag).IOType = COIL Then
                     IOVRecord(tag).NewValue = CheckValue
                     IOVRecord(tag).WriteValue = True
                     gbOutput = True
                 End If
-                If IOVRecord(tag).IOType = 16 Then
+                If IOVRecord(tag).IOType = HOLDREG_BIT Then
                     IOVRecord(tag).NewValue = CheckValue
                     IOVRecord(tag).WriteValue = True
                     gbOutput = True

@@ -46,7 +46,7 @@ Partial Class ViewTrendsFrm
         Me.GroupBox2 = New System.Windows.Forms.GroupBox()
         Me.lblLogState = New System.Windows.Forms.Label()
         Me.lblLog = New System.Windows.Forms.Label()
-        Me.Button1 = New System.Windows.Forms.Button()
+        Me.cmdPrint = New System.Windows.Forms.Button()
         Me.gpbxTrends.SuspendLayout()
         Me.GroupBox1.SuspendLayout()
         Me.GroupBox2.SuspendLayout()
@@ -283,21 +283,21 @@ Partial Class ViewTrendsFrm
         Me.lblLog.TabIndex = 94
         Me.lblLog.Text = "Logging State:"
         '
-        'Button1
+        'cmdPrint
         '
-        Me.Button1.Location = New System.Drawing.Point(715, 457)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(107, 31)
-        Me.Button1.TabIndex = 95
-        Me.Button1.Text = "Print"
-        Me.Button1.UseVisualStyleBackColor = True
+        Me.cmdPrint.Location = New System.Drawing.Point(715, 457)
+        Me.cmdPrint.Name = "cmdPrint"
+        Me.cmdPrint.Size = New System.Drawing.Size(107, 31)
+        Me.cmdPrint.TabIndex = 95
+        Me.cmdPrint.Text = "Print"
+        Me.cmdPrint.UseVisualStyleBackColor = True
         '
         'ViewTrendsFrm
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(845, 537)
-        Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.cmdPrint)
         Me.Controls.Add(Me.GroupBox2)
         Me.Controls.Add(Me.GroupBox1)
         Me.Controls.Add(Me.cmdPauseFrame)
@@ -341,5 +341,5 @@ Partial Class ViewTrendsFrm
     Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
     Friend WithEvents lblLogState As System.Windows.Forms.Label
     Friend WithEvents lblLog As System.Windows.Forms.Label
-    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents cmdPrint As System.Windows.Forms.Button
 End Class

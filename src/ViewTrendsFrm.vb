@@ -6,7 +6,6 @@ Option Explicit On
 ''' </summary>
 Public Class ViewTrendsFrm
 
-    Dim NumberTrendSheets As Integer
     Dim Y1(199) As Double
     Dim Y2(199) As Double
     Dim Y3(199) As Double
@@ -21,7 +20,7 @@ Public Class ViewTrendsFrm
 
     Private Sub cmdPrevious_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrevious.Click
         gTrendNo = gTrendNo - 1
-        If gTrendNo < 1 Then gTrendNo = 50
+        If gTrendNo < 1 Then gTrendNo = NUM_TRENDS
         myPane.Title.Text = "Trend Number: " & gTrendNo
         ' Clearing the curves forces DisplayTrend to rebuild them with this trend's labels and
         ' data.
@@ -31,15 +30,15 @@ Public Class ViewTrendsFrm
 
     Private Sub cmdNext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdNext.Click
         gTrendNo = gTrendNo + 1
-        If gTrendNo > 50 Then gTrendNo = 1
+        If gTrendNo > NUM_TRENDS Then gTrendNo = 1
         myPane.Title.Text = "Trend Number: " & gTrendNo
         myPane.CurveList.Clear()
         Call DisplayTrend()
     End Sub
     Private Sub cboGoTo_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboGoTo.SelectedIndexChanged
         ' SelectedIndex is -1 when nothing is selected. That gives 0, which is clamped to trend 1.
-        gTrendNo = CInt(cboGoTo.SelectedIndex) + 1
-        If gTrendNo > 50 Then gTrendNo = 50
+        gTrendNo = cboGoTo.SelectedIndex + 1
+        If gTrendNo > NUM_TRENDS Then gTrendNo = NUM_TRENDS
         If gTrendNo < 1 Then gTrendNo = 1
         myPane.Title.Text = "Trend Number: " & gTrendNo
         myPane.CurveList.Clear()
@@ -58,7 +57,7 @@ Public Class ViewTrendsFrm
         ' Capped at 9800 so a full 200-point window still fits in the 10000-slot ring.
         If BackPtr > 9800 Then BackPtr = 9800
         DataPtr = EndPos - BackPtr
-        If DataPtr < 0 Then DataPtr += 10000
+        If DataPtr < 0 Then DataPtr += NUM_TREND_PTS
         myPane.CurveList.Clear()
         Call DisplayTrend()
     End Sub
@@ -115,14 +114,14 @@ Public Class ViewTrendsFrm
             If EndPos > OldEndPos Then
                 DiffPos = EndPos - OldEndPos
             Else
-                DiffPos = (EndPos + 10000) - OldEndPos
+                DiffPos = (EndPos + NUM_TREND_PTS) - OldEndPos
             End If
         End If
 
         ' Moves a scrolled-back window forward by the same number of new samples, so it stays the
         ' same distance behind the newest sample.
         If DataPtr <> EndPos Then DataPtr += DiffPos
-        If DataPtr > 10000 Then DataPtr -= 10000
+        If DataPtr > NUM_TREND_PTS Then DataPtr -= NUM_TREND_PTS
 
         'Get pointer for oldest data to be display in the trend
         ptr2 = DataPtr + 1
@@ -130,9 +129,9 @@ Public Class ViewTrendsFrm
         ' 1-10000 ring. Example: DataPtr 99 gives 100 + 10000 - 200 = 9900, so the 200 points read
         ' run 9900-10000 and then 1-99, ending at DataPtr.
         For ptr1 = 1 To TrendSheetNo
-            If ptr2 < NumPoints Then ptr2 += 10000
+            If ptr2 < NumPoints Then ptr2 += NUM_TREND_PTS
             ptr2 -= NumPoints
-            If ptr2 = 0 Then ptr2 = 10000
+            If ptr2 = 0 Then ptr2 = NUM_TREND_PTS
         Next ptr1
         StartPtr = ptr2
 
@@ -140,7 +139,7 @@ Public Class ViewTrendsFrm
         For k = 1 To 4
             AddrPos = gTrendInfo(gTrendNo, k)
             If AddrPos > 0 Then 'Whether a trace is in this trend
-                If IOVRecord(AddrPos).AnOrDig = 0 Then 'This is an analogue value
+                If IOVRecord(AddrPos).AnOrDig = ANALOG Then 'This is an analogue value
                     MapLow = IOVRecord(AddrPos).EngValue1
                     MapHigh = IOVRecord(AddrPos).EngValue2
                     MapRange = MapHigh - MapLow
@@ -230,7 +229,7 @@ Public Class ViewTrendsFrm
                     End If
                 End If
                 ptr1 += 1
-                If ptr1 > 10000 Then ptr1 = 1
+                If ptr1 > NUM_TREND_PTS Then ptr1 = 1
             Next i
         Next k
 
@@ -260,25 +259,25 @@ Public Class ViewTrendsFrm
         ' An empty curve list means a full rebuild with new labels. Each RollingPointPairList
         ' keeps only 200 points and drops the oldest as new ones are added.
         If myPane.CurveList.Count = 0 Then
-            Dim Pts1 = New ZedGraph.RollingPointPairList(200)
+            Dim Pts1 = New ZedGraph.RollingPointPairList(SCRN_NUM_TREND_PTS)
             Pts1.Add(XT, Y1)
             Dim curve1 As ZedGraph.LineItem = myPane.AddCurve(curveLabel1, _
              Pts1, Color.Lime, ZedGraph.SymbolType.None)
             curve1.Line.Width = 2
 
-            Dim Pts2 = New ZedGraph.RollingPointPairList(200)
+            Dim Pts2 = New ZedGraph.RollingPointPairList(SCRN_NUM_TREND_PTS)
             Pts2.Add(XT, Y2)
             Dim curve2 As ZedGraph.LineItem = myPane.AddCurve(curveLabel2, _
              Pts2, Color.DodgerBlue, ZedGraph.SymbolType.None)
             curve2.Line.Width = 2
 
-            Dim Pts3 = New ZedGraph.RollingPointPairList(200)
+            Dim Pts3 = New ZedGraph.RollingPointPairList(SCRN_NUM_TREND_PTS)
             Pts3.Add(XT, Y3)
             Dim curve3 As ZedGraph.LineItem = myPane.AddCurve(curveLabel3, _
              Pts3, Color.Yellow, ZedGraph.SymbolType.None)
             curve3.Line.Width = 2
 
-            Dim Pts4 = New ZedGraph.RollingPointPairList(200)
+            Dim Pts4 = New ZedGraph.RollingPointPairList(SCRN_NUM_TREND_PTS)
             Pts4.Add(XT, Y4)
             Dim curve4 As ZedGraph.LineItem = myPane.AddCurve(curveLabel4, _
              Pts4, Color.Red, ZedGraph.SymbolType.None)
@@ -331,13 +330,12 @@ Public Class ViewTrendsFrm
         gTrendNo = 1
         myPane.Title.Text = "Trend Number: " & gTrendNo
         cboGoTo.Items.Clear()
-        For i = 1 To 50
+        For i = 1 To NUM_TRENDS
             cboGoTo.Items.Add(gTrendTitle(i))
         Next i
 
         ' Must be set before the first DisplayTrend, which sizes its window and loops from it.
-        NumPoints = 200
-        NumberTrendSheets = 4
+        NumPoints = SCRN_NUM_TREND_PTS
         DataPtr = EndPos
         OldEndPos = EndPos
         pauseDisplay = False
@@ -410,7 +408,7 @@ Public Class ViewTrendsFrm
         cmdPauseFrame.Text = "Resume"
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub cmdPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrint.Click
         ZGraph1.DoPrint()
     End Sub
 End Class

@@ -40,7 +40,7 @@ Public Class HelpPrintTests
         StartMain()
         Dim View As ViewTrendsFrm = My.Forms.ViewTrendsFrm
         View.Show()
-        Assert.StartsWith("%PDF", File.ReadAllText(Printed(Sub() View.Button1.PerformClick())))
+        Assert.StartsWith("%PDF", File.ReadAllText(Printed(Sub() View.cmdPrint.PerformClick())))
     End Sub
 
     <Fact>

@@ -100,9 +100,9 @@ Public Class ScreenTests
     End Sub
 
     Private Shared Sub TypeAndEnter(ByVal View As ViewReadingsFrm, ByVal Box As TextBox, ByVal Text As String)
-        Invoke(View, "tempTxtVal_GotFocus", Box, EventArgs.Empty)
+        Invoke(View, "txtValAn_GotFocus", Box, EventArgs.Empty)
         Box.Text = Text
-        Invoke(View, "tempTxtVal_KeyDown", Box, New KeyEventArgs(Keys.Enter))
+        Invoke(View, "txtValAn_KeyDown", Box, New KeyEventArgs(Keys.Enter))
     End Sub
 
     <Fact>
@@ -122,11 +122,11 @@ Public Class ScreenTests
             WaitFor(Function() Math.Abs(IOVRecord(1).Value - 4.2) < 0.001, Sub() Invoke(Main, "PollTimer_Tick"))
 
             ' A second Enter commits nothing, and a value left by Tab is not written.
-            Invoke(View, "tempTxtVal_KeyDown", View.txtValAn1, New KeyEventArgs(Keys.Enter))
+            Invoke(View, "txtValAn_KeyDown", View.txtValAn1, New KeyEventArgs(Keys.Enter))
             View.cmdNext.PerformClick()
-            Invoke(View, "tempTxtVal_GotFocus", View.txtValAn1, EventArgs.Empty)
+            Invoke(View, "txtValAn_GotFocus", View.txtValAn1, EventArgs.Empty)
             View.txtValAn1.Text = "9"
-            Invoke(View, "tempTxtVal_LostFocus", View.txtValAn1, EventArgs.Empty)
+            Invoke(View, "txtValAn_LostFocus", View.txtValAn1, EventArgs.Empty)
             Assert.Equal(0.0F, IOVRecord(3).Value)
             TypeAndEnter(View, View.txtValAn1, "7")
             Assert.Equal(7.0F, IOVRecord(3).Value)
