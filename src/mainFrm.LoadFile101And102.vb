@@ -106,7 +106,7 @@ Partial Public Class mainFrm
             ' Alarm status and message are cleared after each read, so no alarm starts active.
             For X = 1 To NUM_ALARMS_20
                 FileGet(1, gAlarms(X))
-                gAlarms(X).Status = False
+                gAlarms(X).Status = NOALARM
                 gAlarms(X).Msg = ""
             Next
             FileGet(1, gAlarmEnable)
@@ -242,7 +242,7 @@ LoadError:
 
             For X = 1 To NUM_ALARMS_20
                 FileGet(1, gAlarms(X))
-                gAlarms(X).Status = False
+                gAlarms(X).Status = NOALARM
                 gAlarms(X).Msg = ""
             Next
             FileGet(1, gAlarmEnable)

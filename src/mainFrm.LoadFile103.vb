@@ -105,7 +105,7 @@ Partial Public Class mainFrm
         ' Saved alarms come back with no status or message, so none shows as raised on load.
         For i = 1 To ALARMS.NUM_ALARMS
             FileGet(1, ALARMS.gAlarms(i))
-            ALARMS.gAlarms(i).Status = 0
+            ALARMS.gAlarms(i).Status = ALARMS.NOALARM
             ALARMS.gAlarms(i).Msg = ""
         Next i
         FileGet(1, ALARMS.gAlarmEnable)

@@ -120,7 +120,7 @@ Partial Public Class mainFrm
             FileGet(1, ALARMS.gAlarms(i))
             ' Alarm state and message are cleared so a reloaded project starts with no active
             ' alarms.
-            ALARMS.gAlarms(i).Status = 0
+            ALARMS.gAlarms(i).Status = ALARMS.NOALARM
             ALARMS.gAlarms(i).Msg = ""
         Next
         FileGet(1, ALARMS.gAlarmEnable)

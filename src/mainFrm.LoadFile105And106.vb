@@ -134,7 +134,7 @@ Partial Public Class mainFrm
             FileGet(1, gAlarms(idx))
             ' Status and message are cleared so no alarm starts out active with a message from the
             ' saved file.
-            gAlarms(idx).Status = 0
+            gAlarms(idx).Status = NOALARM
             gAlarms(idx).Msg = ""
         Next
 
@@ -338,7 +338,7 @@ InfileError1:
             FileGet(1, gAlarms(idx))
             ' Status and message are cleared so no alarm starts out active with a message from the
             ' saved file.
-            gAlarms(idx).Status = 0
+            gAlarms(idx).Status = NOALARM
             gAlarms(idx).Msg = ""
         Next
 

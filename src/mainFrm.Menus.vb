@@ -293,8 +293,8 @@ HandleError:
             Msg = "" '*** Clear Alarm Message
             ' Status 1 is a high alarm, 2 a low alarm and 4 back to normal. 3 is accepted and can
             ' only lead to normal. Values outside 0 to 4 are reset to 0.
-            If (gAlarms(i).Status < 0) Or (gAlarms(i).Status > 4) Then
-                gAlarms(i).Status = 0
+            If (gAlarms(i).Status < 0) Or (gAlarms(i).Status > OUTOFALARM) Then
+                gAlarms(i).Status = NOALARM
             End If
 
             TagRec = gAlarms(i).TagNumber
@@ -311,18 +311,18 @@ HandleError:
                     ' below HiVal, both high and low can fire, and the low alarm wins because it
                     ' is written last. An analog alarm may go straight from high to low and back;
                     ' a digital one (below) can raise a new alarm only from 0 or 4.
-                    If (Val >= HiVal) And (CurrentStatus = 0 Or CurrentStatus = 2 Or CurrentStatus = 4) Then
-                        gAlarms(i).Status = 1 '*** Set a High Alarm
+                    If (Val >= HiVal) And (CurrentStatus = NOALARM Or CurrentStatus = LOALARM Or CurrentStatus = OUTOFALARM) Then
+                        gAlarms(i).Status = HIALARM '*** Set a High Alarm
                         Msg = AlmMsg & gAlarms(i).HiAlmMsg
                         Beep()
                     End If
-                    If (Val <= LoVal) And (CurrentStatus = 0 Or CurrentStatus = 1 Or CurrentStatus = 4) Then
-                        gAlarms(i).Status = 2 '*** Set a Low Alarm
+                    If (Val <= LoVal) And (CurrentStatus = NOALARM Or CurrentStatus = HIALARM Or CurrentStatus = OUTOFALARM) Then
+                        gAlarms(i).Status = LOALARM '*** Set a Low Alarm
                         Msg = AlmMsg & gAlarms(i).LoAlmMsg
                         Beep()
                     End If
-                    If (Val < HiVal) And (Val > LoVal) And (CurrentStatus = 2 Or CurrentStatus = 1 Or CurrentStatus = 3) Then
-                        gAlarms(i).Status = 4 '*** Set an Alarm Normal
+                    If (Val < HiVal) And (Val > LoVal) And (CurrentStatus = LOALARM Or CurrentStatus = HIALARM Or CurrentStatus = ALARMACK) Then
+                        gAlarms(i).Status = OUTOFALARM '*** Set an Alarm Normal
                         Msg = NormMsg & gAlarms(i).NormMsg
                         Beep()
                     End If
@@ -332,18 +332,18 @@ HandleError:
                     HiVal = gAlarms(i).HiVal
                     LoVal = gAlarms(i).LoVal
                     CurrentStatus = gAlarms(i).Status
-                    If (Val >= HiVal) And (CurrentStatus = 0 Or CurrentStatus = 4) Then
-                        gAlarms(i).Status = 1 '*** Set a High Alarm
+                    If (Val >= HiVal) And (CurrentStatus = NOALARM Or CurrentStatus = OUTOFALARM) Then
+                        gAlarms(i).Status = HIALARM '*** Set a High Alarm
                         Msg = AlmMsg & gAlarms(i).HiAlmMsg
                         Beep()
                     End If
-                    If (Val <= LoVal) And (CurrentStatus = 0 Or CurrentStatus = 4) Then
-                        gAlarms(i).Status = 2 '*** Set a Low Alarm
+                    If (Val <= LoVal) And (CurrentStatus = NOALARM Or CurrentStatus = OUTOFALARM) Then
+                        gAlarms(i).Status = LOALARM '*** Set a Low Alarm
                         Msg = AlmMsg & gAlarms(i).LoAlmMsg
                         Beep()
                     End If
-                    If (Val < HiVal) And (Val > LoVal) And (CurrentStatus = 1 Or CurrentStatus = 2 Or CurrentStatus = 3) Then
-                        gAlarms(i).Status = 4 '*** Set an Alarm Normal
+                    If (Val < HiVal) And (Val > LoVal) And (CurrentStatus = HIALARM Or CurrentStatus = LOALARM Or CurrentStatus = ALARMACK) Then
+                        gAlarms(i).Status = OUTOFALARM '*** Set an Alarm Normal
                         Msg = NormMsg & gAlarms(i).NormMsg
                         Beep()
                     End If
@@ -374,7 +374,7 @@ HandleError:
             CurrentStatus = gAlarms(i).Status
             ' Status 4 counts as active too, so the label keeps the last normal message. It is
             ' cleared only when every alarm is at 0.
-            If (CurrentStatus >= 1) And (CurrentStatus <= 4) Then
+            If (CurrentStatus >= HIALARM) And (CurrentStatus <= OUTOFALARM) Then
                 AlarmActive = 1
             End If
         Next
