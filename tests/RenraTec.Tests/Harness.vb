@@ -38,7 +38,15 @@ Friend Module Harness
         For Each Open As Form In Application.OpenForms.Cast(Of Form)().ToList()
             Open.Dispose()
         Next
-        Answering(AddressOf CloseTCP)
+        Answering(Sub()
+                      CloseTCP()
+                      ' A device that the last test ended may still be dropping its link, whose
+                      ' Disconnected! then comes in here rather than in the next test.
+                      Dim Settling As Stopwatch = Stopwatch.StartNew()
+                      Do While TCP_On <> 0 AndAlso Settling.ElapsedMilliseconds < 300
+                          Application.DoEvents()
+                      Loop
+                  End Sub)
         ' The switches that a new process starts with off.
         gbPolling = False
         gbOutput = False
